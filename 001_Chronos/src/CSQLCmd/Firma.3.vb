@@ -1,0 +1,5 @@
+Namespace CSQLCmd
+Partial Friend Class Firma
+
+End Class
+End Namespace

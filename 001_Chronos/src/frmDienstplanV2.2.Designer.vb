@@ -1,0 +1,55 @@
+Partial Class frmDienstplanV2
+    Inherits ATFormEx
+
+    Friend WithEvents cbUnit As System.Windows.Forms.ComboBox
+    Friend WithEvents lblUnit As System.Windows.Forms.Label
+    Friend WithEvents dgDienstplan As System.Windows.Forms.DataGridView
+    Friend WithEvents ttLabel As System.Windows.Forms.ToolTip
+    Friend WithEvents pDienstplan As PanelX
+    Friend WithEvents pDetails As System.Windows.Forms.Panel
+    Friend WithEvents lblDetail_Zeit As System.Windows.Forms.Label
+    Friend WithEvents lblDetail_Funktion As System.Windows.Forms.Label
+    Friend WithEvents lblDetail_MAName As System.Windows.Forms.Label
+    Friend WithEvents lblDetailinformationen As System.Windows.Forms.Label
+    Friend WithEvents lblSort As System.Windows.Forms.Label
+    Friend WithEvents cbSort As System.Windows.Forms.ComboBox
+    Friend WithEvents lblColor As System.Windows.Forms.Label
+    Friend WithEvents cbColor As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDetail_GrundName As System.Windows.Forms.Label
+    Friend WithEvents tsHeader As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscmdRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tslblUsername As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiOptionen As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mickNachtdienst As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickFarbverlauf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tlpHead As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tsdpPeriod As DRATEREX.DateRangeSelectorItem
+    Friend WithEvents lblFuncFilter As System.Windows.Forms.Label
+    Friend WithEvents cmdKWBack As System.Windows.Forms.ToolStripButton
+    Friend WithEvents lblKW As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents cmdKWForward As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picDetail_Foto As System.Windows.Forms.PictureBox
+    Friend WithEvents miZeitbereich As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mickFuncSum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ssFooter As System.Windows.Forms.StatusStrip
+    Friend WithEvents miState As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mickFilEmptyWithZeros As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickShortNames As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mipbState As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents cmDatagrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents miSetNachtdienst As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickNachtdienstDienste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miSplitAbsence As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miPlanVac As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miPlanTurAbw As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miDelTurAbw As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickAbsenceLetter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miNewVacFromCells As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miSplitDevOnce As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miSplitShowDepartment As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miShowDepartment As System.Windows.Forms.ToolStripMenuItem
+End Class

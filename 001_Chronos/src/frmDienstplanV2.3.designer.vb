@@ -1,0 +1,52 @@
+Partial Class frmDienstplanV2
+    Inherits ATFormEx
+
+    Friend WithEvents miMAInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ccbFunctionFilter As CheckedComboBox
+    Friend WithEvents lblDeptFilter As System.Windows.Forms.Label
+    Friend WithEvents ccbDepartmentFilter As CheckedComboBox
+    Friend WithEvents lblFiltern As System.Windows.Forms.Label
+    Friend WithEvents tscmdPrintExact As System.Windows.Forms.ToolStripButton
+    Friend WithEvents miShowFunction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickShowForeignJobs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents picAtLoading As System.Windows.Forms.PictureBox
+    Friend WithEvents miCellDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellDetailsOpt1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellDetailsOpt2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickMemos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblUserFilter As System.Windows.Forms.Label
+    Friend WithEvents mickShowTurnusOnAbsence As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mgsGroups As MemberGroupSelector
+    Friend WithEvents cmdEditGroups As System.Windows.Forms.Button
+    Friend WithEvents lblAllgemein As System.Windows.Forms.Label
+    Friend WithEvents lblSplitter1 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblSplitter2 As System.Windows.Forms.Label
+    Friend WithEvents lblSplitter0 As System.Windows.Forms.Label
+    Friend WithEvents tslblFirmaID As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents miEditFees As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents miDayNoonEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellHighlight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellHighlightOff As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellHighlightRow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCellHighlightCol As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miShowSumHours As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdAZCheck As System.Windows.Forms.ToolStripButton
+    Friend WithEvents miAZCheck As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickShowPlannedAbsences As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickMemberLetter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickJobSum As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miNoEditRights As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miZeitsaldo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miEditVac As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miDelVac As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mickSumSplit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dgSumFilter As DataGridViewX
+    Friend WithEvents cSumCheckbox As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents cSumText As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cSumHidden As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cmdSumFilterItems As System.Windows.Forms.Button
+    Friend WithEvents mickNachtdienstNextDay As System.Windows.Forms.ToolStripMenuItem
+End Class

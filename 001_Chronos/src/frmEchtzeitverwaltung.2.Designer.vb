@@ -1,0 +1,51 @@
+Partial Class frmEchtzeitverwaltung
+    Inherits ATFormEx
+
+    Friend WithEvents tsHeader As System.Windows.Forms.ToolStrip
+    Friend WithEvents tslblFirmaID As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscmdRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tcMain As System.Windows.Forms.TabControl
+    Friend WithEvents tImport As System.Windows.Forms.TabPage
+    Friend WithEvents tAnomalies As System.Windows.Forms.TabPage
+    Friend WithEvents tUnallocated As System.Windows.Forms.TabPage
+    Friend WithEvents tsImport As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscmdImport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tscmdDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsUnallocated As System.Windows.Forms.ToolStrip
+    Friend WithEvents dgUnallocated As System.Windows.Forms.DataGridView
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscmdtracktime As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmiOptionen As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miLZ_Visible As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InfoKompatibelMitApoMenuVersion1521ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents scAnomalies As System.Windows.Forms.SplitContainer
+    Friend WithEvents dgAnomalies As System.Windows.Forms.DataGridView
+    Friend WithEvents scImport As System.Windows.Forms.SplitContainer
+    Friend WithEvents dgImportFilter As System.Windows.Forms.DataGridView
+    Friend WithEvents tsImportFilter As System.Windows.Forms.ToolStrip
+    Friend WithEvents txcmdDeleteFilter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents txcmdImportFilter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents dgImport As System.Windows.Forms.DataGridView
+    Friend WithEvents cbTaetigkeit As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents cTaetigkeitFullFilter2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cbTaetigkeitFilter As System.Windows.Forms.ComboBox
+    Friend WithEvents tscmdDelUnallocated As System.Windows.Forms.ToolStripButton
+    Friend WithEvents miCheckMenu As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miCheckAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miCheckSelected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckselected As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miCheckMenuFilter As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miCheckAllFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckAllFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miCheckSelectedFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckSelectedFilter As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsAnomalies As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscmdDelete_A As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tscmdEdit_A As System.Windows.Forms.ToolStripButton
+End Class

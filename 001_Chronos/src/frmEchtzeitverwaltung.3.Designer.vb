@@ -1,0 +1,75 @@
+Partial Class frmEchtzeitverwaltung
+    Inherits ATFormEx
+
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miCheckMenuA As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miCheckAllA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckAllA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents miCheckSelectedA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miUncheckSelectedA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miImport As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miImportGat As ToolStripMenuItem
+    Friend WithEvents miSplitImport As ToolStripSeparator
+    Friend WithEvents lblDatenimport As Label
+
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents tscmdEditDay As ToolStripButton
+    Friend WithEvents tscmdTagBearbeiten As ToolStripButton
+    Friend WithEvents miImportDor As ToolStripMenuItem
+    Friend WithEvents mickShowAnomaliesToday As System.Windows.Forms.ToolStripButton
+
+    Friend WithEvents cUID_A As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cKoID_A As DataGridViewTextBoxColumn
+    Friend WithEvents cGeID_A As DataGridViewTextBoxColumn
+    Friend WithEvents cNachname_A As DataGridViewTextBoxColumn
+    Friend WithEvents cVorname_A As DataGridViewTextBoxColumn
+    Friend WithEvents cDatum_A As DataGridViewTextBoxColumn
+    Friend WithEvents cKommt_A As DataGridViewTextBoxColumn
+    Friend WithEvents cGeht_A As DataGridViewTextBoxColumn
+    Friend WithEvents cKoGe_A As DataGridViewTextBoxColumn
+    Friend WithEvents cStatus_A As DataGridViewTextBoxColumn
+    Friend WithEvents cStatusFull_A As DataGridViewTextBoxColumn
+    Friend WithEvents cAktion_A As DataGridViewCheckBoxColumn
+    Friend WithEvents cKoIDFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cGeIDFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cMAIDFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cNachnameFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cVornameFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cDatumFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cKommtFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cGehtFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cBeginnFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cBStsFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cEndeFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cEStsFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cSZFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cAutoPauseFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ50Filter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ75Filter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ100Filter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTaetigkeitIDFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTaetigkeitFilter As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cAktionFilter As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents cKoID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cGeID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cMAID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cNachname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cVorname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cDatum As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cKommt As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cGeht As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cBeginn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cBSts As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cEnde As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cESts As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cSZ As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cAutoPause As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ50 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ75 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cLZ100 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTaetigkeitID As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cTaetigkeit As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents cImport As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents cExterneMaIdUnallocated As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

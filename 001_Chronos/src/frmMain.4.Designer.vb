@@ -1,0 +1,5 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+    Implements IMessageFilter
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMitarbeiter
+    Inherits ATFormEx
+
+    Friend WithEvents ttInfo As System.Windows.Forms.ToolTip
+    Friend WithEvents tsMitarbeiter As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscmdEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tscmdLoeschen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tscmdRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsVerwalten As System.Windows.Forms.ToolStrip
+    Friend WithEvents tslblName As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tscmdTerminal As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tscmdTerminalEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdAnwesenheit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents dgMembersList As Chronos.DataGridViewX
+    Friend WithEvents ssFooter As System.Windows.Forms.StatusStrip
+    Friend WithEvents sslblRowCount As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslblFirmaID As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tscmdArchiv_Restore As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ccbDepartmentsFilter As Chronos.CheckedComboBox
+    Friend WithEvents lblDepartmentsFilter As System.Windows.Forms.Label
+    Friend WithEvents ccbFunctionFilter As Chronos.CheckedComboBox
+    Friend WithEvents lblFunctionFilter As System.Windows.Forms.Label
+    Friend WithEvents tscmdTurnus As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tscmdTurnusliste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdMassenerfassung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdAbwesenheit As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tscmdKonten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdDebugVac2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tlpHeader As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tscmdVacDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsckArchiv As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents sslblInfoEdit As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sslblInfoTurnus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sslblInfoTurAbw As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sslblInfoAbwesenheit As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sslblInfoMonatszettel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents tscmdPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tscmdMonatszettel As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tscmdPrintReports As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdNew As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tscmdNewCopyThis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tscmdZADetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miExport As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents miExportGat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miExportCSV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents miExportDor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmDatagrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents miMAInfo As System.Windows.Forms.ToolStripMenuItem
+End Class

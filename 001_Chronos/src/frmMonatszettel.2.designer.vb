@@ -1,0 +1,52 @@
+Partial Class frmMonatszettel
+    Inherits ATFormEx
+
+    Friend WithEvents dgZeittafel As DataGridView
+    Friend WithEvents tsHeader As ToolStrip
+    Friend WithEvents tslblUsername As ToolStripLabel
+    Friend WithEvents tsmiOptionen As ToolStripDropDownButton
+    Friend WithEvents mickRealMinutes As ToolStripMenuItem
+    Friend WithEvents mickKW As ToolStripMenuItem
+    Friend WithEvents tscmdRefresh As ToolStripButton
+    Friend WithEvents mickVacPerDay As ToolStripMenuItem
+    Friend WithEvents mickSollzeiten As ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents cmDatagrid As ContextMenuStrip
+    Friend WithEvents miEditDay As ToolStripMenuItem
+    Friend WithEvents mickND As ToolStripMenuItem
+    Friend WithEvents miSetNachtdienst As ToolStripMenuItem
+    Friend WithEvents cmdKWBack As ToolStripButton
+    Friend WithEvents dsMonth As DRATEREX.DateSelectorItem
+    Friend WithEvents cmdKWForward As ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents lblSollDesc As Label
+    Friend WithEvents lblDiffDesc As Label
+    Friend WithEvents lblIstDesc As Label
+    Friend WithEvents lblBlockHeader As Label
+    Friend WithEvents bwKontoBlock As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tDelayKontoblock As Timer
+    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents mickDiffNegPos As ToolStripMenuItem
+    Friend WithEvents mickKorrVisible As ToolStripMenuItem
+    Friend WithEvents mickRememberMonth As ToolStripMenuItem
+    Friend WithEvents mickRemMonthPerUser As ToolStripMenuItem
+    Friend WithEvents mickState As ToolStripMenuItem
+    Friend WithEvents ssFooter As StatusStrip
+    Friend WithEvents tslblStatus As ToolStripStatusLabel
+    Friend WithEvents lblSoll As Label
+    Friend WithEvents lblIst As Label
+    Friend WithEvents lblDiff As Label
+    Friend WithEvents dgAbwKonten As DataGridView
+    Friend WithEvents tslblInfoLeft As ToolStripStatusLabel
+    Friend WithEvents tslblInfoRight As ToolStripStatusLabel
+    Friend WithEvents radWholeMonth As RadioButton
+    Friend WithEvents radUntilNow As RadioButton
+    Friend WithEvents tsEdit As ToolStrip
+    Friend WithEvents tscmdEdit As ToolStripButton
+    Friend WithEvents tscmdNachtdienst As ToolStripButton
+    Friend WithEvents tscmdFees As ToolStripButton
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents dgData As DataGridView
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents lblND As Label
+End Class

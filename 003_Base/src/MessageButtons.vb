@@ -1,0 +1,9 @@
+''' <summary>
+''' Values are implicit from zero, so reordering members changes their numbers.
+''' </summary>
+Public Enum MessageButtons
+    OkOnly
+    ContinueCancel
+    YesNo
+    YesNoCancel
+End Enum
