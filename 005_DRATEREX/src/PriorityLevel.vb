@@ -26,4 +26,16 @@ Public Enum PriorityLevel
     [Error]
     ''' <summary>Indicates a system failure or crash.</summary>
     Fatal
+    ' Names the program uses. Each takes the value of the level it means, as GetColorPack indexes
+    ' its packs by value.
+    ''' <summary>A plain hint.</summary>
+    Normal = Information
+    ''' <summary>A hint worth noticing.</summary>
+    Medium = Notification
+    ''' <summary>A hint about a limit or problem.</summary>
+    High = Warning
+    ''' <summary>A hint of little importance.</summary>
+    Minor = Message
+    ''' <summary>Level 3, the white pack.</summary>
+    P3_Heigh = Notification_White
 End Enum
