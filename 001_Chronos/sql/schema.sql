@@ -350,6 +350,7 @@ CREATE TABLE IF NOT EXISTS `mail_empfaenger` (
   `Gelesen` DATETIME NOT NULL DEFAULT '1900-01-01',
   `Bestaetigt` DATETIME NOT NULL DEFAULT '1900-01-01',
   `Geloschen` INT NOT NULL DEFAULT 0,
+  `FolderId` INT NOT NULL DEFAULT 0,
   `DateUpdate` DATETIME,
   `DateCreate` DATETIME,
   PRIMARY KEY (`ID`),
@@ -376,6 +377,7 @@ CREATE TABLE IF NOT EXISTS `mail_nachricht` (
   `Important` INT NOT NULL DEFAULT 0,
   `ReadOnly` INT NOT NULL DEFAULT 0,
   `Geloschen` INT NOT NULL DEFAULT 0,
+  `FolderId` INT NOT NULL DEFAULT 0,
   `DateUpdate` DATETIME,
   `DateCreate` DATETIME,
   PRIMARY KEY (`ID`)

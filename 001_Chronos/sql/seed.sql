@@ -34,8 +34,8 @@ INSERT IGNORE INTO abwkommentar (ID, Name) VALUES
     (200, 'Dienstausmaßänderung'), (205, 'Turnusdifferenz'), (210, 'Anpassung (Karenz)'),
     (300, 'Jahresabschluss'), (310, 'Jahresabschluss (Austritt)');
 
--- Contract types of firma_adinfo (1 = Demo, see Firma.GetFirmaList IsDemoExpired).
-INSERT IGNORE INTO firma_adinfo_status (ID, Name, Sort) VALUES (1, 'Demo', 1);
+-- Contract types of firma_adinfo (frmAdminPanel.enContractType; 1 = Demo, see Firma.GetFirmaWechseln IsDemoExpired).
+INSERT IGNORE INTO firma_adinfo_status (ID, Name, Sort) VALUES (1, 'Demo', 1), (2, 'Vertrag', 2);
 
 -- Rights that rights groups can be given (Rights.vb); administrators have all of them anyway.
 INSERT IGNORE INTO usradm_rights (ID, `Key`, Name) VALUES

@@ -2,6 +2,16 @@ Public Class ATFormEx
     Friend DoFilterQueued As Boolean = False
     Friend ReloadQueued As Boolean = False
 
+    ''' <summary>
+    ''' Inside the forms MDIParent is the program's main window, not Form.MdiParent (Nothing for a
+    ''' form that is no MDI child, and typed Form).
+    ''' </summary>
+    Public Shared Shadows ReadOnly Property MDIParent As frmMain
+        Get
+            Return GUI.mdlnterface.MDIParent
+        End Get
+    End Property
+
 #Region "UI"
     ''' <summary>
     ''' Read from CurrentUser once, when the form is built; later changes to CurrentUser do not

@@ -165,4 +165,77 @@ Public Class DataGridViewX
     End If
   End Sub
 
+  ''' <summary>
+  ''' Makes the last data row (not the new-row line) current and selected, e.g. after a row was
+  ''' added to the bound table.
+  ''' </summary>
+  Public Sub SelectLastRow()
+    Dim r As DataGridViewRow = Rows.Cast(Of DataGridViewRow).LastOrDefault(Function(x) Not x.IsNewRow AndAlso x.Visible)
+    If r Is Nothing Then Exit Sub
+    Dim c As DataGridViewCell = r.Cells.Cast(Of DataGridViewCell).FirstOrDefault(Function(x) x.Visible)
+    ClearSelection()
+    If c IsNot Nothing Then CurrentCell = c
+    r.Selected = True
+  End Sub
+
+  ''' <summary>
+  ''' Moves to the next visible cell to the right; after the last column it goes on in the next row
+  ''' at firstColumn (the columns before it are fixed ones, e.g. day and sums).
+  ''' </summary>
+  Public Sub FocusNextCell(firstColumn As Integer)
+    MoveCurrentCell(Me, 1, firstColumn, ColumnCount - 1)
+  End Sub
+
+  ''' <summary>
+  ''' Moves to the previous visible cell; before firstColumn it goes on at the end of the row above.
+  ''' </summary>
+  Public Sub FocusLastCell(firstColumn As Integer)
+    MoveCurrentCell(Me, -1, firstColumn, ColumnCount - 1)
+  End Sub
+
+  ''' <summary>
+  ''' Handles a key pressed in another control (e.g. the search box) as if pressed in the grid, so the
+  ''' arrow keys move the current row.
+  ''' </summary>
+  Public Sub TriggerKeyDown(e As KeyEventArgs)
+    OnKeyDown(e)
+  End Sub
+
+  ''' <summary>
+  ''' Steps the current cell by steps visible cells between the columns firstColumn and lastColumn,
+  ''' wrapping into the next (previous) row. It stays put at the first or last row.
+  ''' </summary>
+  Friend Shared Sub MoveCurrentCell(dg As DataGridView, steps As Integer, firstColumn As Integer, lastColumn As Integer)
+    If dg.CurrentCell Is Nothing Then Exit Sub
+    Dim cells As New List(Of DataGridViewCell)
+    For Each r As DataGridViewRow In dg.Rows
+      If Not r.Visible Then Continue For
+      For i As Integer = Math.Max(firstColumn, 0) To Math.Min(lastColumn, dg.ColumnCount - 1)
+        If dg.Columns(i).Visible Then cells.Add(r.Cells(i))
+      Next
+    Next
+    If cells.Count = 0 Then Exit Sub
+    Dim cur As DataGridViewCell = dg.CurrentCell
+    Dim pos As Integer = cells.IndexOf(cur)
+    If pos < 0 Then
+      ' From a column outside the range, the nearest cell in the moving direction is the first step.
+      Dim after As Integer = cells.FindIndex(Function(c) c.RowIndex > cur.RowIndex OrElse (c.RowIndex = cur.RowIndex AndAlso c.ColumnIndex > cur.ColumnIndex))
+      If after < 0 Then after = cells.Count
+      pos = after
+      If steps > 0 Then pos -= 1
+    End If
+    pos = Math.Max(0, Math.Min(cells.Count - 1, pos + steps))
+    dg.CurrentCell = cells(pos)
+  End Sub
+
 End Class
+
+''' <summary>
+''' For plain DataGridViews: steps the current cell to the right, the column lastColumn and those after it
+''' are left out (e.g. a delete button column), the next row follows the end of a row.
+''' </summary>
+Public Module DataGridViewFocus
+  Public Sub FocusNextCell(dg As DataGridView, steps As Integer, lastColumn As Integer)
+    DataGridViewX.MoveCurrentCell(dg, steps, 0, lastColumn - 1)
+  End Sub
+End Module

@@ -2,7 +2,7 @@ Imports Chronos.Extensions
 
 Public Class DataGridZoomHelper
 
-    Public Event ZoomChanging(ByVal sender As Object, ByVal e As Base.CancelEventArgs)
+    Public Event ZoomChanging(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
     Public Event ZoomChanged(ByVal sender As Object, ByVal e As ZoomEventArgs)
 
     Private prv_Grid As DataGridView
@@ -143,7 +143,7 @@ Public Class DataGridZoomHelper
 
     Private Sub DoZoom(ByVal newZoom As Single)
 
-        Dim e As New Base.CancelEventArgs(False)
+        Dim e As New System.ComponentModel.CancelEventArgs(False)
         RaiseEvent ZoomChanging(Me, e)
         If e.Cancel Then Return
 

@@ -1,5 +1,5 @@
 Public Class Employee
-    Implements Base.BindingListItem
+    Inherits Base.BindingListItem
 
     Public Property Id As Integer
     Public Property ExterneId As String
@@ -10,6 +10,11 @@ Public Class Employee
     Public Property Kuerzel As String
     Public Property Nachname As String
     Public Property Vorname As String
+    Public ReadOnly Property FullName As String
+        Get
+            Return Vorname & " " & Nachname
+        End Get
+    End Property
     Public Property Email As String
     Public Property FunktionFarbe As System.Drawing.Color
     Public Property FunktionId As Integer
@@ -27,7 +32,6 @@ Public Class Employee
     Public Property AlternativeDRStart As Date
     Public Property Austritt As Date
     Public Property Geloschen As EmployeeState
-    Public Property Selected As Boolean Implements Base.BindingListItem.Selected
 
     Public Function Contains(ByVal ParamArray searchStrings As String()) As Boolean
         ' Lowering here makes a Nothing term throw NullReferenceException before any field is

@@ -54,7 +54,7 @@ Public Class MantelwaescheReport
                 Dim turnusse As List(Of Turnus.TurnusItem) = Query.Turnus.mdlQuery_Turnus.GetTurnusseBetweenDates(item.UserId, Query.Turnus.mdlQuery_Turnus.IdType.UserId, start, ende)
                 Dim gesamtTage As Integer = 0
                 Dim gesamtStunden As Decimal = 0
-                For Each turnus In turnusse
+                For Each turnus As Chronos.Turnus.TurnusItem In turnusse
                     ' Each turnus is clipped to the period and its days counted inclusively. The
                     ' average below is weighted by days. For example, 10 days at 40 h and 4 days
                     ' at 20 h gives 480 / 14 = 34.29.

@@ -27,8 +27,9 @@ Public Class RememberDGRow
                             'Store row
                             intRowIndex = .CurrentRow.Index
                             ' In full-row mode the column of the first displayed cell is stored,
-                            ' not the column of the current cell.
-                            intColumnIndex = .FirstDisplayedCell.ColumnIndex
+                            ' not the column of the current cell (that one only while the grid
+                            ' has not been drawn yet and has no displayed cell).
+                            intColumnIndex = If(.FirstDisplayedCell, .CurrentCell).ColumnIndex
                         End If
                     Case DataGridViewSelectionMode.CellSelect, DataGridViewSelectionMode.RowHeaderSelect
                         If .CurrentCell IsNot Nothing Then

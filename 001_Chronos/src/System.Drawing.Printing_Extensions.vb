@@ -16,6 +16,7 @@ Module OtherExtensions
         Return Nothing
     End Function
 
+    <Runtime.CompilerServices.Extension>
     Public Function Between(ByVal timespan As TimeSpan, ByVal beginn As TimeSpan, ByVal ende As TimeSpan) As Boolean
         ' Both bounds inclusive; if beginn exceeds ende, always False.
         Return timespan >= beginn AndAlso timespan <= ende

@@ -223,7 +223,7 @@ Public Class TurnusDetails
         Me.JobList = Taetigkeiten
         Me.dgTurnusdetails.HighlightColor = ColorTable.Background.Form_Dark
         Me.prv_StdTaetigkeitID = StdTaetigkeitID
-        Me.tsHeader.Renderer = New ToolstripRenderer
+        Me.tsHeader.Renderer = New ToolstripW10Renderer
     End Sub
 
     Private Sub TurnusDetails_Load(sender As Object, e As EventArgs) Handles Me.Load

@@ -26,10 +26,10 @@ Partial Class VonBisDialog
         Me.lblLabel1 = New System.Windows.Forms.Label()
         Me.lblLabel2 = New System.Windows.Forms.Label()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.dtpEnde = New Base.DateTimePickerX()
+        Me.dtpEnde = New Chronos.DateTimePickerX()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdSave = New System.Windows.Forms.Button()
-        Me.dtpBeginn = New Base.DateTimePickerX()
+        Me.dtpBeginn = New Chronos.DateTimePickerX()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -170,6 +170,6 @@ Partial Class VonBisDialog
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdSave As System.Windows.Forms.Button
-    Friend WithEvents dtpEnde As Base.DateTimePickerX
-    Friend WithEvents dtpBeginn As Base.DateTimePickerX
+    Friend WithEvents dtpEnde As Chronos.DateTimePickerX
+    Friend WithEvents dtpBeginn As Chronos.DateTimePickerX
 End Class

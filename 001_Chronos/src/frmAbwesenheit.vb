@@ -47,7 +47,7 @@ Public Class frmAbwesenheit
         Me.tsHeader.BackColor = ColorTable.Background.Form_Light
         UsernameLabel = tslblUsername
 
-        prv_HasManageRights = CurrentUser.Rights.HasRightForUser(Rights.Manage_Absences, UserId)
+        prv_HasManageRights = CurrentUser.Rights.HasRightForUser(Rights.Absence.Edit, UserId)
 
         kbDetails.CompanyId = CompanyId
         kbDetails.UserId = UserId
@@ -176,7 +176,7 @@ Public Class frmAbwesenheit
             Dim akt As Absences.Absence = DirectCast(dgAbwesenheit.Rows(rowIndex).DataBoundItem, Absences.Absence)
             ' Edit and delete stay enabled for every status except booked, which needs manage
             ' rights.
-            If akt.Status <> Absences.AbsenceState.Gebucht OrElse CurrentUser.Rights.HasRightForUser(Rights.Manage_Absences, UserId) Then
+            If akt.Status <> Absences.AbsenceState.Gebucht OrElse CurrentUser.Rights.HasRightForUser(Rights.Absence.Edit, UserId) Then
                 tscmdEdit.Enabled = True
                 tscmdLoeschen.Enabled = True
             End If

@@ -98,7 +98,7 @@ Public Class frmAbwesenheitBestaetigen
             Dim dt As DataTable = GetAbwesenheitenList(CompanyId, Chronos.Absences.AbsenceState.Erstellt)
 
             'Tabelle bereinigen, danach bleiben nur Sachen über, die man wirklich sehen soll und auch freigeben kann
-            Dim avColWhitelistIDs As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(CurrentUser.GetUserRights.dpAbwesenheitFreigeben)
+            Dim avColWhitelistIDs As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(Rights.Absence.Confirm)
 
             ' Runs backwards because rows are removed inside the loop; a forward loop would skip
             ' the row after each removal.

@@ -87,8 +87,6 @@ Partial Public Class frmDienstplanV2
         End Get
     End Property
 
-    Friend Property ATFormReloading As Boolean
-
     ''' <summary>
     ''' Das Beginndatum der Werte, die geladen werden sollen
     ''' </summary>

@@ -59,6 +59,12 @@ Partial Public Class frmDienstplanV2
     Public Sub New()
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
+        ' Busy until Shown: the option, filter and unit handlers skip while the constructor and
+        ' Load set their controls.
+        IsBusy = True
+        HeaderLabelFont = New Font("Tahoma", 9)
+        ' The context menu checks each entry's rights per employee (cmDatagrid_Opening).
+        prv_EditRights = True
 
         ' A failure here only shows a message. The constructor still goes on and applies the user
         ' settings below.
@@ -70,7 +76,7 @@ Partial Public Class frmDienstplanV2
             'grundeigene Mitarbeitedaten anfordern
             dtMemberList = GetMemberList(CompanyId, True, False)
 
-            FillCB_Sort(cbSort)
+            FillCB_Sort(cbSort, enSort.Abt_Fkt_Name, CurrentUser.Settings.Dienstplan.Sort)
             FillCB_Color(cbColor)
 
             cbUnit.SelectedIndex = 0
@@ -83,8 +89,8 @@ Partial Public Class frmDienstplanV2
                     Dim mode As TimeWalker.MinAnzMode = DirectCast(row(5), TimeWalker.MinAnzMode)
 
                     ' Only functions with a mode above zero get a sum row. Editions below
-                    ' Professional are always given StepMinAnz.
-                    If mode > 0 Then SumItems.Add(New SumItem(DirectCast(row(0), Integer), row(2).ToString(), DirectCast(row(6), Integer), row(9).ToString(), CType(If(Edition.CheckSilent(SoftwareEdition.Professional), mode, TimeWalker.MinAnzMode.StepMinAnz), TimeWalker.MinAnzMode), CellSettings.RowTypes.FuncSum))
+                    ' Professional are always given Simple.
+                    If mode > 0 Then SumItems.Add(New SumItem(DirectCast(row(0), Integer), row(2).ToString(), DirectCast(row(6), Integer), row(9).ToString(), CType(If(Edition.CheckSilent(SoftwareEdition.Professional), mode, TimeWalker.MinAnzMode.Simple), TimeWalker.MinAnzMode), CellSettings.RowTypes.FuncSum))
                 Next
             End If
 
@@ -97,7 +103,7 @@ Partial Public Class frmDienstplanV2
 
             JobList = Job.ByCompany(CompanyId)
             For Each currentJob In JobList.Jobs
-                If currentJob.MinAnzMode > 0 Then SumItems.Add(New SumItem(currentJob.Id, currentJob.Name, currentJob.MinAnz, currentJob.MinAnzAdvanced, CType(If(Edition.CheckSilent(SoftwareEdition.Professional), currentJob.MinAnzMode, TimeWalker.MinAnzMode.StepMinAnz), TimeWalker.MinAnzMode), CellSettings.RowTypes.JobSum))
+                If currentJob.MinAnzMode > 0 Then SumItems.Add(New SumItem(currentJob.Id, currentJob.Name, currentJob.MinAnz, currentJob.MinAnzAdvanced, CType(If(Edition.CheckSilent(SoftwareEdition.Professional), currentJob.MinAnzMode, TimeWalker.MinAnzMode.Simple), TimeWalker.MinAnzMode), CellSettings.RowTypes.JobSum))
             Next
 
 
@@ -160,6 +166,8 @@ Partial Public Class frmDienstplanV2
         mickAbsenceLetter.Checked = CurrentUser.Settings.Dienstplan.AbsenceLetter
         mickMemberLetter.Checked = CurrentUser.Settings.Dienstplan.MemberLetter
         miShowFunction.Checked = CurrentUser.Settings.Dienstplan.ShowFunction
+        miShowSumHours.Checked = CurrentUser.Settings.Dienstplan.ShowSumHours
+        tsAutoCheckDR.Checked = CurrentUser.Settings.Dienstplan.AutoCheckDR
 
         DayStart = CurrentUser.Settings.Dienstplan.DayStart
         DayEnd = CurrentUser.Settings.Dienstplan.DayEnd
@@ -364,12 +372,12 @@ Partial Public Class frmDienstplanV2
     End Sub
 
     Private Sub cbUnit_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbUnit.SelectedIndexChanged
-        ' tsDpPeriod aktuallisieren
+        ' tsDpPeriod aktuallisieren: hours show a week, days a month
         Select Case cbUnit.SelectedIndex
             Case 0
-                tsdpPeriod.Selector.SelectionMode = DRATEREX.DateRangeSelector.MonthViewSelection.Month
-            Case 1
                 tsdpPeriod.Selector.SelectionMode = DRATEREX.DateRangeSelector.MonthViewSelection.Week
+            Case 1
+                tsdpPeriod.Selector.SelectionMode = DRATEREX.DateRangeSelector.MonthViewSelection.Month
         End Select
 
         ' While the form is reloading, a unit change only switches the picker mode and does not
@@ -462,6 +470,12 @@ Partial Public Class frmDienstplanV2
 
                 Dim sw2 As New Zensavan.StopWatch
                 sw2.Start()
+
+                ' Night-duty days of the company for the day labels (a form that is never shown)
+                If mickNachtdienst.Checked Then
+                    Nachtdienst?.Dispose()
+                    Nachtdienst = New frmNachtdienst(CompanyId)
+                End If
 
                 'Dienstplan erzeugen
                 NeuerDienstplan()

@@ -5,11 +5,6 @@ Imports Chronos.Extensions
 Partial Public Class frmDienstplanV2
     Inherits ATFormEx
 
-    Public Property StartDate As Date
-    Public Property EndDate As Date
-
-    Public Property DayNoon As List(Of Integer)
-
     ''' <summary>
     ''' Rebuilds all grid columns and day headers from StartDate to EndDate in the unit chosen in
     ''' cbUnit.
@@ -265,8 +260,9 @@ Partial Public Class frmDienstplanV2
 
         ToggleMemoBoxes(mickMemos.Checked)
 
-        ' The width covers all visible columns plus row headers and a vertical scroll bar.
-        dgDienstplan.Width = dgDienstplan.Columns.GetColumnsWidth(DataGridViewElementStates.Visible) + 3 + dgDienstplan.RowHeadersWidth + SystemInformation.VerticalScrollBarWidth
+        ' The width covers all visible columns plus row headers and a vertical scroll bar. (Summed
+        ' here: Mono's Columns.GetColumnsWidth counts no column as visible.)
+        dgDienstplan.Width = dgDienstplan.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Sum(Function(c) c.Width) + 3 + dgDienstplan.RowHeadersWidth + SystemInformation.VerticalScrollBarWidth
 
     End Sub
 
@@ -453,7 +449,8 @@ Partial Public Class frmDienstplanV2
 
     Private Function GetDayHeaderSize(column As DataGridViewColumn, zoom As Single) As Size
 
-        Dim HeaderSize As Size = column.HeaderCell.Size
+        ' The column's width: Mono's HeaderCell.Size does not follow it.
+        Dim HeaderSize As New Size(column.Width, 0)
         HeaderSize.Height = DGLabelsHeight * zoom
 
         Select Case cbUnit.Text

@@ -18,7 +18,7 @@ Partial Public Class frmDienstplanV2
             Dim clearcolor As Color = ColorTable.Background.Datagrid_HeaderCell_Light.Light
             If mickFuncSum.Checked OrElse mickJobSum.Checked Then
                 For Each S In SumItems
-                    If S.MinAnzMode = MinAnzMode.Disabled Then
+                    If S.MinAnzMode = MinAnzMode.Off Then
                         ' Clearing the bound row makes every later loop skip this item.
                         S.BoundDataGridRow = Nothing
                         Continue For
@@ -167,7 +167,7 @@ Partial Public Class frmDienstplanV2
                             S.Empty = (iLValue + iRValue) = 0
                         End If
 
-                        Dim currentDate As DateTime = HeaderToolTipToDateTime(dgDienstplan.Columns(C.ColumnIndex).ToolTipText)
+                        Dim currentDate As DateTime = HeaderToolTipToDateTime(dgDienstplan.Columns(C.ColumnIndex).HeaderCell.ToolTipText)
                         Dim minCount As Integer = S.GetMinAnz(currentDate)
                         Dim salesCount As Integer = 0
                         If S.MinAnzMode = MinAnzMode.Personaldata Then

@@ -76,7 +76,7 @@ Partial Public Class frmDienstplanV2
 
                     ' Each slot column's tooltip holds the date, a comma, then either a time range
                     ' or "Vormittag"/"Nachmittag".
-                    Dim CurrDateTimeArr As String() = Split(dgDienstplan.Columns(CurrColumnIndex).ToolTipText, ",")
+                    Dim CurrDateTimeArr As String() = Split(dgDienstplan.Columns(CurrColumnIndex).HeaderCell.ToolTipText, ",")
                     Dim CurrDate_From_Str As Date = Convert.ToDateTime(CurrDateTimeArr(0))
                     Dim CurrDateTime As Date
 
@@ -133,7 +133,7 @@ Partial Public Class frmDienstplanV2
                     If Not IsHoliday Then
                         For Each TurnusItem As TurnusItem In uData.Turnus
                             If IntersectTimeUnit(CurrDateTime, TurnusItem.Begin, TurnusItem.End) > 0 Then
-                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), TurnusItem.JobID, TurnusItem.AbsenceReasonID, IsSchoolVac, AbsenceState.no) Then
+                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), TurnusItem.JobID, TurnusItem.AbsenceReasonID, IsSchoolVac, 0) Then
 
                                     ' Flags are OR-ed so that two turnus items meeting inside one
                                     ' hour fill both halves of the cell.
@@ -193,7 +193,7 @@ Partial Public Class frmDienstplanV2
 
                         For Each DevItem As DevOnceItem In uData.Deviations
                             If IntersectTimeUnit(CurrDateTime, DevItem.Begin, DevItem.End) > 0 Then
-                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), DevItem.JobID, DevItem.AbsenceReasonID, IsSchoolVac, AbsenceState.no) Then
+                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), DevItem.JobID, DevItem.AbsenceReasonID, IsSchoolVac, 0) Then
                                     CurrCS.CellPaintType = CurrCS.CellPaintType Or IntersectTimeUnit(CurrDateTime, DevItem.Begin, DevItem.End)
                                     CurrCS.DeviationHourType = CellSettings.DeviationTypes.Once
                                     If CurrCS.JobName_R = String.Empty Then
@@ -314,7 +314,7 @@ Partial Public Class frmDienstplanV2
                             ' date, and End(CurrDateTime) gives its end.
                             If IntervallPlausible AndAlso IntersectTimeUnit(CurrDateTime, DevRepItem(CurrDateTime), DevRepItem.End(CurrDateTime)) > 0 Then
 
-                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), DevRepItem.JobID, DevRepItem.AbsenceReasonID, IsSchoolVac, AbsenceState.no) Then
+                                If FillDetails(CurrCS, Row.Cells(CurrColumnIndex), DevRepItem.JobID, DevRepItem.AbsenceReasonID, IsSchoolVac, 0) Then
                                     CurrCS.CellPaintType = CurrCS.CellPaintType Or IntersectTimeUnit(CurrDateTime, DevRepItem(CurrDateTime), DevRepItem.End(CurrDateTime))
                                     CurrCS.DeviationHourType = CellSettings.DeviationTypes.Repeating
                                     If CurrCS.JobName_R = String.Empty Then

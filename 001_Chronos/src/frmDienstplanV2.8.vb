@@ -22,6 +22,7 @@ Partial Public Class frmDienstplanV2
     Public Enum enColor
         Funktion
         Name
+        <Description("Tätigkeit")>
         Taetigkeit
     End Enum
 
@@ -69,7 +70,7 @@ Partial Public Class frmDienstplanV2
         miEchtzeitSplitter.Available = showEchtzeit
         If showEchtzeit AndAlso mickShowEchtzeitStatus.Checked Then
             ' Runs off the UI thread, so the screen stays responsive while statuses load.
-            Await Task.Run(AddressOf fy)
+            Await Task.Run(AddressOf botm_DoWork)
         Else
             ' Without real-time recording or with the option off, old statuses are dropped so none
             ' stay on screen.

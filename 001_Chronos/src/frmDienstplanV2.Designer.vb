@@ -16,9 +16,9 @@ Partial Class frmDienstplanV2
         Me.lblUnit = New System.Windows.Forms.Label()
         Me.dgDienstplan = New System.Windows.Forms.DataGridView()
         Me.ttLabel = New System.Windows.Forms.ToolTip(Me.components)
-        Me.pDienstplan = New Base.PanelX()
+        Me.pDienstplan = New Chronos.PanelX()
         Me.picAtLoading = New System.Windows.Forms.PictureBox()
-        Me.dgSumFilter = New Base.DataGridViewX()
+        Me.dgSumFilter = New Chronos.DataGridViewX()
         Me.cSumCheckbox = New System.Windows.Forms.DataGridViewCheckBoxColumn()
         Me.cSumText = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.cSumHidden = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -40,8 +40,8 @@ Partial Class frmDienstplanV2
         Me.lblUserFilter = New System.Windows.Forms.Label()
         Me.lblFuncFilter = New System.Windows.Forms.Label()
         Me.cmdEditGroups = New System.Windows.Forms.Button()
-        Me.ccbDepartmentFilter = New Base.CheckedComboBox()
-        Me.ccbFunctionFilter = New Base.CheckedComboBox()
+        Me.ccbDepartmentFilter = New Chronos.CheckedComboBox()
+        Me.ccbFunctionFilter = New Chronos.CheckedComboBox()
         Me.mgsGroups = New Chronos.MemberGroupSelector()
         Me.lblFiltern = New System.Windows.Forms.Label()
         Me.lblDeptFilter = New System.Windows.Forms.Label()
@@ -279,7 +279,7 @@ Partial Class frmDienstplanV2
         Me.dgSumFilter.DefaultCellStyle = DataGridViewCellStyle10
         Me.dgSumFilter.HighlightColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.dgSumFilter.HighlightIgnoreCols = Nothing
-        Me.dgSumFilter.HighlightMode = Base.DataGridViewX.HighlightModes.FullRow
+        Me.dgSumFilter.HighlightMode = Chronos.DataGridViewX.HighlightModes.FullRow
         Me.dgSumFilter.HighlightOnMouseOver = True
         Me.dgSumFilter.Location = New System.Drawing.Point(724, 92)
         Me.dgSumFilter.Name = "dgSumFilter"

@@ -170,9 +170,10 @@ Partial Public Class frmDienstplanV2
 #Region "Busy & Empty"
 
     ''' <summary>
-    ''' Defaults to False.
+    ''' Busy from the start until Shown clears it, so the handlers the designer's settings raise
+    ''' (e.g. the zoom slider) skip.
     ''' </summary>
-    Private prv_IsBusy As Boolean
+    Private prv_IsBusy As Boolean = True
 
 #End Region
 
@@ -204,7 +205,7 @@ Partial Public Class frmDienstplanV2
     Private prv_FirmengruppeID As Integer
 
     ''' <summary>
-    ''' Defaults to False, so the form has no edit rights until a value is assigned.
+    ''' Set in the constructor; the context menu then checks each entry per employee.
     ''' </summary>
     Private prv_EditRights As Boolean
 

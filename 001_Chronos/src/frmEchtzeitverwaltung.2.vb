@@ -224,7 +224,7 @@ Partial Public Class frmEchtzeitverwaltung
                     rp.Reportine("Turnusse", myTurnusse.Count)
 
                     '--- Abweichungen:
-                    Dim myDeviations = Deviations.Deviations.ToHeaderList(GetDeviationsBetweenDatesCompany(CompanyId, MinDate, Now.Date, Deviations.DeviationState.All))
+                    Dim myDeviations = Deviations.Deviations.ToHeaderList(GetDeviationsBetweenDatesCompany(CompanyId, MinDate, Now.Date, 0))
                     rp.Reportine("Abweichungen", myDeviations.Count)
 
                     '--- Nachbereitung:
@@ -424,7 +424,7 @@ Partial Public Class frmEchtzeitverwaltung
 
 #Region "Taetigkeit"
 
-    Private Sub cbTaetigkeit_LostFocus(sender As Object, e As EventArgs)
+    Private Sub cbTaetigkeit_LostFocus(sender As Object, e As EventArgs) Handles cbTaetigkeit.LostFocus
         cbTaetigkeit.Visible = False
     End Sub
 
@@ -532,7 +532,7 @@ Partial Public Class frmEchtzeitverwaltung
         ' SubformClosed is notified when the MDI child closes.
         AddHandler myItem.FormClosed, AddressOf SubformClosed
 
-        OpenMDIChild(myItem)
+        MDIParent.OpenMDIChild(myItem)
     End Sub
 
 #End Region

@@ -1,4 +1,5 @@
 Imports Base
+Imports Base.AnimationControls
 Imports Chronos.Extensions
 Imports Chronos.GUI.mdlnterface
 Imports Chronos.Query.Terminal.mdlQuery_Terminal

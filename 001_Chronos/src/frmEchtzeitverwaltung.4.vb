@@ -90,8 +90,6 @@ Partial Public Class frmEchtzeitverwaltung
 
 #Region "Allgemein"
 
-    Public Property TabUnallocatedIsBusy As Boolean
-
 #Region "DataGridViews"
 
     ''' <summary>

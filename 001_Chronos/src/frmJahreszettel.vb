@@ -512,10 +512,10 @@ Public Class frmJahreszettel
             ' The table row is looked up by the grid row index. This relies on the grid never
             ' being sorted, which is why every column is NotSortable.
             If Not IsDBNull(Me.dtZeittafel.Rows(e.RowIndex).Item(8)) Then
-                Select Case DirectCast(Me.dtZeittafel.Rows(e.RowIndex).Item(8), Status.ISTZeit)
-                    Case Status.ISTZeit.editOK_User, Status.ISTZeit.editOK_Chef
+                Select Case DirectCast(Me.dtZeittafel.Rows(e.RowIndex).Item(8), Status.ISTZeitStatus)
+                    Case Status.ISTZeitStatus.editOK_User, Status.ISTZeitStatus.editOK_Chef
                         e.CellStyle.BackColor = e.CellStyle.BackColor.Combine(Color.PaleGreen)
-                    Case Status.ISTZeit.Imported
+                    Case Status.ISTZeitStatus.Imported
                         e.CellStyle.BackColor = e.CellStyle.BackColor.Combine(Color.FromArgb(255, 253, 253, 152))
                 End Select
             End If
@@ -599,7 +599,7 @@ Public Class frmJahreszettel
 
     Private Sub PrinterAsyncc_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles PrinterAsync.PrintPage
 
-        Dim p As Point
+        Dim p As PointF
 
         Dim strFormat As StringFormat
         Dim printPosition As PointF
@@ -615,7 +615,7 @@ Public Class frmJahreszettel
             ' The account grid prints bold and one point larger, except its Konto column, which
             ' uses the day-grid font.
             Me.gpKonten = New GridPrinter(DirectCast(Me.dgAbwKonten, DataGridView), e.Graphics, New Font(Me.gpZT.Font.Name, Me.gpZT.Font.Size + 1, FontStyle.Bold))
-            Me.gpKonten.Font(enDG_KontoBlock.Konto) = Me.gpZT.Font
+            Me.gpKonten(enDG_KontoBlock.Konto) = Me.gpZT.Font
 
             Me.TotalWidthPage1 = Math.Max(Me.gpZT.Size.Width, Me.gpKonten.Size.Width)
 

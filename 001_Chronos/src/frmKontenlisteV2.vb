@@ -397,7 +397,7 @@ Public Class frmKontenlisteV2
     Private Sub bwSums_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwSums.RunWorkerCompleted
         For Each col As DataGridViewColumn In dgKontenliste.Columns
             Select Case col.Index
-                Case enGetKontenlisteV2.URL, enGetKontenlisteV2.URL_Planned, enGetKontenlisteV2.URL_Aliq, enGetKontenlisteV2.Zeitausgleich
+                Case enGetKontenlisteV2.SumUrlaub, enGetKontenlisteV2.SumUrl_Planned, enGetKontenlisteV2.SumUrl_Aliq, enGetKontenlisteV2.SumZeitausgleich
                     ' Columns are only widened after loading, never shrunk below their current
                     ' width.
                     Dim ActWidth As Integer = col.Width
@@ -419,7 +419,7 @@ Public Class frmKontenlisteV2
 
     Private Sub dgKontenliste_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgKontenliste.CellFormatting
         Select Case e.ColumnIndex
-            Case enGetKontenlisteV2.URL, enGetKontenlisteV2.URL_Planned, enGetKontenlisteV2.URL_Total, enGetKontenlisteV2.URL_Aliq, enGetKontenlisteV2.Zeitausgleich
+            Case enGetKontenlisteV2.SumUrlaub, enGetKontenlisteV2.SumUrl_Planned, enGetKontenlisteV2.SumUrl_Total, enGetKontenlisteV2.SumUrl_Aliq, enGetKontenlisteV2.SumZeitausgleich
                 ' Negative balances are shown in red.
                 dgKontenliste.Item(e.ColumnIndex, e.RowIndex).Style.ForeColor = If(e.Value.ToString().ToDouble < 0.0, Color.Red, SystemColors.ControlText)
         End Select

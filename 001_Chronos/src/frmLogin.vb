@@ -213,7 +213,7 @@ Public Class frmLogin
                                 lblStatus.Text = "Buche Anwesenheiten..."
                                 lblStatus.Refresh()
                                 pbStatus.PerformStep()
-                                TimeWalker.AutoBookFromEchtzeiterfassung(CompanyId)
+                                TimeWalker.AutoBook.AutoBookFromEchtzeiterfassung(CompanyId)
                             Case Else
                                 ' When attendance booking is skipped, the bar maximum drops by one
                                 ' so the remaining steps still fill it. With every step taken, the
@@ -229,7 +229,7 @@ Public Class frmLogin
                         lblStatus.Text = "Buche automatische MA..."
                         lblStatus.Refresh()
                         pbStatus.PerformStep()
-                        TimeWalker.AutoBookUsers(CompanyId, AddressOf AutoBook_ProgressChanged)
+                        TimeWalker.AutoBook.AutoBookUsers(CompanyId, AddressOf AutoBook_ProgressChanged)
                     End If
 
                     If Settings.Companys(CompanyId).GatActive Then
@@ -338,7 +338,7 @@ Public Class frmLogin
 
         If GUI.mdlnterface.MDIParent.tsmiNewRequestsAbsence.Available = True Then
             Dim AbsenceList As DataTable = Query.Abwesenheit.GetAbwesenheitenList(CurrentUser.CompanyID, Absences.AbsenceState.Erstellt)
-            Dim AdminUserList As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(UserRights.FunctionRights.UrlaubSollOhneAnspruch)
+            Dim AdminUserList As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(Rights.Absence.Confirm)
 
             ' Iterating backwards keeps the indexes valid while rows are removed. Non-admins only
             ' count rows whose id in column 4 is in the user list for the right.
@@ -362,7 +362,7 @@ Public Class frmLogin
 
         If GUI.mdlnterface.MDIParent.tsmiNewRequestsDeviation.Available = True Then
             Dim SollOhneTurnusList As DataTable = Query.Turnus.GetSollOhneTurnus_ChefList(CurrentUser.CompanyID)
-            Dim AdminUserList As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(UserRights.FunctionRights.UrlaubSollOhneAnspruch)
+            Dim AdminUserList As List(Of Integer) = CurrentUser.Rights.GetUserlistByRight(Rights.Deviation.Confirm)
 
             For i As Int32 = SollOhneTurnusList.Rows.Count - 1 To 0 Step -1
                 Dim DataRow As DataRow = SollOhneTurnusList.Rows(i)

@@ -534,7 +534,7 @@ Public Class frmMail
 
     End Sub
     Private Sub rtxtBody_DragDrop(sender As Object, e As DragEventArgs) Handles rtxtBody.DragDrop
-        Dim aryFiles() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
+        Dim aryFiles() As String = CType(e.Data.GetData(System.Windows.Forms.DataFormats.FileDrop), String())
 
         If aryFiles.Count > 0 Then
             Dim sb As New StringBuilder
@@ -546,7 +546,7 @@ Public Class frmMail
         End If
     End Sub
     Private Sub rtxtBody_DragEnter(sender As Object, e As DragEventArgs) Handles rtxtBody.DragEnter
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(System.Windows.Forms.DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
     End Sub
 
     Private Sub rtxtBody_Protected(sender As Object, e As EventArgs) Handles rtxtBody.Protected

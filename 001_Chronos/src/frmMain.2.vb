@@ -12,30 +12,42 @@ Partial Public Class frmMain
 
 #Region "   Events"
 
-    Private Sub miUserspecificUserDienstplan_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserDienstplan_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserDienstplan.MouseEnter
         ' All personal shortcuts share the same hover helpers, so they look the same on mouse
         ' enter and leave.
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserDienstplan_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserDienstplan_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserDienstplan.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miCalendarWidget_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserDienstplan_Click(sender As Object, e As EventArgs) Handles miUserspecificUserDienstplan.Click
+        CType(sender, ToolStripItem).Enabled = False
+        miDienstplanV2.PerformClick()
+        CType(sender, ToolStripItem).Enabled = True
+    End Sub
+
+    Private Sub miUserspecificUserMonatszettel_Click(sender As Object, e As EventArgs) Handles miUserspecificUserMonatszettel.Click
+        CType(sender, ToolStripItem).Enabled = False
+        miMonatszettel.PerformClick()
+        CType(sender, ToolStripItem).Enabled = True
+    End Sub
+
+    Private Sub miCalendarWidget_Click(sender As Object, e As EventArgs) Handles miCalendarWidget.Click
         frmCalendarWidget.StartNewInstance()
     End Sub
 
 
-    Private Sub miCalendarWidget_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miCalendarWidget_MouseEnter(sender As Object, e As EventArgs) Handles miCalendarWidget.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miCalendarWidget_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miCalendarWidget_MouseLeave(sender As Object, e As EventArgs) Handles miCalendarWidget.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserUrlaubsplan_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserUrlaubsplan_Click(sender As Object, e As EventArgs) Handles miUserspecificUserUrlaubsplan.Click
         ' The shortcut is disabled while the main menu action runs, so a second click cannot start
         ' it again. It is enabled again once PerformClick returns.
         CType(sender, ToolStripItem).Enabled = False
@@ -43,67 +55,67 @@ Partial Public Class frmMain
         CType(sender, ToolStripItem).Enabled = True
     End Sub
 
-    Private Sub miUserspecificUserUrlaubsplan_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserUrlaubsplan_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserUrlaubsplan.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserUrlaubsplan_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserUrlaubsplan_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserUrlaubsplan.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserTerminkalender_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTerminkalender_Click(sender As Object, e As EventArgs) Handles miUserspecificUserTerminkalender.Click
         CType(sender, ToolStripItem).Enabled = False
         miKalender.PerformClick()
         CType(sender, ToolStripItem).Enabled = True
     End Sub
 
-    Private Sub miUserspecificUserTerminkalender_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTerminkalender_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserTerminkalender.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserTerminkalender_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTerminkalender_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserTerminkalender.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserAbwesenheit_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserAbwesenheit_Click(sender As Object, e As EventArgs) Handles miUserspecificUserAbwesenheit.Click
         CType(sender, ToolStripItem).Enabled = False
         miAbwesenheit.PerformClick()
         CType(sender, ToolStripItem).Enabled = True
     End Sub
 
-    Private Sub miUserspecificUserAbwesenheit_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserAbwesenheit_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserAbwesenheit.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserAbwesenheit_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserAbwesenheit_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserAbwesenheit.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserTurAbw_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTurAbw_Click(sender As Object, e As EventArgs) Handles miUserspecificUserTurAbw.Click
         CType(sender, ToolStripItem).Enabled = False
         miTurnusabweichungen.PerformClick()
         CType(sender, ToolStripItem).Enabled = True
     End Sub
 
-    Private Sub miUserspecificUserTurAbw_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTurAbw_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserTurAbw.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserTurAbw_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserTurAbw_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserTurAbw.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserMitarbeiter_Click(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserMitarbeiter_Click(sender As Object, e As EventArgs) Handles miUserspecificUserMitarbeiter.Click
         CType(sender, ToolStripItem).Enabled = False
         miMember.PerformClick()
         CType(sender, ToolStripItem).Enabled = True
     End Sub
 
-    Private Sub miUserspecificUserMitarbeiter_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserMitarbeiter_MouseEnter(sender As Object, e As EventArgs) Handles miUserspecificUserMitarbeiter.MouseEnter
         UserspecificToolStripMouseEnter(sender, e)
     End Sub
 
-    Private Sub miUserspecificUserMitarbeiter_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub miUserspecificUserMitarbeiter_MouseLeave(sender As Object, e As EventArgs) Handles miUserspecificUserMitarbeiter.MouseLeave
         UserspecificToolStripMouseLeave(sender, e)
     End Sub
 
@@ -133,7 +145,7 @@ Partial Public Class frmMain
         End Set
     End Property
 
-    Private Sub tscmdDienstplanDisplayAdd_Click(sender As Object, e As EventArgs)
+    Private Sub tscmdDienstplanDisplayAdd_Click(sender As Object, e As EventArgs) Handles tscmdDienstplanDisplayAdd.Click
         ' Busy is set before the try block, so the Finally below always clears it and the buttons
         ' come back, even when the display call fails.
         Me.DisplayBusy = True
@@ -152,7 +164,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub tscmdDienstplanDisplaySaveLayout_Click(sender As Object, e As EventArgs)
+    Private Sub tscmdDienstplanDisplaySaveLayout_Click(sender As Object, e As EventArgs) Handles tscmdDienstplanDisplaySaveLayout.Click
         Me.DisplayBusy = True
         Try
             Using waitCursor = New WaitCursor
@@ -170,7 +182,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub tscmdDienstplanDisplayLoadLayout_Click(sender As Object, e As EventArgs)
+    Private Sub tscmdDienstplanDisplayLoadLayout_Click(sender As Object, e As EventArgs) Handles tscmdDienstplanDisplayLoadLayout.Click
         Me.DisplayBusy = True
         Try
             Using waitCursor = New WaitCursor

@@ -2,15 +2,13 @@ Imports System.IO
 Imports System.Reflection
 Imports MySql.Data.MySqlClient
 Imports System.Text
-Imports Chronos.Base.Updater.Updater
+Imports Base.Updater.Updater
 Imports Chronos.Base.Shell
 Imports Chronos.Base.Extensions
 
 Partial Public Class frmMain
     Inherits Form
     Implements IMessageFilter
-
-    Const AFK_TIME As Integer = 15 * 60
 
 
     Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
@@ -179,11 +177,11 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub miQuickmenu_Click(sender As Object, e As EventArgs)
+    Private Sub miQuickmenu_Click(sender As Object, e As EventArgs) Handles miQuickmenu.Click
 
     End Sub
 
-    Private Sub miQuickmenu_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub miQuickmenu_CheckedChanged(sender As Object, e As EventArgs) Handles miQuickmenu.CheckedChanged
         If Not IsReloading Then
             CurrentUser.Settings.Main.Quickmenu = miQuickmenu.Checked
             tsUserspecificUser.Visible = miQuickmenu.Checked
@@ -191,7 +189,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub LoginlinkErstellenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LoginlinkErstellenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LoginlinkErstellenToolStripMenuItem.Click
         LoginlinkErstellenToolStripMenuItem.Enabled = False
         Try
             Try
@@ -245,8 +243,7 @@ Partial Public Class frmMain
     Private Sub miLogon_Click(sender As Object, e As EventArgs) Handles miLogin.Click
         If WarnNotInialized() Then Return
         Try
-            Dim w As New Base.Updater.WebUpdater(Base.Database.Database.CompanyID)
-            w.WebServiceURL = mdlConfig.URL_PhpScript_GetVewVersion
+            Dim w = frmVersionInfo.GetNewUpdater(Base.Database.Database.CompanyID)
             If w.UpdateAvailable Then
                 Dim f As New frmVersionInfo(True)
                 f.WebUpdate = w
@@ -336,7 +333,7 @@ Partial Public Class frmMain
         OpenMDIChild(New frmAbwesenheitBestaetigen)
     End Sub
 
-    Private Sub miAbwesenheitskontenBearbeiten_Click(sender As Object, e As EventArgs)
+    Private Sub miAbwesenheitskontenBearbeiten_Click(sender As Object, e As EventArgs) Handles miAbwesenheitskontenBearbeiten.Click
         OpenMDIChild(New frmGruppenbuchungen)
     End Sub
 
@@ -503,7 +500,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub miUrlaubskontenliste_Click(sender As Object, e As EventArgs)
+    Private Sub miUrlaubskontenliste_Click(sender As Object, e As EventArgs) Handles miUrlaubskontenliste.Click
         If Vacation.Vacation.VacMode(CurrentUser.CompanyID) = Vacation.Vacation.VacModes.Old Then
             Base.ShowMessage.ShowMessage.Information("Die aktuelle Urlaubsberechnungseinstellung unterstützt diese Auswertung nicht.")
         Else
@@ -525,7 +522,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub miSollList_Click(sender As Object, e As EventArgs)
+    Private Sub miSollList_Click(sender As Object, e As EventArgs) Handles miSollList.Click
         If Edition.Check(SoftwareEdition.Professional, "") Then
             OpenMDIChild(New frmSollBetweenDates)
         End If
@@ -537,7 +534,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub miDurchrechnung_Click(sender As Object, e As EventArgs)
+    Private Sub miDurchrechnung_Click(sender As Object, e As EventArgs) Handles miDurchrechnung.Click
         If Edition.Check(SoftwareEdition.Professional, "") Then
             OpenMDIChild(New frmDurchrechnungsperioden)
         End If
@@ -549,7 +546,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub tsMissingEmployees_Click(sender As Object, e As EventArgs)
+    Private Sub tsMissingEmployees_Click(sender As Object, e As EventArgs) Handles tsMissingEmployees.Click
         If Edition.Check(SoftwareEdition.Professional, "") Then
             OpenMDIChild(New Chronos.frmMissingEmployees)
         End If
@@ -568,7 +565,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub miKranklisteTage_Click(sender As Object, e As EventArgs)
+    Private Sub miKranklisteTage_Click(sender As Object, e As EventArgs) Handles miKranklisteTage.Click
         If Edition.Check(SoftwareEdition.Professional, "") Then
             OpenMDIChild(New frmKrankstandsTage)
         End If
@@ -592,7 +589,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub miReportJobSum_Click(sender As Object, e As EventArgs)
+    Private Sub miReportJobSum_Click(sender As Object, e As EventArgs) Handles miReportJobSum.Click
         If Edition.Check(SoftwareEdition.Professional, "") Then
             OpenMDIChild(New frmReportJobSum)
         End If
@@ -618,7 +615,7 @@ Partial Public Class frmMain
         End Try
 
         If Base.ShowMessage.ShowMessage.Question("Teamviewer QUicksupport jetzt automatisch herunterladen?", "TeamViewer QuickSupport", Base.MessageButtons.YesNo, Base.MessageDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
-            Chronos.Base.Teamviewer.QuickSupport.Start(mdlConfig.URL_TeamviewerQS)
+            StartQuickSupport(mdlConfig.URL_TeamviewerQS)
         End If
     End Sub
 

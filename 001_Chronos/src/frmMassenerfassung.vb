@@ -84,7 +84,7 @@ Public Class frmMassenerfassung
         ' Edit rights are granted if the user is currently admin, system admin or in god mode, or
         ' if the user is in the list holding the EditantedDays right. The double negation is
         ' equivalent to an Or of the first three.
-        prv_EditRights = Not (Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm AndAlso Not GUI.mdlnterface.GodMode) OrElse CurrentUser.Rights.GetUserlistByRight(Enums.Right.EditantedDays).Contains(prv_UserID)
+        prv_EditRights = Not (Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm AndAlso Not GUI.mdlnterface.GodMode) OrElse CurrentUser.Rights.GetUserlistByRight(Rights.Presence.Edit).Contains(prv_UserID)
         EditDays = Query.Firma.mdlQuery_Firma.GetEditDays(prv_FirmaID, prv_EditRights)
         UsernameLabel = tslblUsername
         ' Users who are not admins cannot pick a date after today. MaxDate is set before MinDate;
@@ -188,7 +188,7 @@ Public Class frmMassenerfassung
         AutoBookSkippedDays = e.SkippedDays
         pbProgress.Refresh()
     End Sub
-    Private Sub AutoBook_ProgressCompleted(sender As Object, e As Base.CancelEventArgs)
+    Private Sub AutoBook_ProgressCompleted(sender As Object, e As System.ComponentModel.CancelEventArgs)
         Dim iMaxDays As Integer = pbProgress.Maximum
         Dim iSkippedDays As Integer = AutoBookSkippedDays
         Dim iUpdatedDays As Integer = iMaxDays - iSkippedDays
@@ -282,7 +282,7 @@ Public Class frmMassenerfassung
                             Dim bRadAbwesendCheckedLCL As Boolean = radAbwesend.Checked
                             ' An absence is booked with the selected reason, and everything else
                             ' is booked as Work.
-                            Dim ok As Boolean = TimeWalker.TimeWalker.SetIstOnDay_ByTurnus(prv_FirmaID, prv_UserID, dCount, If(radAbwesend.Checked, iGrundID, Enums.GrundID.Work), Status.ISTZeitStatus.autoOK_User)
+                            Dim ok As Boolean = TimeWalker.TimeWalker.SetIstOnDay_ByTurnus(prv_FirmaID, prv_UserID, dCount, If(radAbwesend.Checked, iGrundID, Enums.GrundID.Anwesend), Status.ISTZeitStatus.autoOK_User)
                             ' A failed day sets -1, which shows the error and ends the run below.
                             If Not ok Then iResult = -1
                             iSaveCounter += 1

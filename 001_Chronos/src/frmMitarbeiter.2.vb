@@ -97,7 +97,7 @@ Partial Public Class frmMitarbeiter
 
         tsVerwalten.Renderer = New ToolstripW10Renderer()
 
-        miImportFromSolvodex.Image = My.Resources.datapharm_logo.ResizeImage(New Size(32, 32), True)
+        miImportFromSolvodex.Image = My.Resources.dalvifen_logo.ResizeImage(New Size(32, 32), True)
 
         CompanyIDLabel = tslblFirmaID
         ssFooter.BackColor = tsMitarbeiter.BackColor
@@ -323,14 +323,14 @@ Partial Public Class frmMitarbeiter
             ' Shown one-based, e.g. the third of ten rows reads "Mitarbeiter 3 von 10".
             sslblRowCount.Text = "Mitarbeiter " & row.Index + 1 & " von " & dgMembersList.RowCount
 
-            Dim hasAdministratorRights = CurrentUser.Rights.HasRightForUser(Global.Rights.MitarbeiterAdministration_Löschen, _MA.Id)
+            Dim hasAdministratorRights = CurrentUser.Rights.HasRightForUser(Rights.Member.Create, _MA.Id)
             ' A hidden button is kept disabled whatever the rights, so it cannot be triggered
             ' through PerformClick or a shortcut.
             tscmdLoeschen.Enabled = If(Not tscmdLoeschen.Visible, False, hasAdministratorRights)
             tscmdArchiv_Restore.Enabled = If(Not tscmdArchiv_Restore.Visible, False, hasAdministratorRights)
 
             ' The delete (administration) right implies editor rights.
-            Dim hasEditorRights = hasAdministratorRights OrElse CurrentUser.Rights.HasRightForUser(Global.Rights.MitarbeiterEditor_Edit, _MA.Id)
+            Dim hasEditorRights = hasAdministratorRights OrElse CurrentUser.Rights.HasRightForUser(Rights.Member.Manage, _MA.Id)
             tscmdEdit.Enabled = If(Not tscmdEdit.Visible, False, hasEditorRights)
 
             ' The context menu items follow the same editor right as the management toolbar.
@@ -350,16 +350,16 @@ Partial Public Class frmMitarbeiter
 
             ' Viewing or editing the roster is allowed by its own right or by editor rights on
             ' this employee.
-            CurrentRow_RightViewTurnus = If(CurrentUser.Rights.HasRightForUser(Global.Rights.TurnusEditor_ViewTurni, _MA.Id), True, hasEditorRights)
-            CurrentRow_RightEditTurnus = If(CurrentUser.Rights.HasRightForUser(Global.Rights.TurnusEditor_EditTurni, _MA.Id), True, hasEditorRights)
+            CurrentRow_RightViewTurnus = If(CurrentUser.Rights.HasRightForUser(Rights.Turnus.Read, _MA.Id), True, hasEditorRights)
+            CurrentRow_RightEditTurnus = If(CurrentUser.Rights.HasRightForUser(Rights.Turnus.Edit, _MA.Id), True, hasEditorRights)
 
             tscmdTurnus.Enabled = CurrentRow_RightViewTurnus OrElse CurrentRow_RightEditTurnus
             miTurnus.Enabled = tscmdTurnus.Enabled
             tscmdTurnusliste.Enabled = tscmdTurnus.Enabled
 
             ' Monthly reports follow the same rule: the report's own right or editor rights.
-            CurrentRow_RightViewMonthlyReport = If(CurrentUser.Rights.HasRightForUser(Global.Rights.MonthlyReports_View, _MA.Id), True, hasEditorRights)
-            CurrentRow_RightEditMonthlyReport = If(CurrentUser.Rights.HasRightForUser(Global.Rights.MonthlyReports_Edit, _MA.Id), True, hasEditorRights)
+            CurrentRow_RightViewMonthlyReport = If(CurrentUser.Rights.HasRightForUser(Rights.MonthlyReport.Read, _MA.Id), True, hasEditorRights)
+            CurrentRow_RightEditMonthlyReport = If(CurrentUser.Rights.HasRightForUser(Rights.MonthlyReport.Edit, _MA.Id), True, hasEditorRights)
 
             tscmdMonatszettel.Enabled = CurrentRow_RightViewMonthlyReport OrElse CurrentRow_RightEditMonthlyReport
             miMonatszettel.Enabled = tscmdMonatszettel.Enabled

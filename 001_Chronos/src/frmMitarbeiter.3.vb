@@ -298,9 +298,9 @@ Partial Public Class frmMitarbeiter
 
     Private Sub DoFilterAndSort()
         Try
-            ' While the form's Me("") flag is set, filtering is only queued; ReloadFormAsync runs
+            ' While ATFormReloading is set, filtering is only queued; ReloadFormAsync runs
             ' it once after clearing the flag.
-            If Me("") Then
+            If ATFormReloading Then
                 DoFilterQueued = True
                 Return
             End If
@@ -318,13 +318,13 @@ Partial Public Class frmMitarbeiter
                                                  Function(s) emp.Nachname.ContainsInsensitive(s) OrElse
                                                      emp.Vorname.ContainsInsensitive(s) OrElse
                                                      emp.FullName.ContainsInsensitive(s) OrElse
-                                                     emp.Abteilung.ContainsInsensitive(s) OrElse
-                                                     emp.Funktion.ContainsInsensitive(s) OrElse
-                                                     emp.Personalnummer.ContainsInsensitive(s) OrElse
-                                                     emp.EmailErsttaetig.ContainsInsensitive(s) OrElse
+                                                     emp.AbteilungName.ContainsInsensitive(s) OrElse
+                                                     emp.FunktionName.ContainsInsensitive(s) OrElse
+                                                     emp.ExterneId.ContainsInsensitive(s) OrElse
+                                                     emp.Email.ContainsInsensitive(s) OrElse
                                                      (CompanyId = 7 AndAlso (s.ContainsInsensitive(emp.Eintritt.ToChronosDateString) OrElse
                                                      s.ContainsInsensitive(emp.Austritt.ToChronosDateString))) OrElse
-                                                     emp.ExternalId <> 0 AndAlso emp.ExternalId.ToString.Contains(s)))
+                                                     Val(emp.ExterneId) <> 0 AndAlso emp.ExterneId.Contains(s)))
             Else
                 qEmployees = Employees.AsEnumerable
             End If
@@ -332,13 +332,13 @@ Partial Public Class frmMitarbeiter
             ' Holds the checked function names. Only employees whose function is checked stay, so
             ' with nothing checked the list is empty.
             Dim uncheckedFunctionNames = ccbFunctionFilter.GetCheckedNames
-            qEmployees = qEmployees.Where(Function(emp) uncheckedFunctionNames.Contains(emp.Funktion))
+            qEmployees = qEmployees.Where(Function(emp) uncheckedFunctionNames.Contains(emp.FunktionName))
 
             ' Departments filter only when the company has departments switched on. The change
             ' handler checks the column's visibility instead.
             If Settings.Settings.Companys(CompanyId).ActivateDepartments Then
                 Dim departmentNames = ccbDepartmentsFilter.GetCheckedNames
-                qEmployees = qEmployees.Where(Function(emp) departmentNames.Contains(emp.Abteilung))
+                qEmployees = qEmployees.Where(Function(emp) departmentNames.Contains(emp.AbteilungName))
             End If
 
             ' Employees itself is never filtered; the grid gets a new list each time, and the
@@ -423,10 +423,10 @@ Partial Public Class frmMitarbeiter
         ' Paints the form before the data load is awaited.
         Refresh()
 
-        tscmdArchiv_Restore.Visible = CurrentUser.Rights.HasRight(Enums.Right.ArchiveItem)
-        tsckArchiv.Visible = CurrentUser.Rights.HasRight(Enums.Right.ViewArchive)
+        tscmdArchiv_Restore.Visible = CurrentUser.Rights.HasRight(Rights.Member.DoArchive)
+        tsckArchiv.Visible = CurrentUser.Rights.HasRight(Rights.Member.ShowArchive)
 
-        tscmdNew.Visible = CurrentUser.Rights.HasRight(Enums.Right.CreateNewEmployees)
+        tscmdNew.Visible = CurrentUser.Rights.HasRight(Rights.Member.Create)
         ' Delete is shown under the same right as creating employees.
         tscmdLoeschen.Visible = tscmdNew.Visible
 
@@ -449,7 +449,7 @@ Partial Public Class frmMitarbeiter
         If IsDisposed Then Return
 
         Using waitCursor As New Base.WaitCursor
-            Me("") = True
+            ATFormReloading = True
             Try
                 Using oldSettings As New RememberDGRow(dgMembersList)
                     ReloadCcbs()
@@ -461,7 +461,7 @@ Partial Public Class frmMitarbeiter
                     dgMembersList.AutoResizeColumns()
                     cVorname.AutoSizeMode = DataGridViewAutoSizeColumnMode.NotSet
 
-                    ' Me("") is still set here, so this call only sets DoFilterQueued and returns;
+                    ' ATFormReloading is still set here, so this call only sets DoFilterQueued and returns;
                     ' the grid is filled by the call below once the flag is cleared.
                     DoFilterAndSort()
                 End Using
@@ -470,7 +470,7 @@ Partial Public Class frmMitarbeiter
                 ' The error is shown only if the form still exists.
                 If Not IsDisposed Then ShowMessage.Exception(ex, "Formular konnte nicht geladen/aktualisert werden.")
             Finally
-                Me("") = False
+                ATFormReloading = False
             End Try
 
             ' After a successful load this runs the queued filter from above. It also runs filter

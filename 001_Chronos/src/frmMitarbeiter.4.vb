@@ -163,4 +163,30 @@ Partial Public Class frmMitarbeiter
 
     End Sub
 
+    ''' <summary>
+    ''' Wechselt zwischen aktiven und archivierten Mitarbeitern; die Schaltfläche daneben archiviert
+    ''' bzw. stellt wieder her.
+    ''' </summary>
+    Private Async Sub tsckArchiv_Click(sender As Object, e As EventArgs) Handles tsckArchiv.Click
+        tsckArchiv.Image = If(tsckArchiv.Checked, My.Resources.Resources.CheckedTrue, My.Resources.Resources.CheckedFalse)
+        tscmdArchiv_Restore.Text = If(tsckArchiv.Checked, "&Wiederherstellen", "&Archivieren")
+        Await ReloadFormAsync()
+    End Sub
+
+    Private Async Sub tscmdArchiv_Restore_Click(sender As Object, e As EventArgs) Handles tscmdArchiv_Restore.Click
+        If Action_Archiving_Restoring OrElse dgMembersList.CurrentRow Is Nothing Then Exit Sub
+        Action_Archiving_Restoring = True
+        Try
+            Dim restore = tsckArchiv.Checked
+            If DialogResult.Yes = Question($"{CurrentEmployee.Vorname} {CurrentEmployee.Nachname}", If(restore, "Aus dem Archiv wiederherstellen?", "Archivieren?"), Base.MessageButtons.YesNo, Base.MessageDefaultButton.No) Then
+                ArchiveMember(CurrentEmployee.Id, Not restore)
+                Await ReloadFormAsync()
+            End If
+        Catch ex As Exception
+            Exception(ex, "Mitarbeiter konnte nicht archiviert/wiederhergestellt werden.")
+        Finally
+            Action_Archiving_Restoring = False
+        End Try
+    End Sub
+
 End Class

@@ -75,8 +75,8 @@ Partial Public Class frmMonatszettel
         dgAbwKonten.AutoGenerateColumns = False
 
         'Settings
-        Me.EditRights = CurrentUser.Rights.HasRightForUser(Constants.Permission.CorrectTimes, UserID) OrElse
-                             CurrentUser.Rights.HasRightForUser(Constants.Permission.TimesheetMatrix, UserID)
+        Me.EditRights = CurrentUser.Rights.HasRightForUser(Rights.Presence.Edit, UserID) OrElse
+                             CurrentUser.Rights.HasRightForUser(Rights.MonthlyReport.Edit, UserID)
 
         ' Reads the field prv_EditRights rather than the property, so it must follow the
         ' EditRights assignment above.
@@ -127,13 +127,13 @@ Partial Public Class frmMonatszettel
         ' The per-user month is used only when that menu item is available and checked. Otherwise
         ' the shared remembered month applies, or else the current month's start.
         If mickRememberMonth.Checked AndAlso mickRemMonthPerUser.Available AndAlso mickRemMonthPerUser.Checked Then
-            wDate = CurrentUser.Settings.Monatszettel(UserID)
+            wDate = CurrentUser.Settings.Monatszettel.RememberMonth(UserID)
         ElseIf mickRememberMonth.Checked Then
             wDate = CurrentUser.Settings.Monatszettel.RememberMonth
         End If
 
         'Spalten nach Firmen-Settings anzeigen
-        Dim IsConstantZTZ As Boolean = Settings.Settings.Companys(CompanyID).IsConstantZTZ
+        Dim IsConstantZTZ As Boolean = Settings.Settings.Companys(CompanyID).ShowRealTime(False)
         ' Exactly one of the two time columns is visible, chosen by the company setting.
         cISTZeiten.Visible = Not IsConstantZTZ
         cRealTimes.Visible = IsConstantZTZ
@@ -367,7 +367,7 @@ Partial Public Class frmMonatszettel
                     Next
 
                     c1.Style.ForeColor = Color.Red
-                    r.Cells(enDG.WochentagKurz).Style.ForeColor = Color.Red
+                    r.Cells(enDG.Wochentag).Style.ForeColor = Color.Red
                 End If
             Else
                 For Each c As DataGridViewCell In r.Cells

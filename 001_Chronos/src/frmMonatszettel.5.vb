@@ -156,7 +156,7 @@ Partial Public Class frmMonatszettel
             ' Remembers per user only while the per-user item is available. Otherwise it falls
             ' back to the shared remembered month.
             If mickRememberMonth.Checked AndAlso mickRemMonthPerUser.Available AndAlso mickRemMonthPerUser.Checked Then
-                CurrentUser.Settings.Monatszettel(UserID) = dsMonth.Selector.SelectedDate
+                CurrentUser.Settings.Monatszettel.RememberMonth(UserID) = dsMonth.Selector.SelectedDate
             ElseIf mickRememberMonth.Checked Then
                 CurrentUser.Settings.Monatszettel.RememberMonth = dsMonth.Selector.SelectedDate
             End If

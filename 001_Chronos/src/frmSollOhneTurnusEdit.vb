@@ -121,8 +121,8 @@ Public Class frmSollOhneTurnusEdit
         Set(value As Integer)
             prv_UserId = value
             tslblUsername.ToolTipText = "Mitarbeiter-Nr: " & prv_UserId.ToString
-            Me.HasRightConfirm = CurrentUser.Rights.HasRightForUser(Base.Enums.Rights.Dev_AuthorizeOthers, prv_UserId) OrElse
-                CurrentUser.Rights.HasRightForUser(Base.Enums.Rights.Dev_Delegate, prv_UserId)
+            Me.HasRightConfirm = CurrentUser.Rights.HasRightForUser(Rights.Deviation.Confirm, prv_UserId) OrElse
+                CurrentUser.Rights.HasRightForUser(Rights.Deviation.Edit, prv_UserId)
         End Set
     End Property
     ''' <summary>
@@ -131,8 +131,8 @@ Public Class frmSollOhneTurnusEdit
     ''' </summary>
     Public ReadOnly Property HasRightEdit As Boolean
         Get
-            Return CurrentUser.Rights.HasRightForUser(Base.Enums.Rights.Dev_Delegate, prv_UserId) OrElse
-                    CurrentUser.Rights.HasRightForUser(Base.Enums.Rights.Planning_EditFullDay, prv_UserId) OrElse
+            Return CurrentUser.Rights.HasRightForUser(Rights.Deviation.Edit, prv_UserId) OrElse
+                    CurrentUser.Rights.HasRightForUser(Rights.Absence.Edit, prv_UserId) OrElse
                     CurrentUser.UserID = Me.UserId
         End Get
     End Property
@@ -861,7 +861,7 @@ Public Class frmSollOhneTurnusEdit
                 Dim countSumme As Boolean = Settings.Settings.Companys(CompanyId).TagessummenNurIstZeiten
                 Select Case grund
 
-                    Case GrundID.KeinGrund_ist_IstZeit
+                    Case GrundID.KeineAbwesenheit
                         If (r.Cells(enDG.Beginn).Value.ToString.Length > 0 AndAlso r.Cells(enDG.Ende).Value.ToString.Length > 0) Then
                             SumTag += r.Cells(enDG.SollArbeitszeit).Value.ToString.ToDouble
                             If r.Cells(enDG.LZ50).Value IsNot Nothing Then

@@ -448,7 +448,7 @@ Public Class frmTurnusV3
             lblSZTurnusSum.ForeColor = Textbox_Warning
             tscmdSave.Enabled = True
         Else
-            lblSZTurnusSum.ForeColor = Textbox_Error
+            lblSZTurnusSum.ForeColor = Foreground.Textbox_Error
             tscmdSave.Enabled = False
         End If
 
@@ -962,7 +962,7 @@ Public Class frmTurnusV3
     Private Sub nudWeeklyDiff_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) _
         Handles nudWeeklyDiff.ValueChanged
 
-        nudWeeklyDiff.ForeColor = If(nudWeeklyDiff.Value < 0, Textbox_Error, Textbox_Normal)
+        nudWeeklyDiff.ForeColor = If(nudWeeklyDiff.Value < 0, Foreground.Textbox_Error, Foreground.Textbox_Normal)
         Refresh_TurnusSum()
     End Sub
     Private Sub ckWeeklyDiff_CheckedChanged(sender As Object, e As EventArgs) Handles ckWeeklyDiff.CheckedChanged

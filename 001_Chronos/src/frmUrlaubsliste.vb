@@ -250,7 +250,7 @@ Public Class frmUrlaubsliste
         PageNumber += 1
         Dim pTopLeft As New PointF(e.MarginBounds.Left, e.MarginBounds.Top)
         gpReport.PrintHeaderAndFooter(e.MarginBounds, pTopLeft, e, PageNumber)
-        gpReport.AutoScaleToPage(e.MarginBounds, pTopLeft, e, GridPrinter.AutoScale.ShrinkOrStrech)
+        gpReport.AutoScaleToPage(e.MarginBounds, pTopLeft, e, GridPrinter.AutoScale.ShrinkOrStrech, GridPrinter.AutoScale.None)
 
         If Not gpReport.PrintFinished Then
             gpReport.PrintGrid(pTopLeft, e.MarginBounds, e)

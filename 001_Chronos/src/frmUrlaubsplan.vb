@@ -229,7 +229,7 @@ Public Class frmUrlaubsplan
                     Continue For
             End Select
 
-            Dim sizeOfCurrentlyMesuredText As SizeF = Extensions.MeasureString(currentlyMeasuredText, HeaderFont)
+            Dim sizeOfCurrentlyMesuredText As SizeF = Base.Extensions.MeasureString(currentlyMeasuredText, HeaderFont)
 
             ColumnWidth = Math.Max(ColumnWidth, CInt(sizeOfCurrentlyMesuredText.Width) - 1)
 
@@ -370,8 +370,8 @@ Public Class frmUrlaubsplan
             Abss.Add(FirmenNr, Absences.Absences.GetByCompanyId(FirmenNr, tsdpPeriod.Selector.StartDate.Date, tsdpPeriod.Selector.EndDate.Date))
 
             If mickShowDeviations.Checked Then
-                Devs.Add(FirmenNr, Turnus.mdlQuery_Turnus.GetDeviationsBetweenDatesCompany(FirmenNr, tsdpPeriod.Selector.StartDate.Date, tsdpPeriod.Selector.EndDate.Date, Deviations.DeviationState.Alle))
-                RepDevs.Add(FirmenNr, Deviation_Rep.mdlQuery_Deviation_Rep.GetDeviation_Rep_BetweenDatesCompany(FirmenNr, tsdpPeriod.Selector.StartDate.Date, tsdpPeriod.Selector.EndDate.Date, Deviations.DeviationState.Alle))
+                Devs.Add(FirmenNr, Query.Turnus.mdlQuery_Turnus.GetDeviationsBetweenDatesCompany(FirmenNr, tsdpPeriod.Selector.StartDate.Date, tsdpPeriod.Selector.EndDate.Date, 0))
+                RepDevs.Add(FirmenNr, Deviation_Rep.mdlQuery_Deviation_Rep.GetDeviation_Rep_BetweenDatesCompany(FirmenNr, tsdpPeriod.Selector.StartDate.Date, tsdpPeriod.Selector.EndDate.Date, 0))
             Else
                 ' Empty lists stand in when deviations are hidden, so Devs(aid) and RepDevs(aid)
                 ' still resolve.
@@ -658,59 +658,7 @@ Public Class frmUrlaubsplan
     End Sub
 
     Private Sub ChangeShownTimePeriod(ByVal sender As Object)
-
-        If TypeOf sender Is ToolStripButton Then
-            Dim btn = CType(sender, ToolStripButton)
-
-            Select Case btn.Name
-                Case cmdKWBack.Name, cmdKWForward.Name
-                    Dim AddPerSearch As Integer = 1
-                    If btn.Name = "cmdKWBack" Then AddPerSearch = -1
-
-                    Select Case cbUnit.Text
-                        Case "Tag"
-                            ' Day mode steps by whole months. From the 15th, back goes to the 1st
-                            ' of the same month and forward to the 1st of the next. From the 1st,
-                            ' it moves a full month.
-                            If tsdpPeriod.Selector.StartDate.Day = 1 Then
-                                tsdpPeriod.Selector.StartDate = tsdpPeriod.Selector.StartDate.AddMonths(1 * AddPerSearch)
-                            Else
-                                tsdpPeriod.Selector.StartDate = DateSerial(tsdpPeriod.Selector.StartDate.Year, tsdpPeriod.Selector.StartDate.Month, 1)
-                                If AddPerSearch = 1 Then
-                                    tsdpPeriod.Selector.StartDate = tsdpPeriod.Selector.StartDate.AddMonths(1)
-                                End If
-                            End If
-                        Case "Woche"
-                            ' Week mode does the same by year: it snaps to the first of January or
-                            ' moves a full year.
-                            If tsdpPeriod.Selector.StartDate.ToWeekNumber = 1 OrElse (tsdpPeriod.Selector.StartDate.Day = 1 AndAlso tsdpPeriod.Selector.StartDate.Month = 1) Then
-                                tsdpPeriod.Selector.StartDate = tsdpPeriod.Selector.StartDate.AddYears(1 * AddPerSearch)
-                            Else
-                                tsdpPeriod.Selector.StartDate = DateSerial(tsdpPeriod.Selector.StartDate.Year, 1, 1)
-                                If AddPerSearch = 1 Then tsdpPeriod.Selector.StartDate = tsdpPeriod.Selector.StartDate.AddYears(1)
-
-                            End If
-                    End Select
-            End Select
-        End If
-
-        Select Case cbUnit.Text
-            Case "Tag"
-                If tsdpPeriod.Selector.StartDate.Month <> tsdpPeriod.Selector.EndDate.Month Then
-                    lblKW.Text = DateAndTime.MonthName(tsdpPeriod.Selector.StartDate.Month) & "/" &
-                                  DateAndTime.MonthName(tsdpPeriod.Selector.EndDate.Month)
-                Else
-                    lblKW.Text = DateAndTime.MonthName(tsdpPeriod.Selector.StartDate.Month) & ", " & tsdpPeriod.Selector.StartDate.Year
-                End If
-            Case "Woche"
-                If tsdpPeriod.Selector.StartDate.Year <> tsdpPeriod.Selector.EndDate.Year Then
-                    lblKW.Text = "Jahr " & tsdpPeriod.Selector.StartDate.Year & "/" & tsdpPeriod.Selector.EndDate.Year
-                Else
-                    lblKW.Text = "Jahr " & tsdpPeriod.Selector.StartDate.Year
-                End If
-        End Select
-
-        tsdpPeriod.Selector.StartDate = tsdpPeriod.Selector.StartDate
+        mdlPlanAnsicht.ChangeShownTimePeriod(sender, cbUnit, tsdpPeriod, lblKW)
 
         ' While a reload is running, only the label text is updated.
         If Not ATFormReloading Then ReloadForm()
@@ -731,7 +679,7 @@ Public Class frmUrlaubsplan
 
         cbUnit.SelectedIndex = CurrentUser.Settings.Urlaubsplan.Unit
 
-        FillCB_Sort(cbSort)
+        FillCB_Sort(cbSort, enSort.Abt_Name, CurrentUser.Settings.Urlaubsplan.Sort)
         IstGruende = Query.Mitarbeiter.mdlQuery_Mitarbeiter.GetIstGruendeAsDictionary(CompanyId)
 
         mickAbsenceLetter.Checked = CurrentUser.Settings.Urlaubsplan.AbsenceLetter
@@ -917,19 +865,6 @@ Public Class frmUrlaubsplan
         End If
     End Sub
 
-    Private Function FillCB_Sort(ByRef cb As ComboBox) As DataTable
-
-        Dim DT As DataTable = Extensions.EnumExtensions.ToDataTable(enSort.Abt_Name)
-        With cb
-            .DisplayMember = "Desc"
-            .ValueMember = "ID"
-            .DataSource = DT
-            .SelectedValue = CurrentUser.Settings.Urlaubsplan.Sort
-        End With
-
-        Return DT
-    End Function
-
     Private Sub cbFirmaFilter_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbFirmaFilter.SelectedIndexChanged
 
         If Not ATFormReloading Then
@@ -1065,7 +1000,7 @@ Public Class frmUrlaubsplan
                 ' Graphics. Later pages reuse it.
                 IsPrintCalced = True
                 gpURL = New GridPrinter(dgUrlaubsplan, e.Graphics, PrintFont) With {
-                .cellpadding = pCellPadding}
+                .cellpadding = pCellPadding.ToSize}
 
                 TotalHeightPage1 = gpURL.Size.Height
                 TotalWidthPage1 = gpURL.Size.Width

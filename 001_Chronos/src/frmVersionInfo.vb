@@ -235,7 +235,9 @@ Public Class frmVersionInfo
 
   Private Sub LaunchUpdate()
     ' Settings are saved only after a successful download, and installing happens only after that.
-    ' If the download fails, nothing else runs.
+    ' If the download fails, nothing else runs. The server's reply may name another download host
+    ' and login: they apply now that the reply is read.
+    WebUpdate.CheckSetOverWrites()
     If WebUpdate.DownloadUpdate() = DownloadResult.Success Then
       Settings.Settings.Save(Settings.Settings.SettingsOptions.UserAndCompany)
       If WebUpdate.InstallUpdate() Then

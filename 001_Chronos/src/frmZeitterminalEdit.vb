@@ -243,7 +243,7 @@ Public Class frmZeitterminalEdit
         tsmiDEBUG.Available = CurrentUser.IsSysAdm
 
         ' The Kommt/Geht columns are only shown when this company setting is on.
-        ShowRealTimeColumns = Settings.Settings.Companys(CompanyId)(False)
+        ShowRealTimeColumns = Settings.Settings.Companys(CompanyId).ShowRealTime(False)
         cKommt.Visible = ShowRealTimeColumns
         cGeht.Visible = ShowRealTimeColumns
     End Sub

@@ -56,7 +56,7 @@ Partial Class frmZeitterminalV2
         Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel()
         Me.tslblMailCount = New System.Windows.Forms.ToolStripLabel()
         Me.pZuBuchendeZeiten = New System.Windows.Forms.Panel()
-        Me.dgTerminal = New Base.DataGridViewX()
+        Me.dgTerminal = New Chronos.DataGridViewX()
         Me.ToolStrip2 = New System.Windows.Forms.ToolStrip()
         Me.ToolStripLabel2 = New System.Windows.Forms.ToolStripLabel()
         Me.tscmdAcceptDays = New System.Windows.Forms.ToolStripButton()
@@ -393,7 +393,7 @@ Partial Class frmZeitterminalV2
         Me.dgTerminal.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgTerminal.HighlightColor = System.Drawing.Color.Empty
         Me.dgTerminal.HighlightIgnoreCols = Nothing
-        Me.dgTerminal.HighlightMode = Base.DataGridViewX.HighlightModes.FullRow
+        Me.dgTerminal.HighlightMode = Chronos.DataGridViewX.HighlightModes.FullRow
         Me.dgTerminal.HighlightOnMouseOver = True
         Me.dgTerminal.Location = New System.Drawing.Point(0, 25)
         Me.dgTerminal.Margin = New System.Windows.Forms.Padding(0)
@@ -617,7 +617,7 @@ Partial Class frmZeitterminalV2
     Friend WithEvents Panel3 As Panel
     Friend WithEvents mvPosteingang As Mailview
     Friend WithEvents Panel2 As Panel
-    Friend WithEvents dgTerminal As Base.DataGridViewX
+    Friend WithEvents dgTerminal As Chronos.DataGridViewX
     Friend WithEvents tsZeitterminal As ToolStrip
     Friend WithEvents tscmdEditDay As ToolStripButton
     Friend WithEvents tscmdRefresh As ToolStripButton

@@ -523,7 +523,7 @@ Public Class frmZeitterminalV2
 
                             ' Admin or user manual status depends on this form's edit rights.
                             SetISTZeit_Manually(0, UserID, result.LZ50, result.LZ75, result.LZ100, result.SZ, Convert.ToDateTime(dr(1)), Convert.ToDateTime(dr(2)), DirectCast(dr(3), Integer), DirectCast(dr(6), Enums.GrundID),
-                                                              If(prv_EditRights, CInt(Status.ISTZeitStatus.manuell_Admin), CInt(Status.ISTZeitStatus.manuell_User)), #1/1/1900#, #1/1/1900#)
+                                                              If(prv_EditRights, CInt(Status.ISTZeitStatus.editOK_Chef), CInt(Status.ISTZeitStatus.editOK_User)), #1/1/1900#, #1/1/1900#)
                         Next
 
                     End With
@@ -579,7 +579,7 @@ Public Class frmZeitterminalV2
 
         MDIParent.OpenMDIChild(fEdit)
         ' Stays locked until SubformClosed.
-        LockForm(Me)
+        Me.LockForm()
         SubForm = fEdit
     End Sub
 
@@ -587,7 +587,7 @@ Public Class frmZeitterminalV2
         If IsDisposed Then Exit Sub
 
         ' Formlock des übergeordneten Formulares aufheben
-        UnlockForm(Me)
+        Me.UnlockForm()
 
         ' Subform entfernen, damit keine neuen Fenster auf Aktivieren gezogen werden.
         SubForm = Nothing

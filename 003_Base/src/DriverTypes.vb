@@ -9,4 +9,5 @@ Public Enum DriverTypes As Integer
     ODBC = 0
     <Description("MySQL NET/Connector")>
     AdoNET = 1
+    MySql = AdoNET
 End Enum

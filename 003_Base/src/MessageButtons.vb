@@ -6,4 +6,6 @@ Public Enum MessageButtons
     ContinueCancel
     YesNo
     YesNoCancel
+    OKCancel = ContinueCancel
+    AbortIgnore = ContinueCancel
 End Enum

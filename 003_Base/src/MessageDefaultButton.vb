@@ -7,4 +7,10 @@ Public Enum MessageDefaultButton
     Yes
     No
     OK
+    ' Positions as callers count them, first = leftmost: Ja/Weiter, then Nein/Abbrechen, then Abbrechen.
+    Button1 = Yes
+    Button2 = No
+    Button_2 = No
+    Button3 = Cancel
+    [Default] = [Continue]
 End Enum

@@ -8,4 +8,10 @@ Public Enum MessageImage
     Critical
     Security
     UnderConstruction
+    ''' <summary>No picture and no sound.</summary>
+    None
+    Information = Info
+    Warning = Exclamation
+    Attention = Exclamation
+    [Error] = Critical
 End Enum

@@ -11,4 +11,5 @@ Public Enum WeekDayDE
     ''' Values run from Montag 1 to Sonntag 7; zero matches no member.
     ''' </summary>
     Sonntag
+    So = Sonntag
 End Enum

@@ -10,6 +10,11 @@ Public Class Zensavan
 	Public Enum LineTypes
 		SQL
 		Method
+		Info
+		Warning
+		Log
+		Start
+		Debug_TimeWalker
 	End Enum
 
 	Public Class LineWrittenEventArgs
@@ -47,7 +52,7 @@ Public Class Zensavan
 		' No event is raised here. The text is held until the next WriteLine call emits it.
 		LineBuffer &= Text
 	End Sub
-	Public Shared Sub WriteLine(Text As String, LineType As LineTypes)
+	Public Shared Sub WriteLine(Text As String, Optional LineType As LineTypes = LineTypes.Info)
 		LineBuffer &= Text
 		' The prefix in effect when the line is finished applies to the whole buffered text.
 		Dim e As New LineWrittenEventArgs(Prefix & LineBuffer, LineType)

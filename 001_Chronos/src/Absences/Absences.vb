@@ -74,7 +74,7 @@ Namespace Absences
                     Dim RepDevs As List(Of Deviations.RepDeviation) = Nothing
                     Dim kv As KVItem = Nothing
 
-                    Devs = Turnus.GetDeviationsBetweenDatesCompany(CompanyID, LastCalcFlag, Today, DeviationState.ChefBestaetigt)
+                    Devs = Query.Turnus.GetDeviationsBetweenDatesCompany(CompanyID, LastCalcFlag, Today, DeviationState.ChefBestaetigt)
                     If _DeviationBookFlag Then RepDevs = Deviation_Rep.GetDeviation_Rep_BetweenDatesCompany(CompanyID, LastCalcFlag, Today, DeviationState.ChefBestaetigt)
                     Dim AbsencesByTurnus As List(Of Absence) = GetByCompanyId(CompanyID, LastCalcFlag, Today, AbsenceState.ChefBestaetigt)
                     ' The rows come sorted by employee, then by begin ascending. Reversed, each
@@ -189,7 +189,7 @@ Namespace Absences
 
                                             If CInt(DevRepLine.AbsenceID) <= 1 Then Continue For
 
-                                            Dim KVID As Integer = Turnus.GetKV_OnDate(DevRep.UserID, _CurrentDate)
+                                            Dim KVID As Integer = Query.Turnus.GetKV_OnDate(DevRep.UserID, _CurrentDate)
                                             ' One KVItem is created when first needed and reused.
                                             ' Only its KVID is switched per employee and day.
                                             If kv Is Nothing Then kv = New KVItem(CompanyID, 0)

@@ -1120,6 +1120,71 @@ SELECT LAST_INSERT_ID();
 
 
         ''' <summary>
+        ''' Upsert einer Tätigkeit mit den Spalten, die frmTaetigkeit speichert (ohne MinAnz-Modus, LZ-Auszahlung, Turnus1).
+        ''' </summary>
+        Public Shared ReadOnly SetTaetigkeiten As String = "
+
+set @id=?;
+set @FirmaID=?;
+set @Name=?;
+set @Kurz=?;
+set @ShowKurz=?;
+set @MinAnz=?;
+set @Farbe=?;
+set @ForceColor=?;
+set @Visible=?;
+SET @Bereitschaft=?;
+set @AllIn=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+INSERT INTO taetigkeit (
+        ID,
+        firmaid,
+        name,
+        kurz,
+        showkurz,
+        minanz,
+        farbe,
+        forcecolor,
+        visible,
+        bereitschaft,
+        allin,
+        dateupdate,
+        datecreate
+    ) 
+    VALUES (
+        @ID,
+        @FirmaID,
+        @Name,
+        @Kurz,
+        @ShowKurz,
+        @MinAnz,
+        @Farbe,
+        @ForceColor,
+        @Visible,
+        @bereitschaft,
+        @AllIn,
+        NOW(),
+        NOW()
+    ) 
+
+ON DUPLICATE KEY UPDATE 
+
+        name=@Name,
+        kurz=@Kurz,
+        showkurz=@ShowKurz,
+        minanz=@MinAnz,
+        farbe=@Farbe,
+        ForceColor=@ForceColor,
+        visible=@Visible,
+        bereitschaft=@bereitschaft,
+        allin=@AllIn,
+        dateupdate=NOW();
+
+        "
+
+        ''' <summary>
         ''' Soft delete. GetTaetigkeiten skips the task afterwards, and so does the name match used
         ''' when cloning staff.
         ''' </summary>
@@ -1288,6 +1353,47 @@ ON DUPLICATE KEY UPDATE
         minanzadvanced=@minanzadvanced,
         farbe=@Farbe,
         AllowFeeEdit=@AllowFeeEdit,
+        dateupdate=NOW();
+
+        "
+
+        ''' <summary>
+        ''' Upsert einer Funktion mit den Spalten, die frmFunktion speichert (Name, MinAnz, Farbe).
+        ''' </summary>
+        Public Shared ReadOnly SetFunktionen As String = "
+
+set @id=?;
+set @FirmaID=?;
+set @Name=?;
+set @MinAnz=?;
+set @Farbe=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+INSERT INTO funktion (
+        ID,
+        firmaid,
+        name,
+        minanz,
+        farbe,
+        dateupdate,
+        datecreate
+    ) 
+    VALUES (
+        @ID,
+        @FirmaID,
+        @Name,
+        @MinAnz,
+        @Farbe,
+        NOW(),
+        NOW()
+    ) 
+
+ON DUPLICATE KEY UPDATE 
+
+        name=@Name,
+        minanz=@MinAnz,
+        farbe=@Farbe,
         dateupdate=NOW();
 
         "

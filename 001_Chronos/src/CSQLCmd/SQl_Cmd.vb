@@ -691,6 +691,167 @@ UPDATE mail_empfaenger SET
 
         "
 
+    ''' <summary>
+    ''' Inbox of one employee: marks all mails received so far as seen, then lists those of the given
+    ''' MailTypes value (Geloschen) in one folder (0 = not in a folder), newest first.
+    ''' </summary>
+    Public Shared ReadOnly GetPosteingang As String = "
+
+SET @MitarbeiterID=?;
+SET @Mailtyp=?;
+SET @FolderId=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+#Setze angezeigte Mails auf 'Gesehen'
+UPDATE mail_empfaenger AS me
+INNER JOIN mail_nachricht AS mn ON mn.id=me.Mail_NachrichtID
+SET me.gesehen=now(),
+    me.dateupdate=now()
+WHERE me.mitarbeiterID=@MitarbeiterID AND me.gesehen=DATE('1900-01-01');
+
+SELECT 
+       mn.id, 
+       mn.sender_mitarbeiterid,
+       (SELECT CONCAT(Vorname,' ',Nachname)  FROM mitarbeiter WHERE id=mn.sender_mitarbeiterid) as Von,
+       '' as Empfaenger,
+       mn.Important,
+       mn.betreff,
+       mn.datecreate,
+       IF(me.Gelesen=DATE('1900-01-01'),0,1) as IsRead
+       
+       
+FROM mail_nachricht AS mn 
+JOIN mail_empfaenger AS me ON mn.id=me.Mail_NachrichtID
+WHERE me.mitarbeiterID=@MitarbeiterID
+AND me.geloschen=@Mailtyp
+AND me.FolderId=@FolderId
+ORDER BY mn.datecreate DESC;
+
+
+        "
+
+    Public Shared ReadOnly GetNewMailCount As String = "
+
+set @MitarbeiterID=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+SELECT 
+       COUNT(*)       
+FROM mail_nachricht AS mn 
+JOIN mail_empfaenger AS me ON mn.id=me.Mail_NachrichtID
+WHERE me.mitarbeiterID=@MitarbeiterID AND me.Gelesen='1900-01-01 00:00:00'
+AND me.geloschen=0;
+
+        "
+
+    Public Shared ReadOnly ChangeMailType_Posteingang As String = "
+
+set @MitarbeiterID=?;
+set @mail_NachrichtID=?;
+set @NewMailType=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+SELECT me.id INTO @mail_EmpfaengerID FROM mail_nachricht AS mn 
+JOIN mail_empfaenger AS me ON mn.id=me.Mail_NachrichtID
+WHERE me.mitarbeiterID=@MitarbeiterID AND mn.id=@mail_NachrichtID;
+
+UPDATE mail_empfaenger
+SET geloschen=@NewMailType,
+    dateupdate=now()
+WHERE id=@mail_EmpfaengerID;
+
+        "
+
+    ''' <summary>
+    ''' Sent mails of one employee of the given MailTypes value in one folder (0 = not in a folder),
+    ''' newest first, with all receivers in one text.
+    ''' </summary>
+    Public Shared ReadOnly GetGesendet As String = "
+
+SET @MitarbeiterID=?;
+SET @Mailtyp=?;
+SET @FolderId=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+SELECT
+       ID,
+       sender_MitarbeiterID,
+       '' as Von,              
+
+       (SELECT GROUP_CONCAT(CONCAT(m1.Vorname,' ', m1.Nachname)SEPARATOR '; ') FROM mail_empfaenger as me1 
+JOIN mail_nachricht as mn1 ON me1.mail_nachrichtID=mn1.id
+JOIN mitarbeiter as m1 ON m1.id=me1.mitarbeiterid 
+WHERE mn1.sender_mitarbeiterID=@mitarbeiterid AND mn1.id=mn.id) as empfaenger,
+               
+       mn.Important,
+       mn.betreff,
+       mn.datecreate,
+       0 as IsRead
+       
+FROM mail_nachricht as mn
+WHERE mn.sender_MitarbeiterID=@MItarbeiterID
+AND   mn.geloschen=@Mailtyp
+AND   mn.FolderId=@FolderId
+ORDER BY mn.datecreate DESC;
+
+
+        "
+
+    Public Shared ReadOnly ChangeMailType_Gesendet As String = "
+
+set @MitarbeiterID=?;
+set @mail_NachrichtID=?;
+set @NewMailType=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+UPDATE mail_nachricht
+SET geloschen=@NewMailType,
+    dateupdate=now()
+WHERE id=@mail_NachrichtID AND Sender_MitarbeiterID=@MitarbeiterID;
+
+        "
+
+    ''' <summary>
+    ''' Files a received mail into one of the receiver's folders (0 = back out of any folder).
+    ''' </summary>
+    Public Shared ReadOnly SetMailFolderId_Posteingang As String = "
+
+set @MitarbeiterID=?;
+set @mail_NachrichtID=?;
+set @FolderId=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+UPDATE mail_empfaenger
+SET FolderId=@FolderId,
+    dateupdate=now()
+WHERE MitarbeiterID=@MitarbeiterID AND mail_nachrichtID=@mail_NachrichtID;
+
+        "
+
+    ''' <summary>
+    ''' Files a sent mail into one of the sender's folders (0 = back out of any folder).
+    ''' </summary>
+    Public Shared ReadOnly SetMailFolderId_Gesendet As String = "
+
+set @MitarbeiterID=?;
+set @mail_NachrichtID=?;
+set @FolderId=?;
+
+###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
+
+UPDATE mail_nachricht
+SET FolderId=@FolderId,
+    dateupdate=now()
+WHERE id=@mail_NachrichtID AND Sender_MitarbeiterID=@MitarbeiterID;
+
+        "
+
 #End Region
 End Class
 End Namespace

@@ -15,5 +15,9 @@ Public Class Deviation
 
     Public Property Lines As New List(Of DeviationLine)
 
+    Public Function IsMatched(userId As Integer, day As Date) As Boolean
+        Return Me.UserId = userId AndAlso Me.Day.Date = day.Date
+    End Function
+
 End Class
 End Namespace

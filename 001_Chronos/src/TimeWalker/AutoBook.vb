@@ -312,11 +312,11 @@ Namespace TimeWalker
 
         End Class
 
-        Public Delegate Sub ProgressCompletedEventHandler(sender As Object, e As Base.CancelEventArgs)
+        Public Delegate Sub ProgressCompletedEventHandler(sender As Object, e As System.ComponentModel.CancelEventArgs)
 
         Public Event ProgressCompleted As ProgressCompletedEventHandler
 
-        Private Sub OnProgressCompleted(sender As Object, e As Base.CancelEventArgs)
+        Private Sub OnProgressCompleted(sender As Object, e As System.ComponentModel.CancelEventArgs)
             If MDIParent.InvokeRequired Then
                 MDIParent.Invoke(Sub() OnProgressCompleted(sender, e))
             Else
@@ -376,7 +376,7 @@ Namespace TimeWalker
 
             If DetailedDebug Then WriteDetailedDebugLog("**** DetailedDebug: AutoBook - Start ****")
 
-            Dim cancelArgs = New Base.CancelEventArgs
+            Dim cancelArgs = New System.ComponentModel.CancelEventArgs
             Dim userWalker As Integer = 0
 
             For Each user In Users

@@ -859,8 +859,8 @@ Public Class VacUserInfo
 
         ' Requires a completed calculation, because VacYears is Nothing when ReloadData exited
         ' early on the first run.
-        For Each Year In VacYears
-            For Each Turnus In Year.TurnusItems
+        For Each Year As VacYear In VacYears
+            For Each Turnus As TurnusItem In Year.TurnusItems
                 ' Values are added by position, so their order must match the columns defined
                 ' above. A year spanning two calendar years is labelled like "2019/2020".
                 DT.Rows.Add(If(Year.Begin_UJ.Year < Year.End_UJ.Year,

@@ -371,7 +371,7 @@ Namespace Vacation
                         If Not Parent.NeuerAnspruch.Day = Parent.Eintritt.Day OrElse Not Parent.NeuerAnspruch.Month = Parent.Eintritt.Month Then
                             'AspNeu mit Beginn StartJahr. Erkennen von unterjährigen Neudienstverhältnissen; weniger als 6 Monate Anspruch: Eintritt-Rumpfjahr...
 
-                            Dim AspNeu As Date = Me.Parent(Me.Begin_UJ.Year)
+                            Dim AspNeu As Date = Me.Parent.NeuerAnspruch(Me.Begin_UJ.Year)
                             If AspNeu < Me.Begin_UJ Then
                                 AspNeu = AspNeu.AddYears(1)
                             End If

@@ -89,6 +89,22 @@ Namespace Database
             End Select
         End Function
 
+        Public Function ExecReaderAsync(ByRef dt As DataTable, MethodeName As String) As Boolean
+            Return DBActions.ExecReaderAsync(Me, dt, MethodeName)
+        End Function
+        Public Function ExecNonQueryAsync(MethodeName As String) As Boolean
+            Return DBActions.ExecNonQueryAsync(Me, MethodeName)
+        End Function
+        Public Function ExecScalarAsync(ByRef iReturn As Integer, MethodeName As String) As Boolean
+            Return DBActions.ExecScalarAsync(Me, iReturn, MethodeName)
+        End Function
+        Public Function ExecScalarAsync(ByRef bReturn As Boolean, MethodeName As String) As Boolean
+            Return DBActions.ExecScalarAsync(Me, bReturn, MethodeName)
+        End Function
+        Public Function ExecScalarAsync(ByRef strReturn As String, MethodeName As String) As Boolean
+            Return DBActions.ExecScalarAsync(Me, strReturn, MethodeName)
+        End Function
+
         ''' <summary>
         ''' Keeps only the ';'-separated statements without '?' and ends each kept one with ';'.
         ''' Example: "SELECT 1;SELECT ?" gives "SELECT 1;". A ';' or '?' inside a string literal is
@@ -180,8 +196,8 @@ Namespace Database
 
         ''' <summary>
         ''' Returns the numeric value of the matching OdbcType or MySqlDbType member, which the
-        ''' caller casts back. These numbers must keep matching those enums. TimeStamp is not mapped
-        ''' and throws.
+        ''' caller casts back. These numbers must keep matching those enums. ODBC has no timestamp
+        ''' type for MySQL TIMESTAMP columns (its Timestamp is binary), so TimeStamp goes as DateTime.
         ''' </summary>
         Private Function ColumnType(i As DBDataType) As Integer
             Select Case DriverType
@@ -200,12 +216,13 @@ Namespace Database
                         Case DBDataType.NVarChar : Return 13
                         Case DBDataType.Date : Return 23
                         Case DBDataType.Time : Return 24
+                        Case DBDataType.TimeStamp : Return 5
                         Case Else : Throw New Exception(String.Format("{0} not in Enumeration {1}", i.ToString, DriverType.GetType.ToString))
                     End Select
                 Case DriverTypes.AdoNET
                     Select Case i
                         Case DBDataType.BigInt : Return 8
-                        Case DBDataType.Binary : Return 754
+                        Case DBDataType.Binary : Return 252
                         Case DBDataType.Bit : Return 16
                         Case DBDataType.Char : Return 253
                         Case DBDataType.DateTime : Return 12
@@ -217,6 +234,7 @@ Namespace Database
                         Case DBDataType.NVarChar : Return 15
                         Case DBDataType.Date : Return 10
                         Case DBDataType.Time : Return 11
+                        Case DBDataType.TimeStamp : Return 7
                         Case Else : Throw New Exception(String.Format("{0} not in Enumeration {1}", i.ToString, DriverType.GetType.ToString))
                     End Select
                 Case Else

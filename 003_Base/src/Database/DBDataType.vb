@@ -1,6 +1,7 @@
 Namespace Database
     ''' <summary>
-    ''' ColumnType maps every member except TimeStamp, so AddParameter throws for TimeStamp.
+    ''' The members after TimeStamp are the other names callers use for the same types; ColumnType
+    ''' maps by value, so an alias maps like the member it equals.
     ''' </summary>
     Public Enum DBDataType
         BigInt
@@ -17,5 +18,29 @@ Namespace Database
         [NVarChar]
         Time
         [TimeStamp]
+        Int32 = Int
+        [Integer] = Int
+        Integer_4Byte = Int
+        SQ_INTEGER = Int
+        M_ID = Int
+        _int = Int
+        [String] = [VarChar]
+        Str = [VarChar]
+        SQ_VARCHAR = [VarChar]
+        _char = [Char]
+        DateTime_DateAndTime = DateTime
+        SQ_DATETIME = DateTime
+        dtzTimeStamp = [TimeStamp]
+        Datum = [Date]
+        _date = [Date]
+        Date_ = [Date]
+        Date_DateOnly = [Date]
+        SQ_DATE = [Date]
+        dtzDate = [Date]
+        SQ_DOUBLE = [Double]
+        dblFloat = [Double]
+        DateAsTime = Time
+        SQ_TIME = Time
+        ByteArray = Binary
     End Enum
 End Namespace

@@ -9,5 +9,7 @@ Public Enum RoundType
     <Description("kaufmännisch runden")> Business
     <Description("aufrunden")> Up
     <Description("abrunden")> Down
+    AlwaysUp = Up
+    Normal = Business
 End Enum
 End Namespace

@@ -7,7 +7,12 @@ Public Enum DownloadResult
     ''' Implicitly 51, as it follows DownloadFailed.
     ''' </summary>
     DeleteOldFileFailed
+    ''' <summary>
+    ''' The installer file is there again right before the download; the download may be retried.
+    ''' </summary>
+    FileExistsRetry
     UnhandledException = 1337
+    Success = DownloadOK
 End Enum
 
 Public Enum UpdateState
@@ -20,5 +25,10 @@ Public Enum UpdateState
     ForcedUpdateAvailable
     VersionToOld
     UpdateCheckFailed = 99
+    UpdateOptional = OptionalUpdateAvailable
+    UpdateRequired = ForcedUpdateAvailable
+    ''' <summary>The running version is below the minimum and so is the offered one: no login, no update.</summary>
+    DevVersion = VersionToOld
+    NoResult = UpdateCheckFailed
 End Enum
 End Namespace

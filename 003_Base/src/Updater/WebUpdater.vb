@@ -18,6 +18,7 @@ Public Class WebUpdater
 		<Description("Immer")> Everyone
 		<Description("Nur als Admin gestartet")> RunAsAdmin
 		<Description("Nur Hardwarebetreuer")> HardwareSupplier
+		None = Everyone
 	End Enum
 	#Region " Server-URL's "
 		Private Const DEFAULT_UPDATE_URL = "https://updates.example/getnewversion.php" 'Bis 2019
@@ -29,7 +30,7 @@ Public Class WebUpdater
 			Private prv_WebServiceURL As String
 			Private prv_LocalUpdatePath As String = Path.Combine(Application.StartupPath, "update")
 			Private prv_ApplicationNamePrefix As String	= "Install_"
-			Private prv_ApplicationName As String = System.Reflection.Assembly.GetEntryAssembly().GetName().Name
+			Private prv_ApplicationName As String = CurrentApplication.Name()
 			Private prv_UpdateVersion As Version
 			Private prv_Changes As String
 			Private prv_MinVersion As Version

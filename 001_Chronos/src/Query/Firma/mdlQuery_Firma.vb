@@ -331,7 +331,7 @@ Friend Module mdlQuery_Firma
     Public Function GetCompanyLinkActive(intFirmaID As Integer) As Boolean
         Dim intCompanylinkwertkorrektur As Integer = Nothing
 
-        Dim cmd As New DBCommand(CSQLCmd.Firma.GetSoftwareEdition, Database.Connection)
+        Dim cmd As New DBCommand(CSQLCmd.Firma.GetCompanyLinkActive, Database.Connection)
         cmd.AddParameter("FirmaID", DBDataType._int, intFirmaID)
 
         cmd.ExecScalarAsync(intCompanylinkwertkorrektur, Reflection.MethodBase.GetCurrentMethod.Name)
@@ -512,7 +512,7 @@ Friend Module mdlQuery_Firma
             .Add("Name", GetType(String))
         End With
 
-        Dim cmd As New Database.DBCommand(CSQLCmd.Firma.GetMyCompanies, Database.Database.Connection)
+        Dim cmd As New Base.Database.DBCommand(CSQLCmd.Firma.GetMyCompanies, Base.Database.Database.Connection)
         cmd.AddParameter("MitarbeiterID", DBDataType._int, UserID)
         cmd.AddParameter("FirmaID", DBDataType._int, CompanyID)
         cmd.ExecReaderAsync(dt, Reflection.MethodBase.GetCurrentMethod.Name)

@@ -233,6 +233,8 @@ Namespace Query.Mitarbeiter
       FirmaID
       Name
       CSVUserIDs
+      arrUserID = CSVUserIDs
+      CompanyID = FirmaID
     End Enum
 
     Public Enum enGetResponsibilityMa

@@ -223,7 +223,7 @@ Module mdlQuery_Nachtdienst
 		' Runs after the save's Using block has closed and whatever Result holds, so the break
 		' refresh also happens when the save reported failure. It receives dCurrentDate with its
 		' time of day, while the save sent only the date part.
-		If Settings.Settings.Companys(intFID).NightshiftBreakIsZa Then
+		If Chronos.Settings.Settings.Companys(intFID).NightshiftBreakIsZa Then
 			Chronos.Query.Abwesenheit.mdlQuery_Abwesenheit.RefreshNdBreakOnDate(intFID, intMID, dCurrentDate)
 		End If
 		Return Result

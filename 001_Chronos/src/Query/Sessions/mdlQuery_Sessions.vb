@@ -43,10 +43,15 @@ Module mdlQuery_Sessions
             cmd.AddParameter("Screenresolution", Base.Database.DBDataType.String, CStr(Windows.Forms.Screen.PrimaryScreen.Bounds.Width) & "x" & CStr(Windows.Forms.Screen.PrimaryScreen.Bounds.Height))
             cmd.AddParameter("Processor", Base.Database.DBDataType.String, Base.Computer.Computer.Processor)
 
-            ' MySQL and non-pooled ODBC execute directly and wait for the result. Only pooled ODBC
-            ' goes through ExecScalarAsync, and any other driver type throws.
+            ' Non-pooled connections execute directly and wait for the result. Pooled ones go
+            ' through ExecScalarAsync (a pooled MySQL connection is never opened itself), and any
+            ' other driver type throws.
             Select Case Base.Database.Database.DriverType
                 Case Base.DriverTypes.MySql
+                    If Base.Database.Database.UsePooling Then
+                        Base.DBActions.ExecScalarAsync(cmd, result, SetSessionMethodName)
+                        Exit Select
+                    End If
                     Base.Zensavan.WriteLine("SetSession... (Don't run this cmd ASYNC)", Base.Zensavan.LineTypes.Log)
 
                     ' DirectCast requires the scalar to be a boxed Integer exactly; a Long or

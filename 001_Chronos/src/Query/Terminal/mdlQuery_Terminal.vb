@@ -350,7 +350,7 @@ Module mdlQuery_Terminal
     Public Function GetIstByJob_Count(JobID As Integer) As Integer
         Dim ret As Integer = 0
 
-        Using myCMD As New DBCommand(CSQLCmd.Turnus.GetTurnuslinesByJob_Count, Database.Database.Connection)
+        Using myCMD As New DBCommand(CSQLCmd.Terminal.GetIstByJob_Count, Database.Database.Connection)
             myCMD.AddParameter("@JobID", DBDataType.int, JobID)
             DBActions.ExecScalarAsync(myCMD, ret, Reflection.MethodBase.GetCurrentMethod.Name)
         End Using
@@ -374,7 +374,7 @@ Module mdlQuery_Terminal
             myCMD.AddParameter("@GrundID", DBDataType.int, Grund)
             ' Host name, application name, version and local IP are stored with every booking to
             ' identify the terminal that wrote it.
-            myCMD.AddParameter("@Hostname", DBDataType.varchar, $"{System.Net.Dns.GetHostName()} [{CurrentApplication.Name()} V{Updater.Updater.CurrentVersion.ToStringWithOutRev}]")
+            myCMD.AddParameter("@Hostname", DBDataType.varchar, $"{System.Net.Dns.GetHostName()} [{CurrentApplication.Name()} V{Base.Updater.Updater.CurrentVersion.ToStringWithOutRev}]")
             myCMD.AddParameter("@LocalIP", DBDataType.varchar, Computer.Computer.LocalIP.ToString())
 
             DBActions.ExecNonQueryAsync(myCMD, rID, Reflection.MethodBase.GetCurrentMethod.Name)
@@ -401,7 +401,7 @@ Module mdlQuery_Terminal
             myCMD.AddParameter("@Zeitstempel", DBDataType.dtzTimeStamp, dTimeStamp)
             myCMD.AddParameter("@KoGe", DBDataType.int, enKoGe)
             myCMD.AddParameter("@GrundID", DBDataType.int, Grund)
-            myCMD.AddParameter("@Hostname", DBDataType.varchar, $"{System.Net.Dns.GetHostName()} [{CurrentApplication.Name()} V{Updater.Updater.CurrentVersion.ToStringWithOutRev}]")
+            myCMD.AddParameter("@Hostname", DBDataType.varchar, $"{System.Net.Dns.GetHostName()} [{CurrentApplication.Name()} V{Base.Updater.Updater.CurrentVersion.ToStringWithOutRev}]")
             myCMD.AddParameter("@LocalIP", DBDataType.varchar, Computer.Computer.LocalIP.ToString())
 
             DBActions.ExecNonQueryAsync(myCMD, rID, Reflection.MethodBase.GetCurrentMethod.Name)
@@ -706,20 +706,20 @@ Module mdlQuery_Terminal
                 .TurnusPreCheckOut = TimeSpan.FromMinutes(CInt(dfirmaeinstell.Rows(0).Item(21))), 'Number(21)
                 .TurnusPostCheckIn = TimeSpan.FromMinutes(CInt(dfirmaeinstell.Rows(0).Item(20))), 'Number(20)
                 .TurnusPostCheckOut = TimeSpan.FromMinutes(CInt(dfirmaeinstell.Rows(0).Item(22))), 'Number(22)
-                .RefPoint = Settings.Settings.Companys(companyId).RefPoint,
-                .RefPointPreCheckIn = Settings.Settings.Companys(companyId).RefPoint_PreCheckIn,
-                .RefPointPreCheckOut = Settings.Settings.Companys(companyId).RefPoint_PreCheckOut,
-                .RefPointPostCheckIn = Settings.Settings.Companys(companyId).RefPoint_PostCheckIn,
-                .RefPointPostCheckOut = Settings.Settings.Companys(companyId).RefPoint_PostCheckOut,
-                .AnomalieFilter = Settings.Settings.Companys(companyId).AnomalieFilter,
-                .NoRoundActive = Settings.Settings.Companys(companyId).EZ_NoRound,
-                .NoRoundFrom = Settings.Settings.Companys(companyId).EZ_NoRoundFrom,
-                .NoRoundTo = Settings.Settings.Companys(companyId).EZ_NoRoundTo,
-                .DynamicPause = Settings.Settings.Companys(companyId).EZ_DynamicPause,
-                .AutoCalcPause30 = Settings.Settings.Companys(companyId).AutoCalcPause30,
-                .AutoCalcPauseToleranz30 = TimeSpan.FromMinutes(Settings.Settings.Companys(companyId).AutoCalcPauseToleranz30),
-                .AutoCalcPause45 = Settings.Settings.Companys(companyId).AutoCalcPause45,
-                .AutoCalcPauseToleranz45 = TimeSpan.FromMinutes(Settings.Settings.Companys(companyId).AutoCalcPauseToleranz45)
+                .RefPoint = Chronos.Settings.Settings.Companys(companyId).RefPoint,
+                .RefPointPreCheckIn = Chronos.Settings.Settings.Companys(companyId).RefPoint_PreCheckIn,
+                .RefPointPreCheckOut = Chronos.Settings.Settings.Companys(companyId).RefPoint_PreCheckOut,
+                .RefPointPostCheckIn = Chronos.Settings.Settings.Companys(companyId).RefPoint_PostCheckIn,
+                .RefPointPostCheckOut = Chronos.Settings.Settings.Companys(companyId).RefPoint_PostCheckOut,
+                .AnomalieFilter = Chronos.Settings.Settings.Companys(companyId).AnomalieFilter,
+                .NoRoundActive = Chronos.Settings.Settings.Companys(companyId).EZ_NoRound,
+                .NoRoundFrom = Chronos.Settings.Settings.Companys(companyId).EZ_NoRoundFrom,
+                .NoRoundTo = Chronos.Settings.Settings.Companys(companyId).EZ_NoRoundTo,
+                .DynamicPause = Chronos.Settings.Settings.Companys(companyId).EZ_DynamicPause,
+                .AutoCalcPause30 = Chronos.Settings.Settings.Companys(companyId).AutoCalcPause30,
+                .AutoCalcPauseToleranz30 = TimeSpan.FromMinutes(Chronos.Settings.Settings.Companys(companyId).AutoCalcPauseToleranz30),
+                .AutoCalcPause45 = Chronos.Settings.Settings.Companys(companyId).AutoCalcPause45,
+                .AutoCalcPauseToleranz45 = TimeSpan.FromMinutes(Chronos.Settings.Settings.Companys(companyId).AutoCalcPauseToleranz45)
             }
 
             Return res

@@ -25,7 +25,7 @@ Module mdlQuery_Turnus
     Public Function GetOpenTurnusHeaders(ByVal MitarbeiterID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetOpenTurnusHeaders
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetOpenTurnusHeaders, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetOpenTurnusHeaders, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, MitarbeiterID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -50,7 +50,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnusLinesFromTurnus(ByVal intTurnusID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusLinesFromTurnus
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusLinesFromTurnus, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusLinesFromTurnus, Base.Database.Database.Connection)
             cDBCmd.AddParameter("TurnusID", DBDataType.SQ_INTEGER, intTurnusID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -91,7 +91,7 @@ Module mdlQuery_Turnus
             .Add("IsTurnus1", GetType(Integer))
         End With
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollZeiten_OnDate, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollZeiten_OnDate, Base.Database.Database.Connection)
             cDBCmd.AddParameter("MitarbeiterID", DBDataType.SQ_INTEGER, intMitarbeiterID)
             ' Only the calendar day is sent, so every call for the same day returns the same
             ' target times whatever the time part of dCurrentDate is.
@@ -113,7 +113,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnusHeader(ByVal intTurnusID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusHeader
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusHeader, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusHeader, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@ID", DBDataType.SQ_INTEGER, intTurnusID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -140,7 +140,7 @@ Module mdlQuery_Turnus
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusList
         Dim retList As New List(Of TurnusHeader)
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusList, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusList, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, UID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
 
@@ -169,7 +169,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnusList_V2(ByVal intUID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnuslist_V2
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusList_V2, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusList_V2, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -181,7 +181,7 @@ Module mdlQuery_Turnus
         ' Starts at 0, so 0 is what the caller receives when the command returns no count.
         Dim retVal As Integer = 0
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnuslinesByJob_Count, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnuslinesByJob_Count, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@JobID", DBDataType.SQ_INTEGER, JobID)
             DBActions.ExecScalarAsync(cDBCmd, retVal, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -203,7 +203,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnusLinesOneWeek(ByVal intTurnusID As Integer, ByVal intTurnusWoche As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusLinesOneWeek
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusLinesOneWeek, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusLinesOneWeek, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@TurnusID", DBDataType.SQ_INTEGER, intTurnusID)
             cDBCmd.AddParameter("@Turnuswoche", DBDataType.SQ_INTEGER, intTurnusWoche)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -216,7 +216,7 @@ Module mdlQuery_Turnus
         ' 0 is the value the caller receives when the command yields no current schedule header.
         Dim TurnusID As Integer = 0
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetActualTurnusHeaderID, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetActualTurnusHeaderID, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             DBActions.ExecScalarAsync(cDBCmd, TurnusID, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -231,7 +231,7 @@ Module mdlQuery_Turnus
         ' 0 deletes only the lines.
         If DeleteHeader Then iDeleteHeader = 1
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.DelOldTurnus, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.DelOldTurnus, Base.Database.Database.Connection)
             cDBCmd.AddParameter("TurnusID", DBDataType.SQ_INTEGER, intTurnusID)
             cDBCmd.AddParameter("DeleteHeader", DBDataType.SQ_INTEGER, iDeleteHeader)
             DBActions.ExecNonQueryAsync(cDBCmd, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -270,7 +270,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnusse(ByVal intUID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusse
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusse, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnusse, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -389,7 +389,7 @@ Module mdlQuery_Turnus
     Public Function GetTurnus_MAKopie(ByVal intUID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetTurnusse
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnus_MAKopie, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetTurnus_MAKopie, Base.Database.Database.Connection)
             ' The result uses the same DataTable layout as GetTurnusse. Read it with
             ' enGetTurnusse, which is what the placeholder enum above points to.
             cDBCmd.AddParameter("@TurnusID", DBDataType.SQ_INTEGER, intUID)
@@ -404,7 +404,7 @@ Module mdlQuery_Turnus
         ' saved header.
         Dim intRetTurnusID As Integer = 0
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusHeaderV3, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusHeaderV3, Base.Database.Database.Connection)
             cDBCmd.AddParameter("TurnusID", DBDataType.SQ_INTEGER, intTurnusID)
             cDBCmd.AddParameter("MitarbeiterID", DBDataType.SQ_INTEGER, intMitarbeiterID)
             ' Only the date of Beginn is stored. A time of day passed in is dropped.
@@ -426,7 +426,7 @@ Module mdlQuery_Turnus
 
     Public Function SetTurnusEnds(ByVal intUID As Integer) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusEnds, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusEnds, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             Return DBActions.ExecNonQueryAsync(cDBCmd, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -442,7 +442,7 @@ Module mdlQuery_Turnus
 
         ' The parameters are created once with placeholder values and then overwritten for each
         ' row, so one command object serves the whole table.
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusLinesV3, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusLinesV3, Base.Database.Database.Connection)
             cDBCmd.AddParameter("ID", DBDataType.SQ_INTEGER, 0)
             cDBCmd.AddParameter("TurnusID", DBDataType.SQ_INTEGER, 0)
             cDBCmd.AddParameter("Turnuswoche", DBDataType.SQ_INTEGER, 0)
@@ -497,7 +497,7 @@ Module mdlQuery_Turnus
         ' 0 is the value the caller receives when no KVitem applies on that date.
         Dim retKV As Integer = 0
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetKV_OnDate, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetKV_OnDate, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             cDBCmd.AddParameter("@CurrentDate", DBDataType.SQ_DATETIME, CurrentDate.Date)
             DBActions.ExecScalarAsync(cDBCmd, retKV, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -508,7 +508,7 @@ Module mdlQuery_Turnus
 
     Public Function SetTurnusDiffLines(ByVal intUID As Integer) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusDiffLines, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetTurnusDiffLines, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             Return DBActions.ExecNonQueryAsync(cDBCmd, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -536,7 +536,7 @@ Module mdlQuery_Turnus
     Public Function GetSollOhneTurnus_List(ByVal UID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetSollOhneTurnus_List
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_List, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_List, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, UID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -590,7 +590,7 @@ Module mdlQuery_Turnus
             .Add("Status", GetType(Integer))
         End With
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_OnDate, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_OnDate, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             cDBCmd.AddParameter("@CurrentDate", DBDataType.SQ_DATETIME, dCurrentDate.Date)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
@@ -601,7 +601,7 @@ Module mdlQuery_Turnus
 
     Public Function DelSollOhneTurnus_OnDate(ByVal intUID As Integer, ByVal CurrentDate As DateTime) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.DelSollOhneTurnus_OnDate, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.DelSollOhneTurnus_OnDate, Base.Database.Database.Connection)
             ' The deletion is keyed by employee and calendar day. The time part of CurrentDate is
             ' removed.
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
@@ -634,7 +634,7 @@ Module mdlQuery_Turnus
         Status
         Kommentar
     End Enum
-    Public Function GetDeviationsBetweenDates(UID As Integer, companyId As Integer, Beginn As Date, Ende As Date, Optional Status As DeviationState = DeviationState.All) As List(Of DeviationLine)
+    Public Function GetDeviationsBetweenDates(UID As Integer, companyId As Integer, Beginn As Date, Ende As Date, Optional Status As DeviationState = 0) As List(Of DeviationLine)
         Dim retDt As New DataTable
         With retDt.Columns
             .Add("ID", GetType(Integer))
@@ -713,7 +713,7 @@ Module mdlQuery_Turnus
         Status
         Kommentar
     End Enum
-    Public Function GetDeviationsBetweenDatesCompany(CompanyID As Integer, Beginn As Date, Ende As Date, Optional Status As DeviationState = DeviationState.All) As List(Of DeviationLine)
+    Public Function GetDeviationsBetweenDatesCompany(CompanyID As Integer, Beginn As Date, Ende As Date, Optional Status As DeviationState = 0) As List(Of DeviationLine)
         Dim retDt As New DataTable
         With retDt.Columns
             .Add("ID", GetType(Integer))
@@ -767,7 +767,7 @@ Module mdlQuery_Turnus
 
     Public Function SetSollOhneTurnus(ByVal intSollID As Integer, ByVal intUID As Integer, ByVal dblAZ As Double, ByVal dLZ50 As Double, ByVal dLZ75 As Double, ByVal dLZ100 As Double, ByVal dblSZSumTag As Double, ByVal dBeginn As DateTime, ByVal dEnde As DateTime, ByVal intTaetigkeitID As Integer, ByVal intGrundID As Integer, ByVal dMABestaetigt As Date, ByVal dChefBestaetigt As Date, ByVal strKommentar As String, KommentarSichtbarkeit As CommentVisibilityTypes, Sts As DeviationState) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@ID", DBDataType.SQ_INTEGER, intSollID)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, intUID)
             cDBCmd.AddParameter("@SollArbeitszeit", DBDataType.SQ_DOUBLE, dblAZ)
@@ -810,7 +810,7 @@ Module mdlQuery_Turnus
     Public Function GetSollOhneTurnus_ChefList(ByVal FirmaID As Integer) As DataTable
         Dim retDT As DataTable = NewDT.Turnus.mdlNewDT_Turnus.GetSollOhneTurnus_ChefList
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_ChefList, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.GetSollOhneTurnus_ChefList, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@FirmaID", DBDataType.SQ_INTEGER, FirmaID)
             DBActions.ExecReaderAsync(cDBCmd, retDT, System.Reflection.MethodInfo.GetCurrentMethod().Name)
         End Using
@@ -820,7 +820,7 @@ Module mdlQuery_Turnus
 
     Public Function SetSollOhneTurnus_Status(ByVal MitarbeiterID As Integer, ByVal dTagesdatum As Date, ByVal Sts As DeviationState, ByVal strSenderName As String) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus_Status, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus_Status, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, MitarbeiterID)
             ' SQ_DATE together with .Date means only the calendar day identifies the record. Any
             ' time part of dTagesdatum is ignored.
@@ -837,7 +837,7 @@ Module mdlQuery_Turnus
 
     Public Function SetSollOhneTurnus_StatusMitKommentar(ByVal MitarbeiterID As Integer, ByVal strKommentar As String, ByVal dTagesdatum As Date, Sts As DeviationState, ByVal strSenderName As String) As Boolean
 
-        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus_StatusMitKommentar, Database.Database.Connection)
+        Using cDBCmd As New Base.Database.DBCommand(CSQLCmd.Turnus.SetSollOhneTurnus_StatusMitKommentar, Base.Database.Database.Connection)
             cDBCmd.AddParameter("@MitarbeiterID", DBDataType.SQ_INTEGER, MitarbeiterID)
             cDBCmd.AddParameter("@Tagesdatum", DBDataType.SQ_DATE, dTagesdatum.Date)
             cDBCmd.AddParameter("@Status", DBDataType.SQ_INTEGER, Sts)

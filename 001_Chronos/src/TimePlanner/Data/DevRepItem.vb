@@ -35,7 +35,7 @@ Public Class DevRepItem
     ''' Combines CurrDate with the stored begin via SetDate. Through a TimeItem reference the date
     ''' of IntervallBegin is still seen.
     ''' </summary>
-    Public Shadows ReadOnly Property Begin(ByVal CurrDate As Date) As Date
+    Public Shadows Default ReadOnly Property Begin(ByVal CurrDate As Date) As Date
         Get
             Return MyBase.Begin.SetDate(CurrDate)
         End Get

@@ -1,0 +1,95 @@
+Imports Xunit
+
+''' <summary>
+''' Benutzer › Dienstplan (frmDienstplanV2) for the seed company and a week with a rota (Mon, Tue,
+''' Thu, Fri 08-12), a confirmed absence (Wed) and a confirmed deviation (Tue 13-17), loaded through
+''' the form's own code; then an absence planned from two selected cells through the context menu.
+''' </summary>
+<Collection("chronos_test")>
+Public Class RosterFormTests
+    Private Const CompanyId As Integer = 1
+    Private Const Uid As Integer = 91001
+    Private ReadOnly Monday As Date = #9/9/2030#
+
+    Public Sub New()
+        ChronosTestDb.Use()
+        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Uid)
+        For Each t In {"turnus WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "mitarbeiter WHERE ID"}
+            ChronosTestDb.Exec("DELETE FROM " & t & "=@p0", Uid)
+        Next
+        ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, FunktionID, AbteilungID) VALUES (@p0, @p1, 'Plan', 'Paula', 2, 1)", Uid, CompanyId)
+        Dim rota = CInt(ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2030-09-02', 1, 16); SELECT LAST_INSERT_ID();", Uid))
+        For Each day In {1, 2, 4, 5}
+            ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, Beginn, Ende, TaetigkeitID) VALUES (@p0, 1, @p1, '08:00', '12:00', 1)", rota, day)
+        Next
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, @p1, @p1, @p2, 2)", Uid, Monday.AddDays(2), CInt(Chronos.Enums.GrundID.Krank))
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID, GrundID, Status) VALUES (@p0, 4, 4, @p1, @p2, 1, 0, 3)", Uid, Monday.AddDays(1).AddHours(13), Monday.AddDays(1).AddHours(17))
+        CurrentUser.FillCurrentUser(New Query.Login.mdlQuery_Login.LoginInfo With {
+            .UserId = 1, .Companyid = CompanyId, .FirmengruppeID = 1, .Vorname = "Test", .Nachname = "Admin", .IsAdmin = True, .IsAdminNow = True})
+    End Sub
+
+    <Fact>
+    Public Sub WeekShowsRotaAbsenceAndDeviationAndTheContextMenuPlansAnAbsence()
+        Using f As New frmDienstplanV2, tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler tmr.Tick, AddressOf AnswerDialogs
+            tmr.Start()
+            f.LoadTimePeriod(Monday.AddDays(3))
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal({Monday, Monday.AddDays(6)}, {f.StartDate.Date, f.EndDate.Date})
+
+            Assert.StartsWith("TURNUS" & Environment.NewLine & "Zeit:        08:00-12:00", Slot(f, Monday, 9).ToolTipText)
+            Assert.Equal("", Slot(f, Monday, 13).ToolTipText)
+            ' Tuesday's deviation takes the place of its rota: 13-17 instead of 08-12.
+            Assert.StartsWith("TURNUSABWEICHUNG" & Environment.NewLine & "Zeit:        13:00-17:00", Slot(f, Monday.AddDays(1), 14).ToolTipText)
+            Assert.StartsWith("TURNUSABWEICHUNG" & Environment.NewLine & "Abwesenheit: UNGEPLANT", Slot(f, Monday.AddDays(1), 9).ToolTipText)
+            Assert.StartsWith("GANZT. ABWESENHEIT" & Environment.NewLine & "Abwesenheit: Krank", Slot(f, Monday.AddDays(2), 9).ToolTipText)
+
+            ' Thursday and Friday selected, "Abwesenheit erstellen..." from the context menu.
+            f.dgDienstplan.CurrentCell = Slot(f, Monday.AddDays(3), 9)
+            Slot(f, Monday.AddDays(4), 10).Selected = True
+            f.miNewVacFromCells.PerformClick()
+
+            Assert.Equal({Monday.AddDays(3), Monday.AddDays(4)}, DialogDays)
+            Dim planned = Absences.Absences.GetByUserId(Uid).Single(Function(a) a.AbsenceID = Chronos.Enums.GrundID.Urlaub)
+            Assert.Equal({Monday.AddDays(3), Monday.AddDays(4)}, {planned.Begin, planned.End})
+            ' The roster was loaded again and shows it.
+            Assert.StartsWith("GANZT. ABWESENHEIT" & Environment.NewLine & "Abwesenheit: Urlaub", Slot(f, Monday.AddDays(4), 9).ToolTipText)
+            Assert.Empty(MessageTexts)
+        End Using
+    End Sub
+
+    Private DialogDays As Date()
+    Private DialogSeen As Date
+    Private ReadOnly MessageTexts As New List(Of String)
+
+    ''' <summary>
+    ''' Message boxes are noted and closed; the absence dialog, once it shows the days of the cells,
+    ''' saves them as leave.
+    ''' </summary>
+    Private Sub AnswerDialogs(sender As Object, e As EventArgs)
+        For Each m In Application.OpenForms.OfType(Of Base.frmMsgForm).Where(Function(x) x.Visible).ToList
+            MessageTexts.Add(m.Controls.Find("lblText", True).Single.Text)
+            m.Close()
+        Next
+        Dim d = Application.OpenForms.OfType(Of frmAbwesenheitEdit).FirstOrDefault(Function(x) x.Visible)
+        If d Is Nothing Then Exit Sub
+        If DialogDays IsNot Nothing Then
+            d.Close() ' still open: saving was refused
+            Exit Sub
+        End If
+        ' The days are put in once the dialog is shown; it is answered at the latest after 5 s.
+        If DialogSeen = Date.MinValue Then DialogSeen = Now
+        If d.dtpEnde.Value.Date <> Monday.AddDays(4) AndAlso Now < DialogSeen.AddSeconds(5) Then Exit Sub
+        DialogDays = {d.dtpBeginn.Value.Date, d.dtpEnde.Value.Date}
+        d.cbGrund.SelectedValue = CInt(Chronos.Enums.GrundID.Urlaub)
+        d.cmdSpeichern.PerformClick()
+    End Sub
+
+    ''' <summary>The employee's cell of the hour column starting at hour on day.</summary>
+    Private Shared Function Slot(f As frmDienstplanV2, day As Date, hour As Integer) As DataGridViewCell
+        Dim row = f.dgDienstplan.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(frmDienstplanV2.enDG.mID).Value) = Uid)
+        Dim col = f.dgDienstplan.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.Index >= frmDienstplanV2.enDG.AutoTablesBeginn AndAlso CDate(c.Tag) = day AndAlso c.HeaderText = hour.ToString("00"))
+        Return row.Cells(col.Index)
+    End Function
+End Class
