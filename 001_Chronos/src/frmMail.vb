@@ -121,7 +121,7 @@ Public Class frmMail
                                 If strFullname <> String.Empty Then strNachname = strFullname
                             End If
 
-                            Chronos.NewDT.Mail.mdlNewDT_Mail.GetMailReceivers_AddRow(prv_dtEmpfaenger, iUserID, strVorname, strNachname)
+                            Chronos.NewDT.Mail.mdlNewDT_Mail.GetMailReceivers_AddRow(prv_dtEmpfaenger, iUserID, strNachname, strVorname)
                             txtEmpfaenger.Text = txtAbsender.Text
                         Else
                             txtEmpfaenger.Text = String.Empty
@@ -130,7 +130,7 @@ Public Class frmMail
                             Dim lstReceiver As List(Of Mails.ContactReceiver) = Mails.ContactReceiver.GetList(_MailID)
                             For Each receiver As Mails.ContactReceiver In lstReceiver
                                 If receiver.UserId <> iUserID Then
-                                    Chronos.NewDT.Mail.mdlNewDT_Mail.GetMailReceivers_AddRow(prv_dtEmpfaenger, receiver.UserId, receiver.Vorname, receiver.Nachname)
+                                    Chronos.NewDT.Mail.mdlNewDT_Mail.GetMailReceivers_AddRow(prv_dtEmpfaenger, receiver.UserId, receiver.Nachname, receiver.Vorname)
                                     txtEmpfaenger.Text += ";" & receiver.Vorname & " " & receiver.Nachname
                                 End If
                             Next

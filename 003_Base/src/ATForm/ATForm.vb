@@ -85,8 +85,8 @@ Public Class ATForm : Inherits Form
     Private prv_EdgeCursor As Boolean
 
     Public Sub New()
-        ' The designer's InitializeComponent runs after this and sets values that raise the forms'
-        ' change handlers; they skip until the form loads.
+        ' The designer's InitializeComponent and the form's Load set values that raise the forms'
+        ' change handlers; they skip until the form is shown.
         ATFormReloading = True
         lblTitle.Font = New Font(Font, FontStyle.Bold)
         lblTitle.ForeColor = ColorTable.Foreground.Form_Title
@@ -273,9 +273,9 @@ Public Class ATForm : Inherits Form
 #End Region
 
 #Region "Overrides"
-    Protected Overrides Sub OnLoad(e As EventArgs)
+    Protected Overrides Sub OnShown(e As EventArgs)
         ATFormReloading = False
-        MyBase.OnLoad(e)
+        MyBase.OnShown(e)
     End Sub
 
     Protected Overrides Sub OnTextChanged(e As EventArgs)

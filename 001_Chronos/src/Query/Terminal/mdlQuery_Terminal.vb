@@ -1098,7 +1098,7 @@ Module mdlQuery_Terminal
                     ElseIf Turnus?.Lines.Count > 1 Then
                         Dim turLines As List(Of TurnusLine) = Turnus.GetTurnusLines(Datum)
                         If turLines?.Count > 1 Then
-                            pauseTime = Turnus.Lines(1).Begin - Turnus.Lines(0).End
+                            pauseTime = turLines(1).Begin - turLines(0).End
                         End If
                     End If
                     ' A gap under 30 minutes is not accepted as a dynamic break. The statutory
