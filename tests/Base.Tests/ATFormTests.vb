@@ -33,7 +33,12 @@ Public Class ATFormTests
     <Fact>
     Public Sub ChangeHandlersSkipWhileTheFormReloads()
         Using frm As New frmFilter With {.Text = "Abteilungen verwalten"}
+            ' Values set before the form is shown (designer, Load) do not run the handlers either.
+            frm.cbFilter.Items.AddRange({"Alle", "Aktiv"})
+            frm.cbFilter.SelectedIndex = 0
+            AddHandler frm.Load, Sub() frm.cbFilter.SelectedIndex = 1
             frm.Show()
+            Assert.Equal(0, frm.FilterRuns)
             frm.ReloadForm()
             Assert.Equal(0, frm.FilterRuns)
             frm.cbFilter.SelectedIndex = 2
