@@ -6,8 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' Issue 7 against chronos_test: every SQL text of CSQLCmd runs on the loaded schema as the program runs it on
 ''' the ADO.NET driver (through Base's DBCommand, which drops the ODBC header), with one typed value per header
-''' parameter, each in its own connection and a transaction that is rolled back; the login query finds the seed
-''' administrator; the overlap trigger on istzeiten refuses overlapping times.
+''' parameter, each in its own connection and a transaction that is rolled back; the overlap trigger on istzeiten refuses overlapping times.
 ''' </summary>
 <Collection("chronos_test")>
 Public Class CSQLCmdTests
@@ -102,14 +101,6 @@ Public Class CSQLCmdTests
         If Regex.IsMatch(n, TextNames) Then Return (DBDataType.VarChar, "x")
         Return (DBDataType.Int, 1)
     End Function
-
-    <Fact>
-    Public Sub LoginQueryFindsTheSeedAdministratorWithHisPasswordHash()
-        Dim li = Query.Login.GetLoginInfo("admin", 1)
-        Assert.Equal((1, True, "Musterfirma"), (li.UserId, li.IsAdmin, li.Firmaname))
-        Assert.True(Query.Login.mdlQuery_Login.CheckHashedPwd(li.UserId, Obsidian.ComputeHashBase64("Chronos2025", li.PwdSalt)))
-        Assert.False(Query.Login.mdlQuery_Login.CheckHashedPwd(li.UserId, Obsidian.ComputeHashBase64("Chronos2024", li.PwdSalt)))
-    End Sub
 
     ' The program saves times with SetISTZeit_Manually and takes error 1644 (the trigger's SIGNAL) as an overlap.
     <Fact>

@@ -117,35 +117,6 @@ Public Class OutsideServersTests
 
 #Region "Helpers"
 
-    ''' <summary>The program's start against chronos_test (settings file, connection, edition, main window); the settings file is put back.</summary>
-    Private Shared Sub RunProgram(test As Action(Of frmMain))
-        Dim shipped = File.ReadAllText(mdlConfig.IniPath)
-        mdlConfig.LoadIni()
-        Base.Database.ConnStr.ConnStr.DB = "chronos_test"
-        Base.Database.Database.Connection = Base.Database.Database.CreateNewConnection()
-        Edition.Load()
-        CurrentUser.IsLoggedOn = False
-        Dim main As New frmMain With {.IsInitialized = True}
-        GUI.mdlnterface.MDIParent = main
-        Try
-            main.Show()
-            GUI.mdlnterface.RefreshInterface()
-            test(main)
-        Finally
-            main.Dispose()
-            File.WriteAllText(mdlConfig.IniPath, shipped)
-            mdlConfig.LoadIni()
-        End Try
-    End Sub
-
-    Private Shared Sub Login(main As frmMain, user As String, password As String)
-        Dim f = main.OpenMDIChild_Once(New frmLogin)
-        f.Controls.Find("txtUsername", True).Single.Text = user
-        f.Controls.Find("txtPassword", True).Single.Text = password
-        Messages(Sub() f.Controls.Find("cmdLogin", True).OfType(Of Button).Single.PerformClick())
-        Assert.True(CurrentUser.IsLoggedOn)
-    End Sub
-
     ''' <summary>Runs action, which shows the window T as a dialog; look sees it once it is shown, then it is closed.</summary>
     Private Shared Sub WhileShown(Of T As Form)(action As Action, look As Action(Of T))
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 100}
@@ -163,29 +134,6 @@ Public Class OutsideServersTests
             tmr.Dispose()
         End Try
     End Sub
-
-    ''' <summary>The texts of the message boxes shown while action runs; each is answered with Ja, OK or Weiter.</summary>
-    Private Shared Function Messages(action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.OfType(Of frmMsgForm)().Where(Function(x) x.Visible).ToList
-                                     texts.Add(f.Controls.Find("lblText", True).Single.Text)
-                                     Buttons(f).First(Function(b) b.Visible AndAlso {"Ja", "OK", "Weiter"}.Contains(b.Text)).PerformClick()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
-        Return texts
-    End Function
-
-    Private Shared Function Buttons(parent As Control) As IEnumerable(Of Button)
-        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is Button, {DirectCast(c, Button)}, Buttons(c)))
-    End Function
 
 #End Region
 
