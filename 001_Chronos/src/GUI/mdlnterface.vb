@@ -8,7 +8,7 @@ Namespace GUI
         Public MDIParent As frmMain
 
         ''' <summary>
-        ''' Adminmodus (Info › Dalvifen Network): gilt als Systemadministrator, ohne Sperr- und
+        ''' Adminmodus (Menüpunkt miPromoteSysAdm): gilt als Systemadministrator, ohne Sperr- und
         ''' Passwortprüfung beim Anmelden.
         ''' </summary>
         Public GodMode As Boolean
