@@ -95,8 +95,9 @@ Namespace WaitFor
                             If verbose Then Console.WriteLine("Waiting for {0}...", runningProcess.ProcessName)
 
                             ' Each instance gets the full timeout in turn. Example: 3 instances at
-                            ' 15000 ms can block for up to 45 s.
-                            If runningProcess.WaitForExit(timeOut) Then
+                            ' 15000 ms can block for up to 45 s. HasExited is polled because
+                            ' Mono's WaitForExit returns at once for a process it did not start.
+                            If Threading.SpinWait.SpinUntil(Function() runningProcess.HasExited, timeOut) Then
                                 If verbose Then Console.WriteLine("{0} terminated itself...", runningProcess.ProcessName)
 
                             Else
@@ -105,11 +106,11 @@ Namespace WaitFor
                                 'try to kill it after the timeout
                                 If killProcess Then
                                     If verbose Then Console.WriteLine("Killing {0}...", runningProcess.ProcessName)
-                                    ' Kill returns before the process is gone, so HasExited read
-                                    ' right after can still be False for a dying process. Kill
-                                    ' throws if access is denied or the process already ended.
+                                    ' Kill returns before the process is gone, so HasExited is
+                                    ' polled again. Kill throws if access is denied or the process
+                                    ' already ended.
                                     runningProcess.Kill()
-                                    If runningProcess.HasExited Then
+                                    If Threading.SpinWait.SpinUntil(Function() runningProcess.HasExited, timeOut) Then
                                         If verbose Then Console.WriteLine("{0} successfully killed...", runningProcess.ProcessName)
                                     Else
                                         If verbose Then Console.WriteLine("Failed to kill {0}...", runningProcess.ProcessName)
