@@ -69,8 +69,8 @@ Public Class ApoSMS
     End Function
 
     Public Shared Function Send(Empfaenger As String, Message As String) As String
-        ' Recipient and message are inserted into the query string exactly as given.
-        Dim fullURL As String = String.Format(If(mdlConfig.URL_ApoSMS_Send = "", "https://www.ApoSMS.net/send.php", mdlConfig.URL_ApoSMS_Send) & "?action=send&dp=dll&us={0}&pa={1}&tl={2}&tx={3}", _strUser, _strPWD, Empfaenger, Message)
+        ' The message is escaped, so that "&" or "#" in the text does not cut it short.
+        Dim fullURL As String = String.Format(If(mdlConfig.URL_ApoSMS_Send = "", "https://www.ApoSMS.net/send.php", mdlConfig.URL_ApoSMS_Send) & "?action=send&dp=dll&us={0}&pa={1}&tl={2}&tx={3}", _strUser, _strPWD, Empfaenger, Uri.EscapeDataString(Message))
         Return Send(fullURL)
     End Function
 

@@ -592,6 +592,8 @@ Public Class frmTerminkalender
           appointment.IsSaved = True
         End If
       Next
+      ' New items get their IDs from the database, so later edits update them instead of inserting them again.
+      ReloadForm()
 
       tscmdSave.Enabled = True
       tscmdRefresh.Enabled = True

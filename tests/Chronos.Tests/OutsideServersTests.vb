@@ -70,7 +70,7 @@ Public Class OutsideServersTests
                                               main.miApoSMS.PerformClick()
                                               Dim f = main.MdiChildren.OfType(Of frmApoSMS).Single
                                               f.txtPhonenumber.Text = "+43 664 1234567"
-                                              f.txtBody.Text = "Dienstbeginn morgen 7 Uhr"
+                                              f.txtBody.Text = "Dienstbeginn morgen 7 Uhr & Teamsitzung"
                                               Return Messages(Sub() f.tscmdSend.PerformClick())
                                           End Function
                                Assert.Equal({"Fehler: Benutzername oder Passwort falsch."}, send("sms2024"))
@@ -78,7 +78,7 @@ Public Class OutsideServersTests
 
                                Assert.Equal({"SMS an +436641234567 versendet (Nr. 1)."}, send("sms2025"))
                                Dim sms = File.ReadAllLines(Path.Combine(server.Out, "sms.log")).Single
-                               Assert.Contains("""an"": ""+436641234567"", ""text"": ""Dienstbeginn morgen 7 Uhr""", sms)
+                               Assert.Contains("""an"": ""+436641234567"", ""text"": ""Dienstbeginn morgen 7 Uhr & Teamsitzung""", sms)
                            Finally
                                ChronosTestDb.Exec("UPDATE firma SET ApoSMS_User='', ApoSMS_Pwd='' WHERE ID=1")
                            End Try

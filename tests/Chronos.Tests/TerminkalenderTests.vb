@@ -53,6 +53,8 @@ Public Class TerminkalenderTests
             ChronosTestDb.Exec("UPDATE firma SET Edition=@p1 WHERE ID=@p0", CompanyId, CInt(SoftwareEdition.Professional))
             Edition.Load()
             Assert.Empty(Answer(Sub() f.tscmdSave.PerformClick()))
+            ' After the save the appointment carries its row's ID, so a later edit updates that row.
+            Assert.True(cal.Items.Single(Function(i) i.Text = "Teambesprechung").ItemID > 0)
 
             f.tscmdRefresh.PerformClick()
             Dim loaded = Assert.Single(cal.Items.Where(Function(i) i.ItemID > 0))
