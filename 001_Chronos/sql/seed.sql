@@ -77,14 +77,14 @@ INSERT IGNORE INTO taetigkeit (ID, FirmaID, Name, Kurz, Farbe, Bereitschaft, Dat
 
 -- Logins: admin / Chronos2025 (administrator of company 1) and benutzer / Benutzer2025.
 -- PwdHash is what LoginHelper.ConfirmPassword checks: Base64(SHA-256(UTF-8 password + salt bytes)),
--- PwdSalt is Base64 of 32 non-zero random bytes (Obsidian.CreateSaltBase64). Passwort only needs
--- to be non-empty for the login query; a password change writes it anew.
+-- PwdSalt is Base64 of 32 non-zero random bytes (Obsidian.CreateSaltBase64). Passwort holds the password as
+-- the program writes it (String.Crypt); GetPasswort decrypts it for the password dialog and the employee editor.
 INSERT IGNORE INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum,
                                 Benutzername, Passwort, PwdSalt, PwdHash, DateUpdate, DateCreate) VALUES
-    (1, 1, 'Administrator', 'Chronos', 1, 1, 1, MAKEDATE(YEAR(CURDATE()), 1), 'admin', '-',
+    (1, 1, 'Administrator', 'Chronos', 1, 1, 1, MAKEDATE(YEAR(CURDATE()), 1), 'admin', '7izLPhpezuwlPATG1yE/aidj1rAAoOhqp/L0YyT4ezM=',
      'G2LPlqFgn0e9sD4QEz2NlC2p4cjSTZ1elleGEpa3HUU=',
      TO_BASE64(UNHEX(SHA2(CONCAT('Chronos2025', FROM_BASE64('G2LPlqFgn0e9sD4QEz2NlC2p4cjSTZ1elleGEpa3HUU=')), 256))), NOW(), NOW()),
-    (2, 1, 'Muster', 'Max', 1, 2, 1, MAKEDATE(YEAR(CURDATE()), 1), 'benutzer', '-',
+    (2, 1, 'Muster', 'Max', 1, 2, 1, MAKEDATE(YEAR(CURDATE()), 1), 'benutzer', 'xM8yedlzCXzDC2H7HUp8C5ycVihmV4fDBtYtN9CDJIk=',
      'L2edMLcr9RU846jakOjHA+zjk8l22Z4sXinatjB5HD4=',
      TO_BASE64(UNHEX(SHA2(CONCAT('Benutzer2025', FROM_BASE64('L2edMLcr9RU846jakOjHA+zjk8l22Z4sXinatjB5HD4=')), 256))), NOW(), NOW());
 INSERT IGNORE INTO admin (AdminFirmaID, MitarbeiterID) VALUES (1, 1);

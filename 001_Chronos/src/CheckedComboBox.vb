@@ -104,7 +104,7 @@ Public Class CheckedComboBox
     End Sub
 
     Public Function GetCheckedItems() As List(Of CCBoxItem)
-        Return lstItems.CheckedItems.Cast(Of CCBoxItem).ToList
+        Return lstItems.Items.Cast(Of CCBoxItem).Where(Function(item, i) If(prv_PendingCheck IsNot Nothing AndAlso i = prv_PendingCheck.Index, prv_PendingCheck.NewValue = CheckState.Checked, lstItems.GetItemChecked(i))).ToList
     End Function
 
     Public Function GetCheckedValues() As List(Of Integer)
@@ -163,11 +163,15 @@ Public Class CheckedComboBox
     End Sub
 
     ''' <summary>
-    ''' ItemCheck comes before the tick changes, so the entry at index counts with its new state.
+    ''' ItemCheck comes before the tick changes, so the entry at index counts with its new state,
+    ''' also in GetCheckedItems while TextChanged reports the change.
     ''' </summary>
     Private Sub lstItems_ItemCheck(sender As Object, e As ItemCheckEventArgs)
+        prv_PendingCheck = e
         ShowCheckedNames(e.Index, e.NewValue)
+        prv_PendingCheck = Nothing
     End Sub
+    Private prv_PendingCheck As ItemCheckEventArgs
 
     Private Sub ShowCheckedNames(index As Integer, newValue As CheckState)
         Dim names As New List(Of String)

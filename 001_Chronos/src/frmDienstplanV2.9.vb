@@ -186,6 +186,13 @@ Partial Public Class frmDienstplanV2
         QueueReload()
     End Sub
 
+    ''' <summary>
+    ''' Mono ticks no item with a submenu on a click (Windows does), so these two are ticked here.
+    ''' </summary>
+    Private Sub OptionsWithSubmenu_Click(sender As Object, e As EventArgs) Handles mickMemos.Click, mickFuncSum.Click
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then DirectCast(sender, ToolStripMenuItem).Checked = Not DirectCast(sender, ToolStripMenuItem).Checked
+    End Sub
+
     Private Sub miDayNoonEdit_CheckedChanged(sender As Object, e As EventArgs) Handles miDayNoonEdit.CheckedChanged
         dgDienstplan.Invalidate()
     End Sub

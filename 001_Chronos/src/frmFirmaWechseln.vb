@@ -43,8 +43,9 @@ Public Class frmFirmaWechseln
 
         Dim main = GUI.mdlnterface.MDIParent
         If main IsNot Nothing Then
+            ' Dispose wie Fenster › Alle schließen: Close übergeht Mono bei Fenstern, die dieser Dialog sperrt.
             For Each f In main.MdiChildren
-                f.Close()
+                f.Dispose()
             Next
             If main.MdiChildren.Any(Function(f) f.Visible) Then Return False
         End If

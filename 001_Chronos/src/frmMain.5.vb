@@ -80,6 +80,7 @@ Partial Public Class frmMain
             lnk.Save()
         Else
             Dim launcher = Path.Combine(location, description & ".desktop")
+            Directory.CreateDirectory(location)
             File.WriteAllLines(launcher, {"[Desktop Entry]", "Type=Application", "Name=" & description, $"Exec=mono ""{exePath}"" {arguments}", "Path=" & Path.GetDirectoryName(exePath)})
         End If
     End Sub

@@ -329,16 +329,16 @@ Partial Public Class frmMitarbeiter
                 qEmployees = Employees.AsEnumerable
             End If
 
-            ' Holds the checked function names. Only employees whose function is checked stay, so
+            ' Holds the checked function IDs. Only employees whose function is checked stay, so
             ' with nothing checked the list is empty.
-            Dim uncheckedFunctionNames = ccbFunctionFilter.GetCheckedNames
-            qEmployees = qEmployees.Where(Function(emp) uncheckedFunctionNames.Contains(emp.FunktionName))
+            Dim checkedFunctionIds = ccbFunctionFilter.GetCheckedValues
+            qEmployees = qEmployees.Where(Function(emp) checkedFunctionIds.Contains(emp.FunktionId))
 
             ' Departments filter only when the company has departments switched on. The change
             ' handler checks the column's visibility instead.
             If Settings.Settings.Companys(CompanyId).ActivateDepartments Then
-                Dim departmentNames = ccbDepartmentsFilter.GetCheckedNames
-                qEmployees = qEmployees.Where(Function(emp) departmentNames.Contains(emp.AbteilungName))
+                Dim departmentIds = ccbDepartmentsFilter.GetCheckedValues
+                qEmployees = qEmployees.Where(Function(emp) departmentIds.Contains(emp.AbteilungId))
             End If
 
             ' Employees itself is never filtered; the grid gets a new list each time, and the

@@ -195,7 +195,7 @@ Public Class frmSollOhneTurnusEdit
         Set(value As Integer)
             prv_TurAbw_RepID = value
             Dim eMode As AppearanceMode = AppearanceMode.Repeating
-            cbAppearance.SelectedValue = eMode
+            cbAppearance.SelectedValue = CInt(eMode)
         End Set
     End Property
 

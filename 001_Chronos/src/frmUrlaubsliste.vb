@@ -150,7 +150,7 @@ Public Class frmUrlaubsliste
                         .DefaultCellStyle.Format = "F2" ' => 2 Stellen nach d.P
                         .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         .DefaultCellStyle.NullValue = "N/A"
-                        .DefaultCellStyle.Font = New Font(.InheritedStyle.Font, FontStyle.Bold)
+                        .DefaultCellStyle.Font = New Font(If(.InheritedStyle.Font, dgUrlaubsliste.DefaultCellStyle.Font), FontStyle.Bold) ' Mono: InheritedStyle erbt die Schrift des Grids nicht
                     End With
 
                     'https://support.microsoft.com/en-us/kb/968726
