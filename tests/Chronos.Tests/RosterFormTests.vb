@@ -59,7 +59,30 @@ Public Class RosterFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CyclicDeviationDialogAndSubmenuOptionsWork()
+        Using f As New frmDienstplanV2, tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler tmr.Tick, AddressOf AnswerDialogs
+            tmr.Start()
+            f.LoadTimePeriod(Monday)
+            f.Show()
+            Application.DoEvents()
+            ' "Zyklische Turnusabweichung erstellen..." on Thursday opens the dialog in repeating mode.
+            f.dgDienstplan.CurrentCell = Slot(f, Monday.AddDays(3), 9)
+            f.miPlanZylTurAbw.PerformClick()
+            Assert.Equal({CInt(frmSollOhneTurnusEdit.AppearanceMode.Repeating), Uid, Monday.AddDays(3)}, CyclicDialog)
+            ' The options with a submenu tick on a click and switch their setting.
+            Dim was = {f.mickMemos.Checked, f.mickFuncSum.Checked}
+            f.mickMemos.PerformClick()
+            f.mickFuncSum.PerformClick()
+            Assert.Equal({Not was(0), Not was(1)}, {f.mickMemos.Checked, f.mickFuncSum.Checked})
+            Assert.Equal({Not was(0), Not was(1)}, {CurrentUser.Settings.Dienstplan.PlannerNotes, CurrentUser.Settings.Dienstplan.FuncSum})
+            Assert.Empty(MessageTexts)
+        End Using
+    End Sub
+
     Private DialogDays As Date()
+    Private CyclicDialog As Object()
     Private DialogSeen As Date
     Private ReadOnly MessageTexts As New List(Of String)
 
@@ -71,6 +94,10 @@ Public Class RosterFormTests
         For Each m In Application.OpenForms.OfType(Of Base.frmMsgForm).Where(Function(x) x.Visible).ToList
             MessageTexts.Add(m.Controls.Find("lblText", True).Single.Text)
             m.Close()
+        Next
+        For Each c In Application.OpenForms.OfType(Of frmSollOhneTurnusEdit).Where(Function(x) x.Visible AndAlso Not x.IsBusy).ToList
+            CyclicDialog = {CInt(c.cbAppearance.SelectedValue), c.UserId, c.dtpBegin.Value.Date}
+            c.cmdCancel.PerformClick()
         Next
         Dim d = Application.OpenForms.OfType(Of frmAbwesenheitEdit).FirstOrDefault(Function(x) x.Visible)
         If d Is Nothing Then Exit Sub
