@@ -55,6 +55,22 @@ Public Class LoginTests
                        ' The autostart opens the time terminal (on unless the user turned it off).
                        Assert.Contains(main.MdiChildren, Function(f) TypeOf f Is frmZeitterminalV2)
 
+                       ' Optionen › Loginlink erstellen takes the login's password (typed from Application.Idle) and puts a starter on the desktop.
+                       Dim typed = False
+                       Dim typePassword As EventHandler = Sub()
+                                                              Dim d = Application.OpenForms.OfType(Of frmPasswortDialog).SingleOrDefault(Function(x) x.Visible)
+                                                              If d Is Nothing OrElse typed Then Return
+                                                              typed = True
+                                                              d.txtPWD.Text = "Chronos2025"
+                                                              d.cmdSpeichern.PerformClick()
+                                                              d.Close()
+                                                          End Sub
+                       AddHandler Application.Idle, typePassword
+                       Dim link = Assert.Single(Messages(Sub() Item(main, "LoginlinkErstellenToolStripMenuItem").PerformClick()))
+                       RemoveHandler Application.Idle, typePassword
+                       Assert.EndsWith("' wurde auf dem Desktop erstellt.", link)
+                       IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), link.Split("'"c)(1) & ".desktop"))
+
                        ' Programm › Abmelden, answered with Ja: every window closes and the login is back.
                        Dim texts = Messages(Sub() Item(main, "miLogoff").PerformClick())
                        Assert.Contains("Beim Abmelden werden alle offenen Fenster geschlossen.", texts)

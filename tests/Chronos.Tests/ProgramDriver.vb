@@ -12,8 +12,8 @@ Friend Module ProgramDriver
         Assert.True(mdlConfig.LoadIni())
         Base.Database.ConnStr.ConnStr.DB = "chronos_test"
         Base.Database.Database.Connection = Base.Database.Database.CreateNewConnection()
-        Edition.Load()
         CurrentUser.IsLoggedOn = False
+        Edition.Load()
         Dim main As New frmMain With {.IsInitialized = True}
         GUI.mdlnterface.MDIParent = main
         Try

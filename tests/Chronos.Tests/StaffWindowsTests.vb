@@ -132,6 +132,33 @@ Public Class StaffWindowsTests
     End Sub
 
     <Fact>
+    Public Sub EmployeeListShowsAnEmployeeWithoutFunctionUntilItsFilterEntryIsUnticked()
+        ChronosTestDb.Use()
+        ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID=91301; INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, FunktionID, AbteilungID) VALUES (91301, 1, 'Ohne', 'Ulla', 0, 1)")
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           ' Verwaltung › Mitarbeiter: Ulla has no function and is listed.
+                           Assert.Empty(Messages(Sub()
+                                                     Item(main, "miMember").PerformClick()
+                                                     For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                                 End Sub))
+                           Dim f = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                           Dim listed = Function() f.dgMembersList.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.DataBoundItem IsNot Nothing AndAlso CType(r.DataBoundItem, Object).Nachname = "Ohne")
+                           Assert.Equal(1, listed())
+                           ' Unticking the empty function's entry takes her out of the list at once.
+                           Dim leer = f.ccbFunctionFilter.Items.Cast(Of CCBoxItem).ToList.FindIndex(Function(c) c.Value = 0)
+                           f.ccbFunctionFilter.SetItemChecked(leer, False)
+                           Assert.Equal(0, listed())
+                           f.ccbFunctionFilter.SetItemChecked(leer, True)
+                       End Sub)
+        Finally
+            ChronosTestDb.Use()
+            ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID=91301")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PickersReturnTheTickedEmployees()
         LogOn(OtherUid, True)
         ' Kopieren von...: every company of the group is listed.
