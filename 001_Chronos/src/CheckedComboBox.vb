@@ -54,7 +54,7 @@ Public Class CheckedComboBox
                 If row.RowState = DataRowState.Deleted Then Continue For
                 lstItems.Items.Add(New CCBoxItem(row(nameCol).ToString, CInt(row(0))), True)
             Next
-            ShowCheckedNames(-1, CheckState.Indeterminate)
+            ShowCheckedNames()
         End Set
     End Property
     Private prv_DataSource As Object
@@ -163,22 +163,18 @@ Public Class CheckedComboBox
     End Sub
 
     ''' <summary>
-    ''' ItemCheck comes before the tick changes, so the entry at index counts with its new state,
-    ''' also in GetCheckedItems while TextChanged reports the change.
+    ''' ItemCheck comes before the tick changes, so GetCheckedItems counts the entry with its new
+    ''' state while the text is shown and TextChanged reports the change.
     ''' </summary>
     Private Sub lstItems_ItemCheck(sender As Object, e As ItemCheckEventArgs)
         prv_PendingCheck = e
-        ShowCheckedNames(e.Index, e.NewValue)
+        ShowCheckedNames()
         prv_PendingCheck = Nothing
     End Sub
     Private prv_PendingCheck As ItemCheckEventArgs
 
-    Private Sub ShowCheckedNames(index As Integer, newValue As CheckState)
-        Dim names As New List(Of String)
-        For i As Integer = 0 To lstItems.Items.Count - 1
-            If If(i = index, newValue = CheckState.Checked, lstItems.GetItemChecked(i)) Then names.Add(lstItems.GetItemText(lstItems.Items(i)))
-        Next
-        Text = String.Join(ValueSeparator, names)
+    Private Sub ShowCheckedNames()
+        Text = String.Join(ValueSeparator, GetCheckedItems.Select(Function(item) lstItems.GetItemText(item)))
     End Sub
 #End Region
 
