@@ -174,6 +174,39 @@ Public Class AdminWindowsTests
         End Try
     End Sub
 
+    ''' <summary>Programm › Betrieb wechseln, modal over the main window, closes the old company's open windows.</summary>
+    <Fact>
+    Public Sub BetriebWechselnFromTheMenuClosesTheOpenWindows()
+        ChronosTestDb.Exec("INSERT IGNORE INTO admin (AdminFirmaID, MitarbeiterID) VALUES (960, 1)")
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           Item(main, "miMember").PerformClick()
+                           Assert.NotEmpty(main.MdiChildren)
+                           Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+                           AddHandler tmr.Tick, Sub()
+                                                    Dim f = Application.OpenForms.OfType(Of frmFirmaWechseln).FirstOrDefault(Function(x) x.Visible)
+                                                    If f Is Nothing Then Return
+                                                    Dim row = Ctl(Of DataGridView)(f, "dgFirmen").Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CInt(r.Cells(0).Value) = 960)
+                                                    If row Is Nothing Then Return
+                                                    tmr.Stop()
+                                                    row.DataGridView.CurrentCell = row.Cells(2)
+                                                    Click(f, "cmdWechseln")
+                                                    If f.DialogResult <> DialogResult.OK Then f.Close()
+                                                End Sub
+                           tmr.Start()
+                           Assert.Empty(Messages(Sub() Item(main, "miFirmaWechseln").PerformClick()))
+                           tmr.Dispose()
+                           Assert.Equal(960, CurrentUser.CompanyID)
+                           Assert.Empty(main.MdiChildren)
+                       End Sub)
+        Finally
+            CurrentUser.IsLoggedOn = False
+            CurrentUser.CompanyID = 1
+            Edition.Load()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AdminSettingsWritesTheSettingsFile()
         Dim shipped = IO.File.ReadAllText(mdlConfig.IniPath)
