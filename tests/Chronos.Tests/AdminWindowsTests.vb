@@ -247,19 +247,10 @@ Public Class AdminWindowsTests
     ''' <summary>The texts of the message boxes shown while action runs; each is closed.</summary>
     Private Shared Function Messages(action As Action) As List(Of String)
         Dim texts As New List(Of String)
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each m In Application.OpenForms.OfType(Of Base.frmMsgForm)().Where(Function(x) x.Visible).ToList
-                                     texts.Add(m.Controls.Find("lblText", True).Single.Text)
-                                     m.Close()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
+        Answer(Of Base.frmMsgForm)(action, Sub(m)
+                                              texts.Add(m.Controls.Find("lblText", True).Single.Text)
+                                              m.Close()
+                                          End Sub)
         Return texts
     End Function
 

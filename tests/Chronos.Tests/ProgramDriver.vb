@@ -38,11 +38,20 @@ Friend Module ProgramDriver
     ''' <summary>The texts of the message boxes shown while action runs; each is answered with Ja, OK or Weiter.</summary>
     Function Messages(action As Action) As List(Of String)
         Dim texts As New List(Of String)
+        Answer(Of Base.frmMsgForm)(action, Sub(f)
+                                              texts.Add(f.Controls.Find("lblText", True).Single.Text)
+                                              Descendants(f).OfType(Of Button).First(Function(b) b.Visible AndAlso {"Ja", "OK", "Weiter"}.Contains(b.Text)).PerformClick()
+                                          End Sub)
+        Return texts
+    End Function
+
+    ''' <summary>Runs action; every window of type T that shows meanwhile is handed to answer.</summary>
+    Sub Answer(Of T As Form)(action As Action, answer As Action(Of T))
+        Dim handled As New HashSet(Of Form)
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.OfType(Of Base.frmMsgForm)().Where(Function(x) x.Visible).ToList
-                                     texts.Add(f.Controls.Find("lblText", True).Single.Text)
-                                     Descendants(f).OfType(Of Button).First(Function(b) b.Visible AndAlso {"Ja", "OK", "Weiter"}.Contains(b.Text)).PerformClick()
+                                 For Each f In Application.OpenForms.OfType(Of T)().Where(Function(x) x.Visible AndAlso handled.Add(x)).ToList
+                                     answer(f)
                                  Next
                              End Sub
         tmr.Start()
@@ -51,8 +60,7 @@ Friend Module ProgramDriver
         Finally
             tmr.Dispose()
         End Try
-        Return texts
-    End Function
+    End Sub
 
     Function Descendants(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))

@@ -210,37 +210,6 @@ Public Class StaffWindowsTests
         dg.CurrentCell = dg.Rows.Cast(Of DataGridViewRow).Single(Function(r) CDate(DirectCast(r.DataBoundItem, DataRowView)("Tagesdatum")) = day).Cells(0)
     End Sub
 
-    ''' <summary>The texts of the message boxes shown while action runs; each is answered with Ja or OK.</summary>
-    Private Shared Function Messages(action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Answer(Of Base.frmMsgForm)(action, Sub(f)
-                                          texts.Add(f.Controls.Find("lblText", True).Single.Text)
-                                          Descendants(f).OfType(Of Button).First(Function(b) b.Visible AndAlso {"Ja", "OK"}.Contains(b.Text)).PerformClick()
-                                      End Sub)
-        Return texts
-    End Function
-
-    ''' <summary>Runs action; every window of type T that shows meanwhile is handed to answer.</summary>
-    Private Shared Sub Answer(Of T As Form)(action As Action, answer As Action(Of T))
-        Dim handled As New HashSet(Of Form)
-        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each f In Application.OpenForms.OfType(Of T)().Where(Function(x) x.Visible AndAlso handled.Add(x)).ToList
-                                     answer(f)
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
-    End Sub
-
-    Private Shared Function Descendants(parent As Control) As IEnumerable(Of Control)
-        Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
-    End Function
-
 #End Region
 
 End Class

@@ -79,19 +79,10 @@ Public Class TerminkalenderTests
     ''' <summary>The texts of the message boxes shown while action runs; each is answered with Nein (or OK).</summary>
     Private Shared Function Answer(action As Action) As List(Of String)
         Dim texts As New List(Of String)
-        Dim tmr As New Timer With {.Interval = 50}
-        AddHandler tmr.Tick, Sub()
-                                 For Each m In Application.OpenForms.OfType(Of Base.frmMsgForm)().Where(Function(x) x.Visible).ToList
-                                     texts.Add(m.Controls.Find("lblText", True).Single.Text)
-                                     m.Controls.Find("cmd1", True).Concat(m.Controls.Find("cmd2", True)).OfType(Of Button).First(Function(b) b.Visible AndAlso {"Nein", "OK"}.Contains(b.Text)).PerformClick()
-                                 Next
-                             End Sub
-        tmr.Start()
-        Try
-            action()
-        Finally
-            tmr.Dispose()
-        End Try
+        ProgramDriver.Answer(Of Base.frmMsgForm)(action, Sub(m)
+                                                            texts.Add(m.Controls.Find("lblText", True).Single.Text)
+                                                            m.Controls.Find("cmd1", True).Concat(m.Controls.Find("cmd2", True)).OfType(Of Button).First(Function(b) b.Visible AndAlso {"Nein", "OK"}.Contains(b.Text)).PerformClick()
+                                                        End Sub)
         Return texts
     End Function
 End Class
