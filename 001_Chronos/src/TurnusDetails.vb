@@ -152,6 +152,11 @@ Public Class TurnusDetails
         End Get
         Set(ByVal Value As Boolean)
             dgTurnusdetails.ReadOnly = Not Value
+            ' The designer's ReadOnly on the columns (Beginn, Ende, ...) gives way to the grid's
+            ' mode; .NET drops it under the read-only grid, Mono would keep it.
+            For Each col As DataGridViewColumn In dgTurnusdetails.Columns
+                col.ReadOnly = False
+            Next
             ' These columns stay read-only whatever the mode. Job names change only through the
             ' combo box.
             dgTurnusdetails.Columns(enDG.SZSum).ReadOnly = True
