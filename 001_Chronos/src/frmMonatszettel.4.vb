@@ -28,10 +28,10 @@ Partial Public Class frmMonatszettel
                     Case GrundID.Urlaub
                         ' The cells are stored back as "F2" strings. Later reads convert them to
                         ' Double again.
-                        drBC(2) = Vacation.Vacation.ToRoundedValue(drBC(2), CompanyId).ToString("F2")
-                        drBC(3) = Vacation.Vacation.ToRoundedValue(drBC(3), CompanyId).ToString("F2")
-                        drBC(4) = Vacation.Vacation.ToRoundedValue(drBC(4), CompanyId).ToString("F2")
-                        drBC(5) = Vacation.Vacation.ToRoundedValue(drBC(5), CompanyId).ToString("F2")
+                        drBC(2) = Vacation.Vacation.ToRoundedValue(CDec(drBC(2)), CompanyId).ToString("F2")
+                        drBC(3) = Vacation.Vacation.ToRoundedValue(CDec(drBC(3)), CompanyId).ToString("F2")
+                        drBC(4) = Vacation.Vacation.ToRoundedValue(CDec(drBC(4)), CompanyId).ToString("F2")
+                        drBC(5) = Vacation.Vacation.ToRoundedValue(CDec(drBC(5)), CompanyId).ToString("F2")
 
                     Case GrundID.Zeitausgleich
                     Case Else
