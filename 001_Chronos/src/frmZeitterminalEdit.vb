@@ -420,8 +420,9 @@ Public Class frmZeitterminalEdit
                 With dgEditTerminal
                     If .RowCount > 0 Then
                         ' Selecting the first row raises SelectionChanged, which fills the edit
-                        ' fields.
-                        .CurrentCell = .Rows(0).Cells(.FirstDisplayedCell.ColumnIndex)
+                        ' fields. IstZeit is the first column shown (Mono's FirstDisplayedCell is
+                        ' always Nothing).
+                        .CurrentCell = .Rows(0).Cells(enDG.IstZeit)
                         .CurrentRow.Selected = True
                     End If
                 End With
@@ -444,6 +445,8 @@ Public Class frmZeitterminalEdit
 
         'DataGridView leeren und neu mit Daten zu füllen
         dgEditTerminal.Rows.Clear()
+        ' Rows go in with Insert at the end, here and in this form's other row adds: Mono's Rows.Add
+        ' makes a first row current before it sets the values, and SelectionChanged reads empty cells.
 
         Dim rowIndex As Integer
 
@@ -470,7 +473,7 @@ Public Class frmZeitterminalEdit
 
                 ' Values are added in enDG order; times are shown as HH:mm and the row starts as
                 ' Ok.
-                dgEditTerminal.Rows.Add(r(0), r(1), r(5), r(2), r(3), r(4), Convert.ToDateTime(r(6)).ToString("HH:mm"), Convert.ToDateTime(r(7)).ToString("HH:mm"), Convert.ToDateTime(r(8)).ToString("HH:mm"), Convert.ToDateTime(r(9)).ToString("HH:mm"), r(10), JobList.ById(CInt(r(10))).Name, intGrundID, mdlPubFunc.getGrundName(intGrundID, dtISTGrundFullDay), Updated.Ok)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, r(0), r(1), r(5), r(2), r(3), r(4), Convert.ToDateTime(r(6)).ToString("HH:mm"), Convert.ToDateTime(r(7)).ToString("HH:mm"), Convert.ToDateTime(r(8)).ToString("HH:mm"), Convert.ToDateTime(r(9)).ToString("HH:mm"), r(10), JobList.ById(CInt(r(10))).Name, intGrundID, mdlPubFunc.getGrundName(intGrundID, dtISTGrundFullDay), Updated.Ok)
                 ColorizeDataGridViewRow(dgEditTerminal.Rows(dgEditTerminal.RowCount - 1), ColorTable.Background.DatagridCell_OK)
             Next
 
@@ -495,7 +498,7 @@ Public Class frmZeitterminalEdit
             For rowIndex = 0 To v1.GetUpperBound(0)
                 Dim v2 As String() = Split(v1(rowIndex), "-")
 
-                dgEditTerminal.Rows.Add(0, UserID, l1(rowIndex).Replace(".", ",").ToDouble, z1(rowIndex).Replace(".", ",").ToDouble, z2(rowIndex).Replace(".", ",").ToDouble, z3(rowIndex).Replace(".", ",").ToDouble, "", "", v2(0).Trim, v2(1).Trim, l2(rowIndex), JobList.ById(CInt(l2(rowIndex))).Name, l3(rowIndex), mdlPubFunc.getGrundName(CInt(l3(rowIndex)), dtISTGrundFullDay), Updated.Ok)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, l1(rowIndex).Replace(".", ",").ToDouble, z1(rowIndex).Replace(".", ",").ToDouble, z2(rowIndex).Replace(".", ",").ToDouble, z3(rowIndex).Replace(".", ",").ToDouble, "", "", v2(0).Trim, v2(1).Trim, l2(rowIndex), JobList.ById(CInt(l2(rowIndex))).Name, l3(rowIndex), mdlPubFunc.getGrundName(CInt(l3(rowIndex)), dtISTGrundFullDay), Updated.Ok)
             Next
 
             ckWholeDay.Checked = False
@@ -519,7 +522,7 @@ Public Class frmZeitterminalEdit
                 ' job's flags.
                 Dim kvresult = myKV.CheckForLZ(prv_Today.Date + Convert.ToDateTime(v2(0) + ":00").TimeOfDay, prv_Today.Date + Convert.ToDateTime(v2(1) + ":00").TimeOfDay, sollJob.Bereitschaft, sollJob.Turnus1)
 
-                dgEditTerminal.Rows.Add(0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, l1(rowIndex), JobList.ById(CInt(l1(rowIndex))).Name, z1(rowIndex), mdlPubFunc.getGrundName(CInt(z1(rowIndex)), dtISTGrundFullDay), Updated.Ok)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, l1(rowIndex), JobList.ById(CInt(l1(rowIndex))).Name, z1(rowIndex), mdlPubFunc.getGrundName(CInt(z1(rowIndex)), dtISTGrundFullDay), Updated.Ok)
             Next
 
             ckWholeDay.Checked = False
@@ -547,7 +550,7 @@ Public Class frmZeitterminalEdit
                 ' exclude them, and Save stays disabled until Übernehmen marks them Dirty.
                 If ckWholeDay.Checked Then upd = Updated.Not_saveable
 
-                dgEditTerminal.Rows.Add(0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, sollJob.Id, sollJob.Name, 0, mdlPubFunc.getGrundName(0, dtISTGrundFullDay), upd)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, sollJob.Id, sollJob.Name, 0, mdlPubFunc.getGrundName(0, dtISTGrundFullDay), upd)
             Next
 
             IsNotEditedYet = False
@@ -830,7 +833,7 @@ Public Class frmZeitterminalEdit
     Private Sub CreateNewRow()
         ' The state starts at 0 (Not_saveable), so Save stays disabled until the row is filled by
         ' Übernehmen.
-        dgEditTerminal.Rows.Add("0", UserID, 0, 0, 0, 0, "", "", "", "", 0, "", 0, "", 0)
+        dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, "0", UserID, 0, 0, 0, 0, "", "", "", "", 0, "", 0, "", 0)
         dgEditTerminal.CurrentCell = dgEditTerminal.Rows(dgEditTerminal.RowCount - 1).Cells(2)
         CheckIfUpdateable()
     End Sub
@@ -976,7 +979,7 @@ Public Class frmZeitterminalEdit
 
             ' Without a current row the entry is appended as a new row.
             If dgEditTerminal.CurrentRow Is Nothing Then
-                dgEditTerminal.Rows.Add("0", UserID, Convert.ToDouble(lblIST.Text), kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", txtBeginn.Text, txtEnde.Text, cbTaetigkeit.SelectedValue, cbTaetigkeit.Text, cbGrund.SelectedValue, cbGrund.Text, Updated.Dirty)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, "0", UserID, Convert.ToDouble(lblIST.Text), kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", txtBeginn.Text, txtEnde.Text, cbTaetigkeit.SelectedValue, cbTaetigkeit.Text, cbGrund.SelectedValue, cbGrund.Text, Updated.Dirty)
                 dgEditTerminal.AutoResizeColumns()
             Else
                 If txtBeginn.Text <> "" AndAlso txtEnde.Text <> "" Then
@@ -1231,7 +1234,7 @@ Public Class frmZeitterminalEdit
             RefreshForm()
             With dgEditTerminal
                 If .RowCount > 0 Then
-                    .CurrentCell = .Rows(0).Cells(.FirstDisplayedCell.ColumnIndex)
+                    .CurrentCell = .Rows(0).Cells(enDG.IstZeit)
                     .CurrentRow.Selected = True
                 End If
             End With
