@@ -374,7 +374,7 @@ Public Class GridPrinter
                 ' The padding is added once to the whole measured size, not per side. Example:
                 ' text 36.2 x 12.6 with padding 4,4 gives 40.2 x 16.6, which CInt rounds to 40
                 ' x 17. Units are those of the Graphics passed in.
-                Dim W As SizeF = printerGraphics.MeasureString(c.HeaderText, ColumnFont(c.Index)) + CType(Me.CellPadding, SizeF) 'Misst die größe 
+                Dim W As SizeF = Measure(printerGraphics, c.HeaderText, ColumnFont(c.Index)) + CType(Me.CellPadding, SizeF) 'Misst die größe 
                 Dim CurrentColumnWidth As Integer = CInt(W.Width)
                 RowHeights(0) = Math.Max(RowHeights(0), CInt(W.Height))
                 For Each r As DataGridViewRow In Datagrid.Rows
@@ -394,7 +394,7 @@ Public Class GridPrinter
                         cellData = Replace(cellData, "00:00:00", "").Trim
                     End If
 
-                    Dim s As SizeF = printerGraphics.MeasureString(cellData, ColumnFont(c.Index)) + CType(Me.CellPadding, SizeF)
+                    Dim s As SizeF = Measure(printerGraphics, cellData, ColumnFont(c.Index)) + CType(Me.CellPadding, SizeF)
                     CurrentColumnWidth = Math.Max(CurrentColumnWidth, CInt(s.Width))
                     RowHeights(r.Index + 1) = Math.Max(RowHeights(r.Index + 1), CInt(s.Height))
                 Next
@@ -496,7 +496,7 @@ Public Class GridPrinter
                 e.Graphics.DrawRectangle(Pen, r) ' Die Zellenverbindungslinien der Kopfzeile drucken
             End Using
             Dim sf As StringFormat = c.HeaderCell.InheritedStyle.Alignment.ToStringFormat
-            e.Graphics.DrawString(c.HeaderText, Font, Brushes.Black, r, sf)   ' Kopfzelle drucken
+            DrawText(e.Graphics, c.HeaderText, Font, Brushes.Black, r, sf)   ' Kopfzelle drucken
         Next
         CurrentPos.Y = CurrentPos.Y + RowHeights(0)
         ' PrintFinished is set to True in advance and only set back to False when a row does
@@ -553,7 +553,7 @@ Public Class GridPrinter
                     ElseIf IsDate(s) Then
                         s = Replace(s, "00:00:00", "").Trim
                     End If
-                    e.Graphics.DrawString(s, ColumnFont(v.ColumnIndex), New SolidBrush(v.InheritedStyle.ForeColor), Rec, sf)
+                    DrawText(e.Graphics, s, ColumnFont(v.ColumnIndex), New SolidBrush(v.InheritedStyle.ForeColor), Rec, sf)
                 End If
 
 
@@ -563,6 +563,31 @@ Public Class GridPrinter
             CurrentPos.Y = CurrentPos.Y + RowHeights(LastPrintedRow + 1)
             prv_LastPrintedRow += 1
         End While
+    End Sub
+
+    ''' <summary>
+    ''' Points per page unit for texts and pictures: 0.72 on Mono's printer graphics, else 1. Mono
+    ''' prints on a PostScript page that places texts and pictures in points whatever the page
+    ''' unit, while lines follow the page unit (1/100 inch); that page has no bounds, so its visible
+    ''' clip is empty. Where any other graphics has an empty clip, nothing shows anyway.
+    ''' </summary>
+    Public Shared Function TextScale(g As Graphics) As Single
+        Return If(g.PageUnit = GraphicsUnit.Display AndAlso g.IsVisibleClipEmpty, 0.72F, 1.0F)
+    End Function
+
+    ''' <summary>MeasureString in page units (see <see cref="TextScale"/>).</summary>
+    Private Shared Function Measure(g As Graphics, s As String, f As Font) As SizeF
+        Dim k As Single = TextScale(g)
+        Dim m As SizeF = g.MeasureString(s, f)
+        Return New SizeF(m.Width / k, m.Height / k)
+    End Function
+
+    ''' <summary>DrawString into r; on Mono's printer graphics in points, so that the layout rectangle and the text meet.</summary>
+    Private Shared Sub DrawText(g As Graphics, s As String, f As Font, b As Brush, r As RectangleF, sf As StringFormat)
+        Dim k As Single = TextScale(g)
+        If k <> 1 Then g.PageUnit = GraphicsUnit.Point
+        g.DrawString(s, f, b, New RectangleF(r.X * k, r.Y * k, r.Width * k, r.Height * k), sf)
+        If k <> 1 Then g.PageUnit = GraphicsUnit.Display
     End Sub
 
     ''' <summary>
@@ -796,19 +821,19 @@ Public Class GridPrinter
             sf.Alignment = StringAlignment.Near
             If HeaderFontLeft Is Nothing Then usingFont = f Else usingFont = HeaderFontLeft
             ' The left text starts to the right of the logo, at the logo width plus 3.
-            e.Graphics.DrawString(HeaderTextLeft, usingFont, Brushes.Black, New RectangleF(availableHeaderRect.Left + circleRectWidthHeigth + 3, availableHeaderRect.Top, availableHeaderRect.Width, availableHeaderRect.Height), sf)
+            DrawText(e.Graphics, HeaderTextLeft, usingFont, Brushes.Black, New RectangleF(availableHeaderRect.Left + circleRectWidthHeigth + 3, availableHeaderRect.Top, availableHeaderRect.Width, availableHeaderRect.Height), sf)
         End If
 
         If HeaderTextCenter.Length > 0 Then
             sf.Alignment = StringAlignment.Center
             If HeaderFontCenter Is Nothing Then usingFont = New Font(f, FontStyle.Bold) Else usingFont = HeaderFontCenter
-            e.Graphics.DrawString(HeaderTextCenter, usingFont, Brushes.Black, availableHeaderRect, sf)
+            DrawText(e.Graphics, HeaderTextCenter, usingFont, Brushes.Black, availableHeaderRect, sf)
         End If
 
         If HeaderTextRight.Length > 0 Then
             sf.Alignment = StringAlignment.Far
             If HeaderFontRight Is Nothing Then usingFont = f Else usingFont = HeaderFontRight
-            e.Graphics.DrawString(HeaderTextRight, usingFont, Brushes.Black, availableHeaderRect, sf)
+            DrawText(e.Graphics, HeaderTextRight, usingFont, Brushes.Black, availableHeaderRect, sf)
         End If
 
 
@@ -855,7 +880,7 @@ Public Class GridPrinter
         If FooterTextLeft.Length > 0 Then
             sf.Alignment = StringAlignment.Near
             If FooterFontLeft Is Nothing Then Fnt = f Else Fnt = FooterFontLeft
-            e.Graphics.DrawString(FooterTextLeft, Fnt, Brushes.Black, Rec, sf)
+            DrawText(e.Graphics, FooterTextLeft, Fnt, Brushes.Black, Rec, sf)
         End If
 
         ' Overloads without a page number pass 0, which suppresses the centre text.
@@ -864,14 +889,14 @@ Public Class GridPrinter
         If FooterTextCenter.Length > 0 AndAlso PageNumber > 0 Then
             sf.Alignment = StringAlignment.Center
             If FooterFontCenter Is Nothing Then Fnt = f Else Fnt = FooterFontCenter
-            e.Graphics.DrawString(String.Format(FooterTextCenter, PageNumber.ToString), Fnt, Brushes.Black, Rec, sf)
+            DrawText(e.Graphics, String.Format(FooterTextCenter, PageNumber.ToString), Fnt, Brushes.Black, Rec, sf)
         End If
 
         ' FooterTextRight is evaluated twice here, and each call reads the clock separately.
         If FooterTextRight().Length > 0 Then
             sf.Alignment = StringAlignment.Far
             If FooterFontRight Is Nothing Then Fnt = f Else Fnt = FooterFontRight
-            e.Graphics.DrawString(FooterTextRight(), Fnt, Brushes.Black, Rec, sf)
+            DrawText(e.Graphics, FooterTextRight(), Fnt, Brushes.Black, Rec, sf)
         End If
     End Sub
 

@@ -696,7 +696,8 @@ Partial Public Class frmDienstplanV2
         ' Scaled to the page width (never enlarged); what does not fit goes on the next page.
         Dim scale As Single = Math.Min(1.0F, area.Width / PrintImage.Width)
         Dim sliceHeight As Integer = Math.Min(PrintImage.Height - PrintedHeight, CInt(Math.Floor((area.Bottom - pos.Y) / scale)))
-        e.Graphics.DrawImage(PrintImage, New RectangleF(pos.X, pos.Y, PrintImage.Width * scale, sliceHeight * scale),
+        Dim k As Single = GridPrinter.TextScale(e.Graphics) ' Mono's printer places pictures in points
+        e.Graphics.DrawImage(PrintImage, New RectangleF(pos.X * k, pos.Y * k, PrintImage.Width * scale * k, sliceHeight * scale * k),
                              New RectangleF(0, PrintedHeight, PrintImage.Width, sliceHeight), GraphicsUnit.Pixel)
         PrintedHeight += sliceHeight
         e.HasMorePages = PrintedHeight < PrintImage.Height
