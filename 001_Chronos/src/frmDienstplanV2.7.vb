@@ -513,7 +513,12 @@ Partial Public Class frmDienstplanV2
 
                         If pdSum IsNot Nothing Then DayLine = pdSum.AbsenceReasonID.GetEnumDescription
                     ElseIf HasDevRep Then
-                        DayLine = "TODO: HasDevRepOnDay"
+                        For Each dev In member.RepDeviations
+                            If dev.IsOnDate(CurrentDay) Then
+                                If DayLine <> String.Empty Then DayLine &= Environment.NewLine
+                                DayLine &= dev(CurrentDay).ToString("HH:mm") & " - " & dev.End(CurrentDay).ToString("HH:mm")
+                            End If
+                        Next
                     ElseIf HasTurnus Then
                         For Each kv In member.Turnus
                             If kv.Day = CurrentDay Then

@@ -14,7 +14,7 @@ Public Class RosterFormTests
     Public Sub New()
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Uid)
-        For Each t In {"turnus WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "mitarbeiter WHERE ID"}
+        For Each t In {"turnus WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "sz_deviation_rep WHERE MitarbeiterID", "mitarbeiter WHERE ID"}
             ChronosTestDb.Exec("DELETE FROM " & t & "=@p0", Uid)
         Next
         ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, FunktionID, AbteilungID) VALUES (@p0, @p1, 'Plan', 'Paula', 2, 1)", Uid, CompanyId)
@@ -78,6 +78,23 @@ Public Class RosterFormTests
             Assert.Equal({Not was(0), Not was(1)}, {f.mickMemos.Checked, f.mickFuncSum.Checked})
             Assert.Equal({Not was(0), Not was(1)}, {CurrentUser.Settings.Dienstplan.PlannerNotes, CurrentUser.Settings.Dienstplan.FuncSum})
             Assert.Empty(MessageTexts)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWritesTheTimesOfACyclicDeviation()
+        ' Every seven days from Saturday 07.09.2030, 10:00-14:00.
+        Dim dev = CInt(ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 3); SELECT LAST_INSERT_ID();", Uid))
+        ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2030-09-07', '2030-12-31', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", dev)
+        Using f As New frmDienstplanV2, tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler tmr.Tick, AddressOf AnswerDialogs
+            tmr.Start()
+            f.LoadTimePeriod(Monday)
+            f.Show()
+            Application.DoEvents()
+            f.miExportCSV.PerformClick()
+            Dim csv = IO.File.ReadAllLines(IO.Path.Combine(IO.Path.GetTempPath, "ApoTimer", "Export", "Dienstplan " & f.lblKW.Text & ".csv"))
+            Assert.EndsWith(";""10:00 - 14:00"";""""", csv.Single(Function(l) l.StartsWith("Paula Plan;")))
         End Using
     End Sub
 
