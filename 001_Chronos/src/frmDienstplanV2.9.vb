@@ -526,6 +526,11 @@ Partial Public Class frmDienstplanV2
 
     ''' <summary>The employee's master data; the plan is loaded again when the window closes.</summary>
     Private Sub miMAInfo_Click(sender As Object, e As EventArgs) Handles miMAInfo.Click
+        ' The rule of Verwaltung › Mitarbeiter: only with the right to manage or create this employee.
+        If Not (CurrentUser.Rights.HasRightForUser(Rights.Member.Create, CurrentEmployeeId) OrElse CurrentUser.Rights.HasRightForUser(Rights.Member.Manage, CurrentEmployeeId)) Then
+            ShowMessage.ShowMessage.Information("Sie haben keine Berechtigung, die Stammdaten dieses Mitarbeiters zu bearbeiten.")
+            Exit Sub
+        End If
         Dim f As New frmMitarbeiterEdit With {.UserID = CurrentEmployeeId, .CompanyId = CompanyId}
         AddHandler f.FormClosed, Sub() If Not IsDisposed Then ReloadForm()
         MDIParent.OpenMDIChild(f)

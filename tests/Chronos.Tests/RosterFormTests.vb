@@ -98,6 +98,22 @@ Public Class RosterFormTests
         End Using
     End Sub
 
+    ''' <summary>"Administrator Chronos verwalten..." in the roster opens the editor only for the administrator.</summary>
+    <Theory, InlineData("benutzer", "Benutzer2025", False), InlineData("admin", "Chronos2025", True)>
+    Public Sub VerwaltenOpensTheMasterDataOnlyWithTheRightToManageTheEmployee(user As String, password As String, allowed As Boolean)
+        ProgramDriver.RunProgram(Sub(main)
+                                     ProgramDriver.Login(main, user, password)
+                                     ProgramDriver.Item(main, "miDienstplanV2").PerformClick()
+                                     Dim f = main.MdiChildren.OfType(Of frmDienstplanV2).Single
+                                     Application.DoEvents()
+                                     Dim row = f.dgDienstplan.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(frmDienstplanV2.enDG.mID).Value) = 1)
+                                     f.dgDienstplan.CurrentCell = row.Cells(frmDienstplanV2.enDG.AutoTablesBeginn)
+                                     Dim texts = ProgramDriver.Messages(Sub() f.miMAInfo.PerformClick())
+                                     Assert.Equal(allowed, main.MdiChildren.OfType(Of frmMitarbeiterEdit).Any)
+                                     Assert.Equal(Not allowed, texts.Any)
+                                 End Sub)
+    End Sub
+
     Private DialogDays As Date()
     Private CyclicDialog As Object()
     Private DialogSeen As Date
