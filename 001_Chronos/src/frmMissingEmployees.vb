@@ -92,9 +92,9 @@ Public Class frmMissingEmployees
                         ' if the UID appears twice.
                         For Each aMem As Member In aCmp.Members
                             For Each DtRow As DataRow In dtMembers.Rows
-                                If CInt(DtRow("UID")) = aMem.UID Then
+                                If CInt(DtRow("ID")) = aMem.UID Then
                                     Dim Name As String = DtRow("vorname").ToString & " " & DtRow("nachname").ToString
-                                    Dim Abteilung As String = DtRow("Arbeitsbereich").ToString
+                                    Dim Abteilung As String = DtRow("Abteilung").ToString
                                     Dim Art As String = String.Empty
                                     Dim Soll As String = String.Empty
                                     Dim Gebucht As Boolean = False

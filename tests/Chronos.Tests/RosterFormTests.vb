@@ -4,6 +4,7 @@ Imports Xunit
 ''' Benutzer › Dienstplan (frmDienstplanV2) for the seed company and a week with a rota (Mon, Tue,
 ''' Thu, Fri 08-12), a confirmed absence (Wed) and a confirmed deviation (Tue 13-17), loaded through
 ''' the form's own code; then an absence planned from two selected cells through the context menu.
+''' The same employee in Fehlende Mitarbeiter.
 ''' </summary>
 <Collection("chronos_test")>
 Public Class RosterFormTests
@@ -112,6 +113,18 @@ Public Class RosterFormTests
                                      Assert.Equal(allowed, main.MdiChildren.OfType(Of frmMitarbeiterEdit).Any)
                                      Assert.Equal(Not allowed, texts.Any)
                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FehlendeMitarbeiterListsThePlannedEmployeeWithoutBooking()
+        Using f As New frmMissingEmployees With {.CompanyId = 1}
+            f.Show()
+            Application.DoEvents()
+            f.tsdpDate.Selector.SelectedDate = Monday
+            f.tscmdRefresh.PerformClick()
+            Dim row = f.dgDaten.Rows.Cast(Of DataGridViewRow).Single(Function(r) "Paula Plan".Equals(r.Cells(0).Value))
+            Assert.Equal({"Offizin", "Turnus", "08:00 - 12:00", "Nein"}, row.Cells.Cast(Of DataGridViewCell).Skip(1).Select(Function(c) c.Value.ToString))
+        End Using
     End Sub
 
     Private DialogDays As Date()
