@@ -18,9 +18,6 @@ Public Class frmTimeHistory
         dgMember.HighlightColor = Base.ColorTable.Background.Form_Dark
         dgTimeData.HighlightColor = dgMember.HighlightColor
 
-        dgMember.DataSource = bsMember
-        dgTimeData.DataSource = bsTimeStamps
-
         dgMember.AutoGenerateColumns = False
         dgTimeData.AutoGenerateColumns = False
 
@@ -91,6 +88,10 @@ Public Class frmTimeHistory
             ' only that employee's stamps.
             bsTimeStamps.DataSource = bsMember
             bsTimeStamps.DataMember = "Member_TimeStamps"
+            ' The grids are bound once their sources hold the tables: Mono's DataGridView joins its
+            ' columns to the fields only when DataSource is set, not when the source changes later.
+            dgMember.DataSource = bsMember
+            dgTimeData.DataSource = bsTimeStamps
             sslblTime.Text = "Anzahl: " & dgTimeData.RowCount
 
             dgMember.AutoResizeColumns()

@@ -4,7 +4,7 @@ Imports Xunit
 ''' Benutzer › Dienstplan (frmDienstplanV2) for the seed company and a week with a rota (Mon, Tue,
 ''' Thu, Fri 08-12), a confirmed absence (Wed) and a confirmed deviation (Tue 13-17), loaded through
 ''' the form's own code; then an absence planned from two selected cells through the context menu.
-''' The same employee in Fehlende Mitarbeiter.
+''' The same employee in Fehlende Mitarbeiter and Buchungshistorie.
 ''' </summary>
 <Collection("chronos_test")>
 Public Class RosterFormTests
@@ -15,7 +15,7 @@ Public Class RosterFormTests
     Public Sub New()
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Uid)
-        For Each t In {"turnus WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "sz_deviation_rep WHERE MitarbeiterID", "mitarbeiter WHERE ID"}
+        For Each t In {"turnus WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "sz_deviation_rep WHERE MitarbeiterID", "istzeiten_imp_log WHERE MitarbeiterID", "mitarbeiter WHERE ID"}
             ChronosTestDb.Exec("DELETE FROM " & t & "=@p0", Uid)
         Next
         ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, FunktionID, AbteilungID) VALUES (@p0, @p1, 'Plan', 'Paula', 2, 1)", Uid, CompanyId)
@@ -124,6 +124,19 @@ Public Class RosterFormTests
             f.tscmdRefresh.PerformClick()
             Dim row = f.dgDaten.Rows.Cast(Of DataGridViewRow).Single(Function(r) "Paula Plan".Equals(r.Cells(0).Value))
             Assert.Equal({"Offizin", "Turnus", "08:00 - 12:00", "Nein"}, row.Cells.Cast(Of DataGridViewCell).Skip(1).Select(Function(c) c.Value.ToString))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BuchungshistorieShowsTheEmployeeAndTheArchivedBooking()
+        ChronosTestDb.Exec("INSERT INTO istzeiten_imp_log (ID, MitarbeiterID, FirmaToken, Zeitstempel) SELECT @p0, @p0, Token, @p1 FROM firma WHERE ID=1", Uid, Monday.AddHours(8))
+        Using f As New frmTimeHistory With {.CompanyId = 1}
+            f.Show()
+            Application.DoEvents()
+            Dim row = f.dgMember.Rows.Cast(Of DataGridViewRow).Single(Function(r) "Plan".Equals(r.Cells(0).Value))
+            f.dgMember.CurrentCell = row.Cells(1)
+            Assert.Equal({"Plan", "Paula", "PKA"}, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value.ToString))
+            Assert.Equal(Monday.AddHours(8), f.dgTimeData.Rows(0).Cells(0).Value)
         End Using
     End Sub
 
