@@ -52,6 +52,21 @@ Public Class ShowMessageTests
         End Try
     End Sub
 
+    ' The program's handler of unhandled exceptions reports its caller's caller (-1); when the runtime
+    ' calls it, that frame lies past the top of the stack, and the dialog shows without Objekt/Methode.
+    <Fact>
+    Public Sub ExceptionDialogShowsWhenTheReportedFrameHasNoMethod()
+        Dim text As String = Nothing
+        Dim result = TestSetup.Answer(Of frmMsgForm, DialogResult)(Function() ShowMessage.Exception(New InvalidOperationException("kaputt"), "Unbehandelte Ausnahme: kaputt", -1000),
+                                                                Sub(f)
+                                                                    text = f.Controls.Find("lblText", True).Single.Text
+                                                                    TestSetup.ButtonWithText(f, "Weiter").PerformClick()
+                                                                End Sub)
+        Assert.Equal(DialogResult.OK, result)
+        Assert.StartsWith("Unbehandelte Ausnahme: kaputt", text)
+        Assert.DoesNotContain("Objekt:", text)
+    End Sub
+
     ' The security dialog shows Base's Lock image (an embedded resource).
     <Fact>
     Public Sub AccessDeniedShowsTheLockImage()

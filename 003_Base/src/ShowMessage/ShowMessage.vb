@@ -425,9 +425,12 @@ Namespace ShowMessage
             End If
             ' Frame 0 is this method and frame 1 the public overload, so 2 selects its caller.
             ' StackFrameCount shifts this: 1 gives the overload, and -1 gives the caller's caller.
+            ' A frame past the top of the stack (a handler the runtime calls) has no method.
             Dim sf As New System.Diagnostics.StackFrame(2 - StackFrameCount)
-            strFull.AppendLine("Objekt: " & sf.GetMethod.DeclaringType.Name)
-            strFull.AppendLine("Methode: " & sf.GetMethod.Name)
+            If sf.GetMethod IsNot Nothing Then
+                strFull.AppendLine("Objekt: " & sf.GetMethod.DeclaringType.Name)
+                strFull.AppendLine("Methode: " & sf.GetMethod.Name)
+            End If
 
             ' Frames of the thrown exception with file info, independent of the caller frame
             ' above.
