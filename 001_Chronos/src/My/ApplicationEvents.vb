@@ -45,5 +45,13 @@ Namespace My
             AddHandler main.Shown, Sub() main.miLogin.PerformClick()
         End Sub
 
+        ''' <summary>
+        ''' Programmende: Einstellungen speichern und die Sitzung löschen, wie beim Abmelden und beim Timeout.
+        ''' </summary>
+        Private Sub MyApplication_Shutdown(sender As Object, e As EventArgs) Handles Me.Shutdown
+            Global.Chronos.Settings.Settings.Save(Global.Chronos.Settings.Settings.SettingsOptions.UserAndCompany)
+            If GUI.mdlnterface.MDIParent.SessionID > 0 Then Query.Sessions.DelSession(GUI.mdlnterface.MDIParent.SessionID)
+        End Sub
+
     End Class
 End Namespace
