@@ -371,6 +371,11 @@ Partial Public Class frmMain
         OpenMDIChild_Once(My.Forms.frmAdminPanel)
     End Sub
 
+    Private Sub miRecalcVacOld_Click(sender As Object, e As EventArgs) Handles miRecalcVacOld.Click
+        Query.Abwesenheit.mdlQuery_Abwesenheit.sp_SetAnnualVacation_ByCompany(CurrentUser.CompanyID, Now.Date, True)
+        Base.ShowMessage.ShowMessage.Information("Der Urlaubsanspruch (Typ1) wurde für alle Mitarbeiter neu berechnet.")
+    End Sub
+
     Private Sub miPromoteSysAdm_Click(sender As Object, e As EventArgs) Handles miPromoteSysAdm.Click
         If CurrentUser.IsSysAdm OrElse GUI.mdlnterface.GodMode Then
             OpenMDIChild_Once(My.Forms.frmAdminPanel)

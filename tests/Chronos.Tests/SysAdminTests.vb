@@ -42,4 +42,14 @@ Public Class SysAdminTests
                    End Sub)
     End Sub
 
+    ''' <summary>Administration › Urlaub Typ1 neu berechnen books the entitlement of the vacation year: 20 hours times 5 weeks.</summary>
+    <Fact>
+    Public Sub UrlaubTyp1NeuBerechnenBooksTheAnnualVacation()
+        RunProgram(Sub(main)
+                       Assert.Empty(Login(main, "sysadmin", "System2025"))
+                       Assert.Equal({"Der Urlaubsanspruch (Typ1) wurde für alle Mitarbeiter neu berechnet."}, Messages(Sub() Item(main, "miRecalcVacOld").PerformClick()))
+                       Assert.Equal(100D, CDec(ChronosTestDb.Exec("SELECT Wert FROM abwkonten WHERE MitarbeiterID=@p0 AND GrundID=6 AND Geloschen=0", Uid)))
+                   End Sub)
+    End Sub
+
 End Class
