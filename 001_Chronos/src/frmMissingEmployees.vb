@@ -123,8 +123,8 @@ Public Class frmMissingEmployees
                                         Soll = tsdpDate.Selector.SelectedDate.GetFeiertag(False)
                                         Art = "Feiertag"
                                         Gebucht = True
-                                    ElseIf aMem.RepDeviations.Count > 0 Then
-                                        For Each aDV As DevRepItem In aMem.RepDeviations
+                                    ElseIf aMem.HasDevRepOnDay(d) Then
+                                        For Each aDV As DevRepItem In aMem.RepDeviations.Where(Function(x) x.IsOnDate(d))
                                             If Soll <> String.Empty Then
                                                 Soll &= ", "
                                             End If

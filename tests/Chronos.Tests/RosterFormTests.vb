@@ -84,9 +84,7 @@ Public Class RosterFormTests
 
     <Fact>
     Public Sub CsvExportWritesTheTimesOfACyclicDeviation()
-        ' Every seven days from Saturday 07.09.2030, 10:00-14:00.
-        Dim dev = CInt(ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 3); SELECT LAST_INSERT_ID();", Uid))
-        ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2030-09-07', '2030-12-31', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", dev)
+        AddSaturdayCyclicDeviation()
         Using f As New frmDienstplanV2, tmr As New System.Windows.Forms.Timer With {.Interval = 50}
             AddHandler tmr.Tick, AddressOf AnswerDialogs
             tmr.Start()
@@ -117,6 +115,8 @@ Public Class RosterFormTests
 
     <Fact>
     Public Sub FehlendeMitarbeiterListsThePlannedEmployeeWithoutBooking()
+        ' The Saturdays' cyclic deviation does not replace Monday's rota.
+        AddSaturdayCyclicDeviation()
         Using f As New frmMissingEmployees With {.CompanyId = 1}
             f.Show()
             Application.DoEvents()
@@ -138,6 +138,12 @@ Public Class RosterFormTests
             Assert.Equal({"Plan", "Paula", "PKA"}, row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value.ToString))
             Assert.Equal(Monday.AddHours(8), f.dgTimeData.Rows(0).Cells(0).Value)
         End Using
+    End Sub
+
+    ''' <summary>Every seven days from Saturday 07.09.2030, 10:00-14:00.</summary>
+    Private Sub AddSaturdayCyclicDeviation()
+        Dim dev = CInt(ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 3); SELECT LAST_INSERT_ID();", Uid))
+        ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2030-09-07', '2030-12-31', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", dev)
     End Sub
 
     Private DialogDays As Date()
