@@ -73,6 +73,8 @@ Partial Class frmFirma
         Me.nudPreCheckOut = New System.Windows.Forms.NumericUpDown()
         Me.Label19 = New System.Windows.Forms.Label()
         Me.nudPostCheckOut = New System.Windows.Forms.NumericUpDown()
+        Me.tOptionen = New System.Windows.Forms.TabPage()
+        Me.pgOptionen = New System.Windows.Forms.PropertyGrid()
         Me.tsHeader.SuspendLayout()
         Me.tcBetriebsstamm.SuspendLayout()
         Me.SuspendLayout()
@@ -109,6 +111,7 @@ Partial Class frmFirma
         Me.tcBetriebsstamm.Controls.Add(Me.tApoSMS)
         Me.tcBetriebsstamm.Controls.Add(Me.tArbeitswoche)
         Me.tcBetriebsstamm.Controls.Add(Me.tEchtzeit)
+        Me.tcBetriebsstamm.Controls.Add(Me.tOptionen)
         Me.tcBetriebsstamm.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tcBetriebsstamm.Name = "tcBetriebsstamm"
         Me.tcBetriebsstamm.SelectedIndex = 0
@@ -480,6 +483,18 @@ Partial Class frmFirma
         Me.nudPostCheckOut.TabIndex = 3
         Me.nudPostCheckOut.Maximum = New Decimal(New Integer() {1440, 0, 0, 0})
         '
+        'tOptionen
+        '
+        Me.tOptionen.Controls.Add(Me.pgOptionen)
+        Me.tOptionen.Name = "tOptionen"
+        Me.tOptionen.Text = "Optionen"
+        Me.tOptionen.UseVisualStyleBackColor = True
+        '
+        'pgOptionen
+        '
+        Me.pgOptionen.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pgOptionen.Name = "pgOptionen"
+        '
         'frmFirma
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 14.0!)
@@ -553,4 +568,6 @@ Partial Class frmFirma
     Friend WithEvents nudPreCheckOut As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label19 As System.Windows.Forms.Label
     Friend WithEvents nudPostCheckOut As System.Windows.Forms.NumericUpDown
+    Friend WithEvents tOptionen As System.Windows.Forms.TabPage
+    Friend WithEvents pgOptionen As System.Windows.Forms.PropertyGrid
 End Class

@@ -4,7 +4,7 @@ Imports Chronos.Query.Firma.mdlQuery_Firma
 
 ''' <summary>
 ''' Verwaltung › Einstellungen: Stammdaten des Betriebs, ApoSMS-Zugang, Arbeitswoche und die
-''' Toleranzen der Echtzeiterfassung (GetFirma/SetFirma).
+''' Toleranzen der Echtzeiterfassung (GetFirma/SetFirma), dazu die Optionen des Betriebs (CompanySettings).
 ''' </summary>
 Public Class frmFirma
 
@@ -43,6 +43,7 @@ Public Class frmFirma
         nudPostCheckIn.Value = CInt(r(enGetFirma.Deviation_PostCheckIn))
         nudPreCheckOut.Value = CInt(r(enGetFirma.Deviation_PreCheckOut))
         nudPostCheckOut.Value = CInt(r(enGetFirma.Deviation_PostCheckOut))
+        pgOptionen.SelectedObject = Settings.Settings.Companys(CompanyId)
     End Sub
 
     Private Sub tscmdRefresh_Click(sender As Object, e As EventArgs) Handles tscmdRefresh.Click
@@ -64,6 +65,7 @@ Public Class frmFirma
         Catch ex As Exception
             ShowMessage.ShowMessage.Exception(ex, "Fehler beim Speichern der Betriebsdaten.")
         End Try
+        Settings.Settings.Companys(CompanyId).Save()
         If CompanyId = CurrentUser.CompanyID Then
             CurrentUser.CompanyName = txtName.Text.Trim
             GUI.mdlnterface.RefreshInterface()

@@ -60,6 +60,33 @@ Public Class AdminWindowsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Verwaltung › Einstellungen, tab Optionen: the company's options in a property grid, saved to
+    ''' firma_settings with Speichern; the jobs they switch on are in the menu.
+    ''' </summary>
+    <Fact>
+    Public Sub FirmaOptionsAreSavedAndShowTheirMenus()
+        Dim keys = {"General\ActivateDepartments", "General\ActivateResponsibilities", "BezahltePause\Aktiv", "General\ErfassungsArt"}
+        Dim options = {("ActivateDepartments", CObj(True)), ("ActivateResponsibilities", True), ("BezahltePauseAktiv", True), ("ErfassungsArt", TimeWalker.ErfassungsArt.Echtzeit)}
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miFirma").PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of frmFirma).Single
+                       Dim grid = Ctl(Of PropertyGrid)(f, "pgOptionen")
+                       Dim props = ComponentModel.TypeDescriptor.GetProperties(grid.SelectedObject)
+                       Dim old = options.Select(Function(o) props(o.Item1).GetValue(grid.SelectedObject)).ToList
+                       Try
+                           For Each o In options : props(o.Item1).SetValue(grid.SelectedObject, o.Item2) : Next
+                           Click(f, "tscmdSave")
+                           Assert.Equal("True,True,True,2", ChronosTestDb.Exec("SELECT GROUP_CONCAT(Value ORDER BY FIELD(`Key`, @p0, @p1, @p2, @p3)) FROM firma_settings WHERE FirmaID=1 AND `Key` IN (@p0, @p1, @p2, @p3)", keys))
+                           Assert.All({"miAbteilungen", "miResponsibilities", "miBezahltePausen", "miTimeimport"}, Sub(n) Assert.True(Item(main, n).Available, n))
+                       Finally
+                           For i = 0 To options.Length - 1 : props(options(i).Item1).SetValue(grid.SelectedObject, old(i)) : Next
+                           Click(f, "tscmdSave")
+                       End Try
+                   End Sub)
+    End Sub
+
     ' Three groups from Monday 01.07.2024, one day each, own group 2: every third day from 02.07.
     ' (and 29.06. before the start); 04.07. added by hand.
     <Fact>
