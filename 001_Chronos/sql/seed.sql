@@ -38,7 +38,19 @@ INSERT IGNORE INTO abwkommentar (ID, Name) VALUES
 INSERT IGNORE INTO firma_adinfo_status (ID, Name, Sort) VALUES (1, 'Demo', 1), (2, 'Vertrag', 2);
 
 -- Rights that rights groups can be given (Rights.vb); administrators have all of them anyway.
+-- The keys without a dot are the categories that Verwaltung › Berechtigungen (RightsList) shows the others under.
 INSERT IGNORE INTO usradm_rights (ID, `Key`, Name) VALUES
+    (1, 'Absence', 'Abwesenheiten'),
+    (4, 'Deviation', 'Turnusabweichungen'),
+    (7, 'Presence', 'Anwesenheiten'),
+    (20, 'Member', 'Mitarbeiter'),
+    (40, 'Nightshift', 'Nachtdienste'),
+    (50, 'Reports', 'Auswertungen'),
+    (100, 'PrintManager', 'Druckmanager'),
+    (200, 'Turnus', 'Turnus'),
+    (300, 'MonthlyReport', 'Monatszettel'),
+    (400, 'Calendar', 'Terminkalender'),
+    (500, 'Echtzeitverwaltung', 'Echtzeitverwaltung'),
     (2, 'Absence.Edit', 'Abwesenheiten bearbeiten'),
     (3, 'Absence.Confirm', 'Abwesenheiten bestätigen'),
     (5, 'Deviation.Edit', 'Turnusabweichungen bearbeiten'),

@@ -87,6 +87,19 @@ Public Class AdminWindowsTests
                    End Sub)
     End Sub
 
+    ''' <summary>Verwaltung › Berechtigungen: the rights tree has its categories; a ticked category gives the group its rights.</summary>
+    <Fact>
+    Public Sub RightsTreeShowsCategoriesAndSavesATickedRight()
+        ChronosTestDb.Exec("DELETE FROM usradm_groups WHERE FirmaID=960; INSERT INTO usradm_groups (FirmaID, Name) VALUES (960, 'Leitung')")
+        Using f As New frmManagementRights With {.CompanyId = 960}
+            f.Show()
+            Dim tree = Descendants(f).OfType(Of TreeView).Single
+            tree.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "Abwesenheiten").Checked = True
+            Click(f, "tscmdSave")
+        End Using
+        Assert.Equal("1,2,3", ChronosTestDb.Exec("SELECT GROUP_CONCAT(r.UsrAdm_RightsID ORDER BY r.UsrAdm_RightsID) FROM usradm_groups_rights r JOIN usradm_groups g ON g.ID=r.UsrAdm_GroupsID WHERE g.FirmaID=960"))
+    End Sub
+
     ' Three groups from Monday 01.07.2024, one day each, own group 2: every third day from 02.07.
     ' (and 29.06. before the start); 04.07. added by hand.
     <Fact>
