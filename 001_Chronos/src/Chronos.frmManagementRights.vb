@@ -209,9 +209,12 @@ Public Class frmManagementRights
     Private Sub tscmdLoeschen_Click(sender As Object, e As EventArgs) Handles tscmdLoeschen.Click
 
         If dgGroups.CurrentRow IsNot Nothing Then
-            ' Removing the grid row deletes the underlying DataRow. Save sends a delete for it
-            ' only if it already existed in the database.
-            dgGroups.Rows.Remove(dgGroups.CurrentRow)
+            ' The bound DataRow is deleted. Save sends a delete for it only if it already existed
+            ' in the database.
+            Dim row As DataRow = DirectCast(dgGroups.CurrentRow.DataBoundItem, DataRowView).Row
+            ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+            dgGroups.CurrentCell = Nothing
+            row.Delete()
 
             CheckForChanges()
         End If

@@ -188,8 +188,11 @@ Public Class frmAbteilung
             Exit Sub
         End If
 
-        ' Removing a bound row deletes its DataRow, which the save finds as Deleted.
-        Me.dgAbteilung.Rows.Remove(dgAbteilung.CurrentRow)
+        ' The bound DataRow is deleted, which the save finds as Deleted.
+        Dim row As DataRow = DirectCast(Me.dgAbteilung.CurrentRow.DataBoundItem, DataRowView).Row
+        ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+        Me.dgAbteilung.CurrentCell = Nothing
+        row.Delete()
         ' Removing a row does not raise CurrentCellDirtyStateChanged, so Save is enabled here.
         Me.tscmdSave.Enabled = True
 

@@ -137,8 +137,11 @@ Public Class frmResponsibilities
     End Sub
     Private Sub tscmdLoeschen_Click(sender As Object, e As EventArgs) Handles tscmdLoeschen.Click
         If dgResponsibilities.CurrentRow IsNot Nothing AndAlso dgResponsibilities.CurrentRow.IsNewRow = False Then
-            ' On a bound grid this deletes the underlying DataRow, which becomes a pending change.
-            dgResponsibilities.Rows.Remove(dgResponsibilities.CurrentRow)
+            ' The bound DataRow is deleted, which becomes a pending change.
+            Dim row As DataRow = DirectCast(dgResponsibilities.CurrentRow.DataBoundItem, DataRowView).Row
+            ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+            dgResponsibilities.CurrentCell = Nothing
+            row.Delete()
             tscmdSave.Enabled = True
         End If
     End Sub

@@ -81,10 +81,13 @@ Public Class frmSchoolvacations
         If dgData.CurrentRow IsNot Nothing Then
             Try
                 If ConfirmDelete() Then
-                    ' Cells(0) is the hidden ID column. The record is deleted before the row is
-                    ' removed, so if that throws the row stays.
+                    ' Cells(0) is the hidden ID column. The record is deleted before the bound row,
+                    ' so if that throws the row stays.
                     DelSchoolvacation(CInt(dgData.CurrentRow.Cells(0).Value))
-                    dgData.Rows.Remove(dgData.CurrentRow)
+                    Dim row As DataRow = DirectCast(dgData.CurrentRow.DataBoundItem, DataRowView).Row
+                    ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+                    dgData.CurrentCell = Nothing
+                    row.Delete()
                 End If
             Catch ex As Exception
                 Exception(ex, "Datensatz konnte nicht gelöscht werden.")

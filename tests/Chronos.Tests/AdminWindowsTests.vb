@@ -100,6 +100,30 @@ Public Class AdminWindowsTests
         Assert.Equal("1,2,3", ChronosTestDb.Exec("SELECT GROUP_CONCAT(r.UsrAdm_RightsID ORDER BY r.UsrAdm_RightsID) FROM usradm_groups_rights r JOIN usradm_groups g ON g.ID=r.UsrAdm_GroupsID WHERE g.FirmaID=960"))
     End Sub
 
+    ''' <summary>
+    ''' Löschen and Speichern in Abteilungen, Zuständigkeiten and Berechtigungen delete the selected
+    ''' record; B is the last row but one (the departments' grid has its empty row for new entries).
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedDepartmentResponsibilityAndRightsGroupAreGone()
+        ChronosTestDb.Exec("DELETE FROM abteilung WHERE FirmaID=960; DELETE FROM responsibility WHERE FirmaID=960; DELETE FROM usradm_groups WHERE FirmaID=960;
+            INSERT INTO abteilung (FirmaID, Name) VALUES (960, 'A'), (960, 'B'); INSERT INTO responsibility (FirmaID, Name) VALUES (960, 'A'), (960, 'B'), (960, 'C');
+            INSERT INTO usradm_groups (FirmaID, Name) VALUES (960, 'A'), (960, 'B'), (960, 'C')")
+        Dim windows As (ATFormEx, String, String, String)() = {(New frmAbteilung, "dgAbteilung", "abteilung WHERE Geloschen=0 AND", "A"),
+            (New frmResponsibilities, "dgResponsibilities", "responsibility WHERE Geloschen=0 AND", "A,C"), (New frmManagementRights, "dgGroups", "usradm_groups WHERE", "A,C")}
+        For Each w In windows
+            Using f = w.Item1
+                f.CompanyId = 960
+                f.Show()
+                Dim grid = Ctl(Of DataGridView)(f, w.Item2)
+                grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) "B".Equals(r.Cells("cName").Value)).Cells("cName")
+                Click(f, "tscmdLoeschen")
+                Assert.Empty(Messages(Sub() Click(f, "tscmdSave")))
+            End Using
+            Assert.Equal(w.Item4, ChronosTestDb.Exec($"SELECT GROUP_CONCAT(Name ORDER BY Name) FROM {w.Item3} FirmaID=960"))
+        Next
+    End Sub
+
     ' Three groups from Monday 01.07.2024, one day each, own group 2: every third day from 02.07.
     ' (and 29.06. before the start); 04.07. added by hand.
     <Fact>
