@@ -95,10 +95,12 @@ Public Class MemberGroupSelector
                 Me.SelectedValue = w.ID
             Case DialogResult.Abort
                 LastIndex = -2
-                ' IsReloading swallows the reload's own selection change, so the empty group is
-                ' reported here.
+                ' IsReloading swallows the reload's own selection change, so the empty group, which
+                ' is not editable, is reported here.
                 ReloadData()
                 prv_UIDs = Nothing
+                Editable = False
+                RaiseEvent EditableChanged(Editable)
                 RaiseEvent GroupChanged(0, prv_UIDs)
             Case Else
                 Dim idx As Integer = LastIndex

@@ -112,7 +112,7 @@ Partial Public Class frmDienstplanV2
     End Sub
 
     Private Sub mgsGroups_EditableChanged(Editable As Boolean) Handles mgsGroups.EditableChanged
-        cmdEditGroups.Enabled = Editable
+        cmdEditGroups.Visible = Editable
     End Sub
 
     Private Sub mgsGroups_SelectedIndexChanged(sender As Object, e As EventArgs) Handles mgsGroups.SelectedIndexChanged

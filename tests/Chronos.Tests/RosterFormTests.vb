@@ -146,6 +146,41 @@ Public Class RosterFormTests
         ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2030-09-07', '2030-12-31', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", dev)
     End Sub
 
+    ''' <summary>Gruppe: "..." shows for a saved employee group and opens it to rename it and to delete it.</summary>
+    <Fact>
+    Public Sub SavedEmployeeGroupIsRenamedAndDeletedThroughItsButton()
+        ChronosTestDb.Exec("UPDATE membergroups SET Geloschen=2 WHERE FirmaID=@p0", CompanyId)
+        Dim id = CInt(ChronosTestDb.Exec("INSERT INTO membergroups (FirmaID, Name) VALUES (@p0, 'Früh'); SELECT LAST_INSERT_ID();", CompanyId))
+        Using f As New frmDienstplanV2
+            ' "..." opens the group's dialog; act runs once the dialog shows the group.
+            Dim openGroup = Sub(name As String, act As Action(Of frmMemberGroup))
+                                Using tmr As New System.Windows.Forms.Timer With {.Interval = 50}
+                                    AddHandler tmr.Tick, Sub()
+                                                             Dim d = Application.OpenForms.OfType(Of frmMemberGroup).FirstOrDefault(Function(x) x.Visible AndAlso x.TextBox1.Text = name AndAlso x.tscmdSave.Enabled)
+                                                             If d Is Nothing Then Return
+                                                             tmr.Stop()
+                                                             act(d)
+                                                         End Sub
+                                    tmr.Start()
+                                    f.cmdEditGroups.PerformClick()
+                                End Using
+                            End Sub
+            f.LoadTimePeriod(Monday)
+            f.Show()
+            Application.DoEvents()
+            f.mgsGroups.SelectedValue = id
+            Assert.True(f.cmdEditGroups.Visible)
+            openGroup("Früh", Sub(d)
+                                  d.TextBox1.Text = "Spät"
+                                  d.tscmdSave.PerformClick()
+                              End Sub)
+            Assert.Equal("Spät", ChronosTestDb.Exec("SELECT Name FROM membergroups WHERE ID=@p0", id))
+            Assert.Equal({"Sie sind im Begriff die gesamte Gruppe zu entfernen!"}, Messages(Sub() openGroup("Spät", Sub(d) d.tscmdLoeschen.PerformClick())))
+            Assert.Equal(2, ChronosTestDb.Exec("SELECT Geloschen FROM membergroups WHERE ID=@p0", id))
+            Assert.False(f.cmdEditGroups.Visible)
+        End Using
+    End Sub
+
     Private DialogDays As Date()
     Private CyclicDialog As Object()
     Private DialogSeen As Date
