@@ -89,8 +89,8 @@ Public Class frmMassenerfassung
         UsernameLabel = tslblUsername
         ' Users who are not admins cannot pick a date after today. MaxDate is set before MinDate;
         ' the picker rejects a MinDate later than MaxDate, so EditDays must not be negative here.
-        dtpBeginn.MaxDate = If(Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm, Now.Date, Date.MaxValue)
-        dtpEnde.MaxDate = If(Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm, Now.Date, Date.MaxValue)
+        dtpBeginn.MaxDate = If(Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm, Now.Date, DateTimePicker.MaximumDateTime)
+        dtpEnde.MaxDate = If(Not CurrentUser.IsAdminNow AndAlso Not CurrentUser.IsSysAdm, Now.Date, DateTimePicker.MaximumDateTime)
         ' The earliest selectable day is today minus EditDays. For example, with EditDays = 7 and
         ' today the 10th, the earliest day is the 3rd.
         dtpBeginn.MinDate = Now.AddDays(-EditDays).Date
