@@ -193,8 +193,8 @@ Module mdlQuery_Terminal
         ''' row is always saved as Anwesend with status Imported.
         ''' </summary>
         Public Sub New(item As EchtzeitImport)
-            ' With no shift, the ?. yields Nothing, which becomes 0 in the Integer property.
-            KVItem = item.Turnus?.KVItemID
+            ' With no shift, the ?. yields a Nothing Integer?, which If(..., 0) turns into 0.
+            KVItem = If(item.Turnus?.KVItemID, 0)
             MitarbeiterID = item.UserId
             LZ50 = item.LZ50
             LZ75 = item.LZ75
@@ -891,7 +891,7 @@ Module mdlQuery_Terminal
         ''' shift's KV afterwards.
         ''' </summary>
         Public Sub UpdateByKV(kv As KVItem)
-            kv.KVID = Turnus?.KVItemID
+            kv.KVID = If(Turnus?.KVItemID, 0)
 
             Dim kvCalc = kv.CheckForLZ(Datum.Date + Beginn, Datum.Date + Ende, Taetigkeit)
             ' A non-positive SZ from the calculation zeroes all surcharge columns, so negative or
@@ -1070,11 +1070,11 @@ Module mdlQuery_Terminal
         ''' on SZ.
         ''' </summary>
         Public Sub DoPostOperations(postOp As PostOperations, myJobs As JobCollection, myKV As KVItem)
-            ' When Deviation or Turnus is Nothing, ?. yields Nothing, which becomes 0 in the
-            ' Integer property. The next fallback in the chain then applies, ending with the
-            ' company default job.
-            If TaetigkeitId = 0 Then TaetigkeitId = Deviation?.Lines.First.JobID
-            If TaetigkeitId = 0 Then TaetigkeitId = Turnus?.GetTurnusLines(Datum).FirstOrDefault?.JobID
+            ' When Deviation or Turnus is Nothing, ?. yields a Nothing Integer?, which If(..., 0)
+            ' turns into 0 (assigned as it is, it would throw). The next fallback in the chain
+            ' then applies, ending with the company default job.
+            If TaetigkeitId = 0 Then TaetigkeitId = If(Deviation?.Lines.First.JobID, 0)
+            If TaetigkeitId = 0 Then TaetigkeitId = If(Turnus?.GetTurnusLines(Datum).FirstOrDefault?.JobID, 0)
             If TaetigkeitId = 0 Then TaetigkeitId = CompanyStdTaetigkeitId
 
             Taetigkeit = myJobs.ById(TaetigkeitId)
