@@ -278,6 +278,7 @@ Partial Public Class frmMonatszettel
     Public Sub SilentPrint(dlg As PrintDialog)
         ' No dialog is shown here. The printer settings of the passed dialog are used, and
         ' BeginPrint still resets the page state.
+        If PrinterAsync Is Nothing Then PrinterAsync = New PrintDialogAsync(Me)
         PrinterAsync.PrintDocument.PrinterSettings = dlg.PrinterSettings
         PrinterAsync.PrintDocument.DocumentName = CreatePrintDocumentName()
         PrinterAsync.PrintDocument.Print()
