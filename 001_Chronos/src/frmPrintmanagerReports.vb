@@ -26,7 +26,7 @@ Public Class frmPrintmanagerReports
         ' When no folder is set, the default is a subfolder of the user's documents folder.
         If String.IsNullOrEmpty(txtQuellordner.Text) Then
             Dim Personal = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
-            txtQuellordner.Text = System.IO.Path.Combine(Personal, "ApoTimer\Monatszettel")
+            txtQuellordner.Text = System.IO.Path.Combine(Personal, "ApoTimer", "Monatszettel")
         End If
 
         mlUsers.FilterByRight = 101
@@ -133,9 +133,11 @@ Public Class frmPrintmanagerReports
                     F.dsMonth.Selector.SelectedDate = Args.MonthStart.AddMonths(i)
                     F.ReloadForm(True)
                     ' Printing must wait until the reload has finished, or the sheet would show
-                    ' the previous month.
+                    ' the previous month. F was built on this thread, so its account block reports
+                    ' its end to this thread's message queue, which the wait pumps.
                     Do While F.IsReloading = True
                         Thread.Sleep(100)
+                        Application.DoEvents()
                     Loop
 
                     Threading.Thread.Sleep(200)
@@ -325,7 +327,7 @@ Public Class frmPrintmanagerReports
                 Dim dtMembers = Query.Mitarbeiter.GetMemberList(CompanyId, False, False)
                 Dim lstPerson As New List(Of Receiver)
                 For Each Member As DataRow In dtMembers.Rows
-                    lstPerson.Add(New Receiver(fullName:=Member.Item(9).ToString & " " & Member.Item(8).ToString,
+                    lstPerson.Add(New Receiver(fullName:=Member.Item(8).ToString & " " & Member.Item(9).ToString,
                                                email:=Member.Item(10).ToString))
                 Next
 
