@@ -1,0 +1,116 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Bulk entry, the print manager's monthly sheets and the real-time import, as admin from the main
+''' window against chronos_test (company 1): Zora has a duty pattern Mon–Fri 08:00–16:00, Yannick none.
+''' </summary>
+<Collection("chronos_test")>
+Public Class BulkPrintImportTests
+    Private Const Zora As Integer = 2201
+    Private Const Yannick As Integer = 2202
+
+    Public Sub New()
+        ChronosTestDb.Use()
+        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID IN (@p0, @p1)", Zora, Yannick)
+        For Each t In {"turnus", "istzeiten", "istzeiten_imp"}
+            ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID IN (@p0, @p1)", Zora, Yannick)
+        Next
+        ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID IN (@p0, @p1)", Zora, Yannick)
+        ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, Email, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum) VALUES " &
+                           "(@p0, 1, 'Zettel', 'Zora', 'zora.zettel@musterfirma.example', 1, 0, 1, '2020-01-01'), (@p1, 1, 'Yilmaz', 'Yannick', '', 1, 0, 1, '2020-01-01')", Zora, Yannick)
+        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2024-01-01', 1, 40); SELECT LAST_INSERT_ID();", Zora)
+        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, Tag, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID) SELECT @p0, seq, 8, 8, '08:00', '16:00', 1 FROM seq_1_to_5", rota)
+    End Sub
+
+    <Fact>
+    Public Sub MassenerfassungBooksVacationOnTheDaysOfThePattern()
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Messages(Sub()
+                                    Item(main, "miMember").PerformClick()
+                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                End Sub)
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                       ' Zeitterminal › Massenerfassung: absent for vacation from Monday 03.06.2030 to Wednesday.
+                       ' Mono shows the dialog before its Load has run, so the input waits for Shown.
+                       Dim book = Sub(f As frmMassenerfassung)
+                                      f.dtpEnde.Value = #6/5/2030#
+                                      f.dtpBeginn.Value = #6/3/2030#
+                                      f.radAbwesend.Checked = True
+                                      f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Urlaub")
+                                      Messages(Sub()
+                                                   f.cmdOK.PerformClick()
+                                                   While f.bwWork.IsBusy : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+                                               End Sub)
+                                      f.Close()
+                                  End Sub
+                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
+                   End Sub)
+        ChronosTestDb.Use()
+        Assert.Equal("03.06.,04.06.,05.06.", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.') ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=@p1", Zora, CInt(Enums.GrundID.Urlaub)))
+    End Sub
+
+    ''' <summary>Druckmanager: Zora's sheet of this month printed to a file and mailed to her.</summary>
+    <Fact>
+    Public Sub PrintManagerPrintsTheSheetToAFileAndMailsItToItsEmployee()
+        Dim folder = Path.Combine(Path.GetTempPath(), "monatszettel-" & Path.GetRandomFileName())
+        Dim sheet = Path.Combine(folder, "Monatszettel Zettel Zora " & Now.ToString("yyyy-MM") & ".pdf")
+        Using smtp As New StandIn("smtp", port:=2526)
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           main.miDruckMonatszettel.PerformClick()
+                           Dim f = main.MdiChildren.OfType(Of frmPrintmanagerReports).Single
+                           Dim users = f.mlUsers.DataSource
+                           users.Rows.Add(Zora, "Zettel", "Zora")
+                           f.mlUsers.DataSource = users
+                           f.ckForcePDF.Checked = True
+                           f.txtQuellordner.Text = folder
+                           ' Alle Drucken: Ja, the print dialog's OK; "Verzeichnis nun anzeigen?" Nein.
+                           Answer(Of Form)(Sub()
+                                               f.tscmdPrint.PerformClick()
+                                               Dim until = Now.AddMinutes(2)
+                                               While f.bwPrintLoop.IsBusy AndAlso Now < until : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+                                           End Sub,
+                                           Sub(d)
+                                               Dim answer = If(TypeOf d IsNot Base.frmMsgForm, "OK", If(d.Controls.Find("lblText", True).Single.Text = "PDFs wurden erstellt.", "Nein", "Ja"))
+                                               Descendants(d).OfType(Of Button).FirstOrDefault(Function(b) b.Visible AndAlso b.Text = answer)?.PerformClick()
+                                           End Sub)
+                           Assert.True(File.Exists(sheet))
+                           Assert.Equal({"Alle Emails wurden erfolgreich versendet."}, Messages(Sub() f.cmdSendMails.PerformClick()))
+                       End Sub)
+            Dim mail = File.ReadAllText(Directory.GetFiles(Path.Combine(smtp.Out, "mail")).Single)
+            Assert.Contains("To: zora.zettel@musterfirma.example", mail)
+            Assert.Contains("filename=""" & Path.GetFileName(sheet) & """", mail)
+        End Using
+        Directory.Delete(folder, True)
+    End Sub
+
+    ''' <summary>Echtzeitverwaltung lists Yannick's clock bookings (no pattern, no deviation); Importieren books them.</summary>
+    <Fact>
+    Public Sub EchtzeitverwaltungImportsBookingsOfADayWithoutPatternOrDeviation()
+        Dim day = Today.AddDays(-2)
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '2') ON DUPLICATE KEY UPDATE Value='2'", "General\ErfassungsArt")
+        ChronosTestDb.Exec("INSERT INTO istzeiten_imp (MitarbeiterID, Zeitstempel, KoGe) VALUES (@p0, @p1, 1); INSERT INTO istzeiten_imp (MitarbeiterID, Zeitstempel, KoGe) VALUES (@p0, @p2, 2)", Yannick, day.AddHours(8), day.AddHours(16.5))
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           Assert.Empty(Messages(Sub()
+                                                     main.miTimeimport.PerformClick()
+                                                     For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                                 End Sub))
+                           Dim f = main.MdiChildren.OfType(Of frmEchtzeitverwaltung).Single
+                           Dim rows = CType(f.dgImport.DataSource, IEnumerable(Of Query.Terminal.mdlQuery_Terminal.EchtzeitImport)).ToList
+                           rows.ForEach(Sub(r) r.Selected = r.UserId = Yannick)
+                           Assert.Equal("Dienst", rows.Single(Function(r) r.UserId = Yannick).TaetigkeitName)
+                           Assert.Equal({"Ausgewählten Elemente: 1", "Import abgeschlossen."}, Messages(Sub() f.tscmdImport.PerformClick()))
+                       End Sub)
+        Finally
+            ChronosTestDb.Use()
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value='0' WHERE FirmaID=1 AND `Key`=@p0", "General\ErfassungsArt")
+        End Try
+        Assert.Equal($"{day:yyyy-MM-dd} 08:00:00-16:30:00 1", ChronosTestDb.Exec("SELECT CONCAT(Beginn, '-', TIME(Ende), ' ', TaetigkeitID) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=1", Yannick))
+    End Sub
+
+End Class
