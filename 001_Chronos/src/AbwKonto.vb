@@ -305,13 +305,13 @@ Public Class AbwKonto
                 e.Graphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
                 ' Uses the same date as the displayed balance: the cutoff, or today.
                 Dim sPrint As String = String.Format("Saldo mit Stichtag {0}:", If(IsStichtag, Stichtag, Now.Date).ToShortDateString)
-                Dim rectText = New RectangleF(Offset, e.Graphics.MeasureString(sPrint, sumFont))
-                e.Graphics.DrawString(sPrint, sumFont, Brushes.Black, Offset)
+                Dim rectText = New RectangleF(Offset, GridPrinter.Measure(e.Graphics, sPrint, sumFont))
+                GridPrinter.DrawText(e.Graphics, sPrint, sumFont, Brushes.Black, rectText, Nothing)
                 Offset.X = Offset.X + rectText.Width
                 Dim saldoBrush As Color = If(KontoSaldo < 0, Color.Red, Color.Black)
                 Using brush = New SolidBrush(saldoBrush)
                     Using printFontBold = New Font(sumFont, FontStyle.Bold)
-                        e.Graphics.DrawString(KontoSaldo.ToString("F2"), printFontBold, brush, Offset)
+                        GridPrinter.DrawText(e.Graphics, KontoSaldo.ToString("F2"), printFontBold, brush, New RectangleF(Offset, GridPrinter.Measure(e.Graphics, KontoSaldo.ToString("F2"), printFontBold)), Nothing)
                     End Using
                 End Using
                 Offset.X = rect.Left

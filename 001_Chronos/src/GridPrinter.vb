@@ -576,14 +576,14 @@ Public Class GridPrinter
     End Function
 
     ''' <summary>MeasureString in page units (see <see cref="TextScale"/>).</summary>
-    Private Shared Function Measure(g As Graphics, s As String, f As Font) As SizeF
+    Friend Shared Function Measure(g As Graphics, s As String, f As Font) As SizeF
         Dim k As Single = TextScale(g)
         Dim m As SizeF = g.MeasureString(s, f)
         Return New SizeF(m.Width / k, m.Height / k)
     End Function
 
     ''' <summary>DrawString into r; on Mono's printer graphics in points, so that the layout rectangle and the text meet.</summary>
-    Private Shared Sub DrawText(g As Graphics, s As String, f As Font, b As Brush, r As RectangleF, sf As StringFormat)
+    Friend Shared Sub DrawText(g As Graphics, s As String, f As Font, b As Brush, r As RectangleF, sf As StringFormat)
         Dim k As Single = TextScale(g)
         If k <> 1 Then g.PageUnit = GraphicsUnit.Point
         g.DrawString(s, f, b, New RectangleF(r.X * k, r.Y * k, r.Width * k, r.Height * k), sf)
