@@ -52,38 +52,31 @@ Public Class BulkPrintImportTests
         Assert.Equal("03.06.,04.06.,05.06.", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.') ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=@p1", Zora, CInt(Enums.GrundID.Urlaub)))
     End Sub
 
-    ''' <summary>Druckmanager: Zora's sheet of this month printed to a file and mailed to her.</summary>
+    ''' <summary>Druckmanager: Zora's sheet of this month printed to a file, under the name that the mailing looks for (OutsideServersTests).</summary>
     <Fact>
-    Public Sub PrintManagerPrintsTheSheetToAFileAndMailsItToItsEmployee()
+    Public Sub PrintManagerPrintsTheSheetToAFile()
         Dim folder = Path.Combine(Path.GetTempPath(), "monatszettel-" & Path.GetRandomFileName())
-        Dim sheet = Path.Combine(folder, "Monatszettel Zettel Zora " & Now.ToString("yyyy-MM") & ".pdf")
-        Using smtp As New StandIn("smtp", port:=2526)
-            RunProgram(Sub(main)
-                           Login(main, "admin", "Chronos2025")
-                           main.miDruckMonatszettel.PerformClick()
-                           Dim f = main.MdiChildren.OfType(Of frmPrintmanagerReports).Single
-                           Dim users = f.mlUsers.DataSource
-                           users.Rows.Add(Zora, "Zettel", "Zora")
-                           f.mlUsers.DataSource = users
-                           f.ckForcePDF.Checked = True
-                           f.txtQuellordner.Text = folder
-                           ' Alle Drucken: Ja, the print dialog's OK; "Verzeichnis nun anzeigen?" Nein.
-                           Answer(Of Form)(Sub()
-                                               f.tscmdPrint.PerformClick()
-                                               Dim until = Now.AddMinutes(2)
-                                               While f.bwPrintLoop.IsBusy AndAlso Now < until : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
-                                           End Sub,
-                                           Sub(d)
-                                               Dim answer = If(TypeOf d IsNot Base.frmMsgForm, "OK", If(d.Controls.Find("lblText", True).Single.Text = "PDFs wurden erstellt.", "Nein", "Ja"))
-                                               Descendants(d).OfType(Of Button).FirstOrDefault(Function(b) b.Visible AndAlso b.Text = answer)?.PerformClick()
-                                           End Sub)
-                           Assert.True(File.Exists(sheet))
-                           Assert.Equal({"Alle Emails wurden erfolgreich versendet."}, Messages(Sub() f.cmdSendMails.PerformClick()))
-                       End Sub)
-            Dim mail = File.ReadAllText(Directory.GetFiles(Path.Combine(smtp.Out, "mail")).Single)
-            Assert.Contains("To: zora.zettel@musterfirma.example", mail)
-            Assert.Contains("filename=""" & Path.GetFileName(sheet) & """", mail)
-        End Using
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       main.miDruckMonatszettel.PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of frmPrintmanagerReports).Single
+                       Dim users = f.mlUsers.DataSource
+                       users.Rows.Add(Zora, "Zettel", "Zora")
+                       f.mlUsers.DataSource = users
+                       f.ckForcePDF.Checked = True
+                       f.txtQuellordner.Text = folder
+                       ' Alle Drucken: Ja, the print dialog's OK; "Verzeichnis nun anzeigen?" Nein.
+                       Answer(Of Form)(Sub()
+                                           f.tscmdPrint.PerformClick()
+                                           Dim until = Now.AddMinutes(2)
+                                           While f.bwPrintLoop.IsBusy AndAlso Now < until : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+                                       End Sub,
+                                       Sub(d)
+                                           Dim answer = If(TypeOf d IsNot Base.frmMsgForm, "OK", If(d.Controls.Find("lblText", True).Single.Text = "PDFs wurden erstellt.", "Nein", "Ja"))
+                                           Descendants(d).OfType(Of Button).FirstOrDefault(Function(b) b.Visible AndAlso b.Text = answer)?.PerformClick()
+                                       End Sub)
+                   End Sub)
+        Assert.Equal({"Monatszettel Zettel Zora " & Now.ToString("yyyy-MM") & ".pdf"}, Directory.GetFiles(folder).Select(Function(x) Path.GetFileName(x)))
         Directory.Delete(folder, True)
     End Sub
 
