@@ -272,6 +272,7 @@ Partial Public Class frmMonatszettel
         ' The button stays disabled until PrintDialogClosed, so a second dialog cannot be opened
         ' while one is pending.
         tscmdPrint.Enabled = False
+        If PrinterAsync Is Nothing Then PrinterAsync = New PrintDialogAsync(Me)
         PrinterAsync.ShowPrintDialogAsync()
     End Sub
 

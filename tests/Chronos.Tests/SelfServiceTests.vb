@@ -66,6 +66,18 @@ Public Class SelfServiceTests
                        Dim urlaub = CType(f.dgAbwKonten.DataSource, DataTable).Select("GrundID=" & CInt(Enums.GrundID.Urlaub)).Single
                        Assert.Matches("^-?\d+,\d\d$", urlaub("Saldo").ToString)
                        Assert.True(f.dsMonth.Enabled AndAlso f.cmdKWBack.Enabled AndAlso f.cmDatagrid.Enabled)
+                       ' Drucken opens the print dialog (left with Cancel).
+                       Dim dialog As String = Nothing
+                       Answer(Of Form)(Sub()
+                                           f.tscmdPrint.PerformButtonClick()
+                                           WaitFor(Function() dialog IsNot Nothing AndAlso f.tscmdPrint.Enabled)
+                                       End Sub,
+                                       Sub(d)
+                                           If d.Text <> "Print" Then Return
+                                           dialog = d.Text
+                                           Descendants(d).OfType(Of Button).First(Function(b) b.Text = "Cancel").PerformClick()
+                                       End Sub)
+                       Assert.Equal("Print", dialog)
                    End Sub)
     End Sub
 
