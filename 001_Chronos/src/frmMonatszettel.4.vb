@@ -374,7 +374,7 @@ Partial Public Class frmMonatszettel
 
                 ' This is one signature line height including cell padding, used only for the
                 ' page-1 size estimate.
-                Dim szOnePage As PointF = e.Graphics.MeasureString(SignatureText, PrintFont).ToPointF + pCellPadding
+                Dim szOnePage As PointF = GridPrinter.Measure(e.Graphics, SignatureText, PrintFont).ToPointF + pCellPadding
                 ' Two signature line heights are reserved so the estimate covers the grids plus
                 ' the signature block.
                 TotalHeightPage1 = gpKonten.Size.Height + gpZT.Size.Height + szOnePage.Y * 2
@@ -473,14 +473,14 @@ Partial Public Class frmMonatszettel
             '''''''''''''''''''''''''''''''''''''''
             ' Print signatures:
             If Not SignaturePrinted Then
-                Dim szLine As PointF = e.Graphics.MeasureString(SignatureText, PrintFont).ToPointF + pCellPadding
+                Dim szLine As PointF = GridPrinter.Measure(e.Graphics, SignatureText, PrintFont).ToPointF + pCellPadding
 
                 ' Beginn Signatur nach einem (inzwischen negativen??) vertical spacing
                 location.Y += szLine.Y
 
                 Dim rectZE As New Rectangle(location.X, location.Y, pagebounds.Width, pagebounds.Top)
                 str.Alignment = StringAlignment.Near
-                e.Graphics.DrawString(SignatureText, PrintFont, Brushes.Black, rectZE, str)
+                GridPrinter.DrawText(e.Graphics, SignatureText, PrintFont, Brushes.Black, rectZE, str)
                 ' extended space for signature
                 location.Y += szLine.Y * 1.5
                 SignaturePrinted = True
@@ -510,16 +510,16 @@ Partial Public Class frmMonatszettel
                 Dim ZeitSumBD As String = lblBDValue.Text & " " & lblBDValueDesc2.Text
 
                 ' measure total expected hight of nd
-                Dim szDesc As SizeF = e.Graphics.MeasureString(NachtSumDesc, PrintFont)
+                Dim szDesc As SizeF = GridPrinter.Measure(e.Graphics, NachtSumDesc, PrintFont)
                 Dim iHT As Single = szDesc.Height + pCellPadding.Height
                 ' The width of the block is the widest of its three lines plus 10, measured before
                 ' drawing so the side-by-side decision can be made.
                 Dim iWNDD As Single = szDesc.Width + 10
-                szDesc = e.Graphics.MeasureString(ZeitSumDescND & ZeitSumND, PrintFont)
+                szDesc = GridPrinter.Measure(e.Graphics, ZeitSumDescND & ZeitSumND, PrintFont)
                 iHT += szDesc.Height + pCellPadding.Height
                 iWNDD = Math.Max(iWNDD, szDesc.Width + 10)
 
-                szDesc = e.Graphics.MeasureString(ZeitSumDescBD & ZeitSumBD, PrintFont)
+                szDesc = GridPrinter.Measure(e.Graphics, ZeitSumDescBD & ZeitSumBD, PrintFont)
                 iHT += szDesc.Height + pCellPadding.Height
                 iWNDD = Math.Max(iWNDD, szDesc.Width + 10)
 
@@ -563,7 +563,7 @@ Partial Public Class frmMonatszettel
 
                     ' The row height is measured on text with an accented capital so the ascender
                     ' of umlauts fits in the boxes.
-                    Dim defrowheight As Integer = e.Graphics.MeasureString("Ägypten", PrintFont).Height ' random country with difficult character;-)
+                    Dim defrowheight As Integer = GridPrinter.Measure(e.Graphics, "Ägypten", PrintFont).Height ' random country with difficult character;-)
 
                     Dim rectND As Rectangle
                     Dim dW As Integer
@@ -582,24 +582,24 @@ Partial Public Class frmMonatszettel
                         e.Graphics.DrawRectangle(pB, rectND)
 
                         str.Alignment = StringAlignment.Center
-                        e.Graphics.DrawString(NachtSumDesc, PrintFont, Brushes.Black, rectND, str)
+                        GridPrinter.DrawText(e.Graphics, NachtSumDesc, PrintFont, Brushes.Black, rectND, str)
                         location.Y += rectND.Height
 
                         rectND = New Rectangle(location.X, location.Y, iWNDD + pCellPadding.Width, defrowheight + dZ)
                         e.Graphics.DrawRectangle(pB, rectND)
                         str.Alignment = StringAlignment.Near
-                        e.Graphics.DrawString(ZeitSumDescND, PrintFont, Brushes.Black, rectND, str)
+                        GridPrinter.DrawText(e.Graphics, ZeitSumDescND, PrintFont, Brushes.Black, rectND, str)
                         str.Alignment = StringAlignment.Far
-                        e.Graphics.DrawString(ZeitSumND, PrintFont, Brushes.Black, rectND, str)
+                        GridPrinter.DrawText(e.Graphics, ZeitSumND, PrintFont, Brushes.Black, rectND, str)
 
                         location.Y += rectND.Height
 
                         rectND = New Rectangle(location.X, location.Y, iWNDD + pCellPadding.Width, defrowheight + dZ)
                         e.Graphics.DrawRectangle(pB, rectND)
                         str.Alignment = StringAlignment.Near
-                        e.Graphics.DrawString(ZeitSumDescBD, PrintFont, Brushes.Black, rectND, str)
+                        GridPrinter.DrawText(e.Graphics, ZeitSumDescBD, PrintFont, Brushes.Black, rectND, str)
                         str.Alignment = StringAlignment.Far
-                        e.Graphics.DrawString(ZeitSumBD, PrintFont, Brushes.Black, rectND, str)
+                        GridPrinter.DrawText(e.Graphics, ZeitSumBD, PrintFont, Brushes.Black, rectND, str)
 
                         location = New Point(pagebounds.Left, location.Y + rectND.Height)
 
