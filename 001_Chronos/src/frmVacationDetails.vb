@@ -721,7 +721,7 @@ Public Class frmVacationDetails
             gpReport.PrintHeaderAndFooter(printDimension, curPoint, e, PageNumber)
 
             'Info Urlaubsjahr
-            Dim iCellHeight As Single = e.Graphics.MeasureString(lblRestDesc.Text, PrintFont).Height + 6
+            Dim iCellHeight As Single = GridPrinter.Measure(e.Graphics, lblRestDesc.Text, PrintFont).Height + 6
             Dim iInfoHeight As Single = iCellHeight + 6
             ' The info block has four columns of a quarter page each: label, value, label, value.
             ' For example, a 640 wide margin gives 160 per column.
@@ -733,56 +733,56 @@ Public Class frmVacationDetails
             Using pen As New Pen(dgDetails.GridColor)
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblYearVacInfo.Text, New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblYearVacInfo.Text, New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
                 recInfo = New RectangleF(New PointF(curPoint.X, curPoint.Y + iInfoHeight), New SizeF(iInfoWidth, iCellHeight))
                 sf.Alignment = StringAlignment.Near
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblRestDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblRestDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblAnspStartDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblAnspStartDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblVacYearVacWeeksDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblVacYearVacWeeksDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblVacYearStateDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblVacYearStateDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 recInfo = New RectangleF(New PointF(curPoint.X + iInfoWidth, curPoint.Y + iInfoHeight), New SizeF(iInfoWidth, iCellHeight))
                 sf.Alignment = StringAlignment.Far
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblRest.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblRest.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblAnspStart.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblAnspStart.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblVacYearVacWeeks.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblVacYearVacWeeks.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblVacYearState.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblVacYearState.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo = New RectangleF(New PointF(curPoint.X + 2 * iInfoWidth, curPoint.Y + iInfoHeight), New SizeF(iInfoWidth, iCellHeight))
                 sf.Alignment = StringAlignment.Near
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblDurchDADesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblDurchDADesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblAnspEndeDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblAnspEndeDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblGesamtDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblGesamtDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 If lblTrunkEndValueDesc.Visible Then
                     e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                     e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                    e.Graphics.DrawString(lblTrunkEndValueDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
+                    GridPrinter.DrawText(e.Graphics, lblTrunkEndValueDesc.Text, PrintFont, Brushes.Black, recInfo, sf)
                 End If
                 ' Y advances even when the trunk-end cell is hidden. This keeps the third column's
                 ' rows level with the first.
@@ -790,17 +790,17 @@ Public Class frmVacationDetails
                 recInfo = New RectangleF(New PointF(curPoint.X + 3 * iInfoWidth, curPoint.Y + iInfoHeight), New SizeF(iInfoWidth, iCellHeight))
                 sf.Alignment = StringAlignment.Far
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblDurchDA.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblDurchDA.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblAnspEnde.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblAnspEnde.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString(lblGesamt.Text, PrintFont, Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, lblGesamt.Text, PrintFont, Brushes.Black, recInfo, sf)
                 recInfo.Y += iCellHeight
                 If lblTrunkEndValue.Visible Then
                     e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                    e.Graphics.DrawString(lblTrunkEndValue.Text, PrintFont, Brushes.Black, recInfo, sf)
+                    GridPrinter.DrawText(e.Graphics, lblTrunkEndValue.Text, PrintFont, Brushes.Black, recInfo, sf)
                 End If
                 recInfo.Y += iCellHeight + 20
 
@@ -809,7 +809,7 @@ Public Class frmVacationDetails
                 sf.Alignment = StringAlignment.Center
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString("Urlaubsjahr Dienstausmaßänderungen", New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, "Urlaubsjahr Dienstausmaßänderungen", New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
                 recInfo.Y += iInfoHeight
                 curPoint.Y = recInfo.Y
                 ' Both grids are scaled to the page before the header widths are read from
@@ -856,7 +856,7 @@ Public Class frmVacationDetails
 
                 e.Graphics.FillRectangle(Brushes.LightBlue, recInfo)
                 e.Graphics.DrawRectangle(pen, recInfo.ToRectangle)
-                e.Graphics.DrawString("Konsumationstage", New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
+                GridPrinter.DrawText(e.Graphics, "Konsumationstage", New Font(PrintFont, FontStyle.Bold), Brushes.Black, recInfo, sf)
                 recInfo.Y += iInfoHeight
                 curPoint.Y = recInfo.Y
 
@@ -873,7 +873,7 @@ Public Class frmVacationDetails
                 sf.Alignment = StringAlignment.Near
                 ' The signature line is reached only after both grids have finished, so it is
                 ' printed once, on the last page.
-                e.Graphics.DrawString(SignatureText, PrintFont, Brushes.Black, curPoint, sf)
+                GridPrinter.DrawText(e.Graphics, SignatureText, PrintFont, Brushes.Black, New RectangleF(curPoint, SizeF.Empty), sf)
             End Using
         End With
     End Sub
