@@ -1118,19 +1118,19 @@ Public Class frmTurnusV3
         Dim stUsernameandTurnusdate As String =
             "Turnus für " & tslblUsername.Text & " - Beginn am " & dtpTurnusStart.Value.Date
 
-        e.Graphics.DrawString(stUsernameandTurnusdate, fontPrintTitle, Brushes.Black, CSng(intGesamtX), CSng(intGesamtY))
+        GridPrinter.DrawText(e.Graphics, stUsernameandTurnusdate, fontPrintTitle, Brushes.Black, New RectangleF(intGesamtX, intGesamtY, 0, 0), Nothing)
 
         Dim headerstring As String = DateTime.Now.ToLongDateString & " " & DateTime.Now.ToShortTimeString
 
-        e.Graphics.DrawString(headerstring,
+        GridPrinter.DrawText(e.Graphics, headerstring,
                               New Font(Font, FontStyle.Regular),
                               Brushes.Black,
-                              e.MarginBounds.Left +
+                              New RectangleF(e.MarginBounds.Left +
                               (intGesamtX + e.MarginBounds.Width -
                                e.Graphics.MeasureString(headerstring,
-                                       New Font(Font, FontStyle.Regular), e.MarginBounds.Width).Width), CSng(intGesamtY))
+                                       New Font(Font, FontStyle.Regular), e.MarginBounds.Width).Width / GridPrinter.TextScale(e.Graphics)), intGesamtY, 0, 0), Nothing)
 
-        intGesamtY += CInt(e.Graphics.MeasureString(stUsernameandTurnusdate, fontPrintTitle, e.MarginBounds.Width).Height * 1.5)
+        intGesamtY += CInt(e.Graphics.MeasureString(stUsernameandTurnusdate, fontPrintTitle, e.MarginBounds.Width).Height * 1.5 / GridPrinter.TextScale(e.Graphics))
 
         Dim rectWeeklybounds As Rectangle = New Rectangle(0, 0,
                                                           TableLayoutPanel1.Width,
