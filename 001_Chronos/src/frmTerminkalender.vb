@@ -748,16 +748,16 @@ Public Class frmTerminkalender
     Dim fntbold As New Font(Font, FontStyle.Bold)
 
     Dim strTitle As String = "Terminkalender von " & Cal.ViewStart.Date & " bis " & Cal.ViewEnd.Date
-    e.Graphics.DrawString(strTitle, fntbold, Brushes.Black, XPos, YPos)
+    GridPrinter.DrawText(e.Graphics, strTitle, fntbold, Brushes.Black, New RectangleF(XPos, YPos, 0, 0), Nothing)
 
     'Datum und Zeit, je rechtsbündig
     Dim strDatumZeit As String = [Date].Now.ToLongDateString() & " " & [Date].Now.ToShortTimeString()
     ' Example: with Left 100, XPos 50, Width 900 and a text width of 200, the text starts at 100 +
     ' 50 + 900 - 200 = 850.
-    e.Graphics.DrawString(strDatumZeit, New Font(Font, FontStyle.Regular), Brushes.Black, e.MarginBounds.Left + (XPos + e.MarginBounds.Width - e.Graphics.MeasureString(strDatumZeit, New Font(Font, FontStyle.Regular), e.MarginBounds.Width).Width), YPos)
+    GridPrinter.DrawText(e.Graphics, strDatumZeit, New Font(Font, FontStyle.Regular), Brushes.Black, New RectangleF(e.MarginBounds.Left + (XPos + e.MarginBounds.Width - e.Graphics.MeasureString(strDatumZeit, New Font(Font, FontStyle.Regular), e.MarginBounds.Width).Width / GridPrinter.TextScale(e.Graphics)), YPos, 0, 0), Nothing)
 
     ' Leaves a gap of one and a half title heights below the header.
-    YPos += CInt(e.Graphics.MeasureString(strTitle, fntbold, e.MarginBounds.Width).Height * 1.5)
+    YPos += CInt(e.Graphics.MeasureString(strTitle, fntbold, e.MarginBounds.Width).Height * 1.5 / GridPrinter.TextScale(e.Graphics))
 
     Dim b As Bitmap
     With Cal
