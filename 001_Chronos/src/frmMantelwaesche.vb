@@ -108,18 +108,21 @@ Public Class frmMantelwaesche
 
         gpReport.AutoScaleToPage(RemainingRectageF, pPoint, e, GridPrinter.AutoScale.ShrinkOrStrech, GridPrinter.AutoScale.None)
 
+        Dim k As Single = GridPrinter.TextScale(e.Graphics) ' texts measure in points on Mono's printer page
         Dim BetragText As String = lblMantelwaescheBetragDesc.Text & ": € " & nudMantelwaescheBetrag.Value.ToString("N2")
-        Dim BetragSize As SizeF = e.Graphics.MeasureString(BetragText, dgDaten.Font, CInt(RemainingRectageF.Width))
+        Dim BetragSize As SizeF = e.Graphics.MeasureString(BetragText, dgDaten.Font, CInt(RemainingRectageF.Width * k))
+        BetragSize = New SizeF(BetragSize.Width / k, BetragSize.Height / k)
 
         Dim HintText As String = lblHint.Text
         Dim HintFont As New Font("Tahoma", 8)
-        Dim HintSize As SizeF = e.Graphics.MeasureString(HintText, HintFont, CInt(RemainingRectageF.Width))
+        Dim HintSize As SizeF = e.Graphics.MeasureString(HintText, HintFont, CInt(RemainingRectageF.Width * k))
+        HintSize = New SizeF(HintSize.Width / k, HintSize.Height / k)
         ' The hint's height is reserved before the grid is printed, so the grid stops early enough
         ' for the hint to fit on the last page.
         RemainingRectageF.Height -= HintSize.Height + 3
 
 
-        e.Graphics.DrawString(BetragText, dgDaten.Font, Brushes.Black, New RectangleF(pPoint, BetragSize))
+        GridPrinter.DrawText(e.Graphics, BetragText, dgDaten.Font, Brushes.Black, New RectangleF(pPoint, BetragSize), Nothing)
         pPoint.Y += BetragSize.Height + 3
 
         If gpReport.PrintFinished = False Then
@@ -131,7 +134,7 @@ Public Class frmMantelwaesche
         End If
 
         pPoint.Y += 3
-        e.Graphics.DrawString(HintText, HintFont, Brushes.Black, New RectangleF(pPoint, HintSize))
+        GridPrinter.DrawText(e.Graphics, HintText, HintFont, Brushes.Black, New RectangleF(pPoint, HintSize), Nothing)
         HintFont.Dispose()
 
     End Sub
