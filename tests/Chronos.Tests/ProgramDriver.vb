@@ -62,6 +62,15 @@ Friend Module ProgramDriver
         End Try
     End Sub
 
+    ''' <summary>Runs the window loop until done holds, for ten seconds at most.</summary>
+    Sub WaitFor(done As Func(Of Boolean))
+        For i = 1 To 200
+            If done() Then Return
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+    End Sub
+
     Function Descendants(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function

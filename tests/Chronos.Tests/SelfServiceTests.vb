@@ -1,4 +1,4 @@
-Imports Xunit
+﻿Imports Xunit
 
 ''' <summary>
 ''' The seed employee Max Muster (ID 2) through the program's windows against chronos_test: a duty
@@ -11,15 +11,6 @@ Public Class SelfServiceTests
     Public Sub New()
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=2; DELETE FROM turnus WHERE MitarbeiterID=2; DELETE FROM istzeiten WHERE MitarbeiterID=2 AND Beginn>=CURDATE()")
-    End Sub
-
-    ''' <summary>Runs the window loop until done holds, for ten seconds at most.</summary>
-    Private Shared Sub WaitFor(done As Func(Of Boolean))
-        For i = 1 To 200
-            If done() Then Return
-            Application.DoEvents()
-            Threading.Thread.Sleep(50)
-        Next
     End Sub
 
     ''' <summary>Verwaltung › Mitarbeiter with Max Muster as the current row.</summary>
