@@ -801,7 +801,7 @@ Public Class frmZeitterminalEdit
         'TAG holen "Soll-Zeit" / Turnus holen "Abw-zeit"
         Dim time As TimeSpan = dTime.TimeOfDay
         Dim kannen_sie_zeit_gut_einteilen As Boolean = True
-        Dim datenBisTag As String() = Split(rCurrentDay(2).ToString, ",")
+        Dim datenBisTag As String() = rCurrentDay(2).ToString.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
 
         For i3 = 0 To datenBisTag.GetUpperBound(0)
             Dim datenBisStunde As String() = Split(datenBisTag(i3), "-")

@@ -100,4 +100,21 @@ Public Class SelfServiceTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub DayWithoutPatternRefusesATimeToAnEmployeeWithoutFlextime()
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       MemberListAtMax(main).tscmdMonatszettel.PerformButtonClick()
+                       Dim sheet = main.MdiChildren.OfType(Of frmMonatszettel).Single
+                       WaitFor(Function() sheet.tscmdPrint.Enabled)
+                       sheet.dgZeittafel.CurrentCell = sheet.dgZeittafel.Rows(Now.Day - 1).Cells(0)
+                       sheet.miEditDay.PerformClick()
+                       Dim day = main.MdiChildren.OfType(Of frmZeitterminalEdit).Single
+                       WaitFor(Function() day.lblTagessoll.Text.Contains("kein Turnus"))
+                       day.txtBeginn.Text = "09:00"
+                       day.ValidateChildren()
+                       Assert.Equal("", day.txtBeginn.Text)
+                   End Sub)
+    End Sub
+
 End Class
