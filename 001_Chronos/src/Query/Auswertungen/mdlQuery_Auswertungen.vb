@@ -545,10 +545,10 @@ Namespace Query.Auswertungen
             Using cmd As New Base.Database.DBCommand(CSQLCmd.Auswertungen.GetDelayList, Database.Connection)
 
                 cmd.AddParameter("FirmaID", DBDataType.Integer_4Byte, intFirmaID)
-                ' Unlike the other range queries, the bounds go as date-only values with the time
-                ' stripped, not widened to day bounds.
+                ' The start goes as a date-only value; the end is widened to the end of its day, so
+                ' bookings confirmed on the last day of the range are listed.
                 cmd.AddParameter("Beginn", DBDataType.Date_DateOnly, dBeginn.Date)
-                cmd.AddParameter("Ende", DBDataType.Date_DateOnly, dEnde.Date)
+                cmd.AddParameter("Ende", DBDataType.DateTime_DateAndTime, dEnde.ToEndOfDay)
 
                 DBActions.ExecReaderAsync(cmd, dt, Reflection.MethodBase.GetCurrentMethod.Name)
 
