@@ -296,7 +296,7 @@ Public Class frmAbwesenheitBestaetigen
                 'Hier muss sicher gestellt werden das alles wie vorher bleibt.
                 'Dazu wird der Status Wieder auf den unteren Status zurück gesetzt, für die Erfassung im DP, als hätte es keine Löschanfrage gegeben.
                 If SetAbwesenheitStatus(CType(dgVacBestaetigen.CurrentRow.Cells(enDG.ID).Value, Integer),
-                        Absences.AbsenceState.ChefBestaetigt, Me.Name) = False Then
+                        Absences.AbsenceState.ChefBestaetigt, Me.Name) Then
 
                     'Benachrichtigung versenden.
                     SendNotification("Löschung des Abwesenheitsantrags wurde abgelehnt.")
