@@ -48,7 +48,7 @@ Public Class PlannerApprovalTests
                        Dim cells = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells
                        Assert.Equal(-10496, cells(day).Style.BackColor.ToArgb)
                        Assert.Contains("ABWESENHEIT", cells(day).ToolTipText)
-                       Assert.Equal("", cells(day + If(Today.Day = 1, 1, -1)).ToolTipText)
+                       Assert.Equal("", cells(day + 1).ToolTipText)
                    End Sub)
     End Sub
 
