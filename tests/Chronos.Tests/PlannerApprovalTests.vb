@@ -65,7 +65,7 @@ Public Class PlannerApprovalTests
                            Assert.Equal("Planer Paula PKA Kühlschrankkontrolle", g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).Single(Function(s) s.StartsWith("Planer")))
                        End Sub)
         Finally
-            ChronosTestDb.Exec("DELETE FROM firma_settings WHERE FirmaID=1 AND `Key`=@p0", "General\ActivateResponsibilities")
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value='False' WHERE FirmaID=1 AND `Key`=@p0", "General\ActivateResponsibilities")
         End Try
     End Sub
 
