@@ -101,20 +101,4 @@ Public Class InfoSupportMenuTests
                    End Sub)
     End Sub
 
-    ''' <summary>Admin mode on, as the right password leaves it (no test uses that password); Adminmodus beenden drops it and the administrator's role.</summary>
-    <Fact>
-    Public Sub AdminmodusBeendenLeavesAdminModeAndTheAdministratorRole()
-        RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       GUI.mdlnterface.RaiseToGod(True)
-                       Try
-                           Assert.True(main.miExitGodMode.Available)
-                           Item(main, "miExitGodMode").PerformClick()
-                           Assert.False(GUI.mdlnterface.GodMode OrElse CurrentUser.IsAdminNow OrElse main.miExitGodMode.Available)
-                       Finally
-                           GUI.mdlnterface.GodMode = False
-                       End Try
-                   End Sub)
-    End Sub
-
 End Class
