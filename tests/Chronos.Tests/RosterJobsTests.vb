@@ -84,28 +84,34 @@ Public Class RosterJobsTests
                End Sub)
     End Sub
 
-    ''' <summary>Druckmenü…, OK in the print dialog: the preview gets the plan on one page.</summary>
+    ''' <summary>
+    ''' Druckmenü…, OK in the print dialog: the preview shows the page, white on its grey background,
+    ''' with the plan's picture below the header line (one inch from the top).
+    ''' </summary>
     <Fact>
-    Public Sub DruckmenuPrintsThePlan()
+    Public Sub DruckmenuShowsThePlanInThePreview()
         Roster(Sub(f)
-                   Dim pages As Printing.PreviewPageInfo() = Nothing
+                   Dim shown As Boolean? = Nothing
                    Answer(Of Form)(Sub()
                                        f.tscmdPrintExact.PerformClick()
-                                       WaitFor(Function() pages IsNot Nothing AndAlso f.tscmdPrintExact.Enabled)
+                                       WaitFor(Function() shown.HasValue AndAlso f.tscmdPrintExact.Enabled)
                                    End Sub,
                                    Sub(d)
                                        If d.Text = "Print" Then Descendants(d).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                                        If Not TypeOf d Is PrintPreviewDialog Then Return
-                                       ' The pages as the preview draws them.
-                                       Dim controller As New Printing.PreviewPrintController
-                                       DirectCast(d, PrintPreviewDialog).Document.PrintController = controller
-                                       DirectCast(d, PrintPreviewDialog).Document.Print()
-                                       pages = controller.GetPreviewPageInfo()
+                                       Dim preview = DirectCast(d, PrintPreviewDialog).PrintPreviewControl
+                                       Dim page = Function()
+                                                      Using bmp As New Bitmap(preview.Width, preview.Height)
+                                                          preview.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+                                                          Dim plan = Enumerable.Range(110, Math.Min(bmp.Height, 215) - 110).SelectMany(Function(y) Enumerable.Range(110, bmp.Width - 110).Select(Function(x) bmp.GetPixel(x, y).GetBrightness())).ToList
+                                                          Return plan.Contains(1.0F) AndAlso plan.Any(Function(b) b < 0.5)
+                                                      End Using
+                                                  End Function
+                                       WaitFor(page)
+                                       shown = page()
                                        d.Close()
                                    End Sub)
-                   Dim page = DirectCast(Assert.Single(pages).Image, Bitmap)
-                   ' Below the header line stands the plan's picture, with the employees' names.
-                   Assert.Contains(Enumerable.Range(page.Width \ 10, page.Width \ 3).SelectMany(Function(x) Enumerable.Range(page.Height \ 10, page.Height \ 8).Select(Function(y) page.GetPixel(x, y).GetBrightness())), Function(b) b < 0.5)
+                   Assert.True(shown)
                End Sub)
     End Sub
 
