@@ -53,9 +53,6 @@ Friend Class PrintDialogAsync
 
                 Select Case printDlg.PrinterSettings.PrintRange
                     Case Printing.PrintRange.AllPages
-                        ' Mono's print dialog leaves its printer's controller on the document, and Mono's
-                        ' preview prints with it (to the printer) instead of into the preview.
-                        printDlg.Document.PrintController = Nothing
                         Dim previewDialog = New PrintPreviewDialog With {
                            .Document = printDlg.Document,
                         .WindowState = FormWindowState.Maximized

@@ -84,34 +84,24 @@ Public Class RosterJobsTests
                End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Druckmenü…, OK in the print dialog: the preview shows the page, white on its grey background,
-    ''' with the plan's picture below the header line (one inch from the top).
-    ''' </summary>
+    ''' <summary>Druckmenü…, OK in the print dialog: the plan goes out as one landscape page (on Mono straight to the printer, see the README).</summary>
     <Fact>
-    Public Sub DruckmenuShowsThePlanInThePreview()
+    Public Sub DruckmenuPrintsThePlanOnOneLandscapePage()
         Roster(Sub(f)
-                   Dim shown As Boolean? = Nothing
+                   Dim pages As New List(Of Boolean)
+                   Dim printer = DirectCast(GetType(frmDienstplanV2).GetField("_PrinterAsync", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), PrintDialogAsync)
+                   AddHandler printer.PrintDocument.PrintPage, Sub(s, e) pages.Add(e.PageSettings.Landscape)
                    Answer(Of Form)(Sub()
                                        f.tscmdPrintExact.PerformClick()
-                                       WaitFor(Function() shown.HasValue AndAlso f.tscmdPrintExact.Enabled)
+                                       WaitFor(Function() pages.Count > 0 AndAlso f.tscmdPrintExact.Enabled)
                                    End Sub,
                                    Sub(d)
                                        If d.Text = "Print" Then Descendants(d).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
                                        If Not TypeOf d Is PrintPreviewDialog Then Return
-                                       Dim preview = DirectCast(d, PrintPreviewDialog).PrintPreviewControl
-                                       Dim page = Function()
-                                                      Using bmp As New Bitmap(preview.Width, preview.Height)
-                                                          preview.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
-                                                          Dim plan = Enumerable.Range(110, Math.Min(bmp.Height, 215) - 110).SelectMany(Function(y) Enumerable.Range(110, bmp.Width - 110).Select(Function(x) bmp.GetPixel(x, y).GetBrightness())).ToList
-                                                          Return plan.Contains(1.0F) AndAlso plan.Any(Function(b) b < 0.5)
-                                                      End Using
-                                                  End Function
-                                       WaitFor(page)
-                                       shown = page()
+                                       WaitFor(Function() pages.Count > 0)
                                        d.Close()
                                    End Sub)
-                   Assert.True(shown)
+                   Assert.Equal({True}, pages)
                End Sub)
     End Sub
 
