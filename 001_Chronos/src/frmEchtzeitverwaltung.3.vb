@@ -314,6 +314,7 @@ Partial Public Class frmEchtzeitverwaltung
             Dim cijk As Integer = 0
             SelectedEchtzeitImports.ForEach(
                 Sub(singleImport)
+                    singleImport.DelEchtzeitBuchungen(Status.Import.imp_cancel)
                     MyDT.Remove(singleImport)
                 End Sub)
             dg.ResumeDrawing()
