@@ -34,7 +34,8 @@ Public Class EmployeeListJobsTests
                        End Sub)
         Finally
             ChronosTestDb.Use()
-            ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE FirmaID=1 AND Nachname LIKE 'T23 %<Kopie>'; DELETE FROM firma_settings WHERE FirmaID=1 AND `Key` LIKE 'Interfaces%'")
+            ' Switched off rather than deleted: the program keeps a setting it has read until the database gives another value.
+            ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE FirmaID=1 AND Nachname LIKE 'T23 %<Kopie>'; UPDATE firma_settings SET Value='False' WHERE FirmaID=1 AND `Key` IN (@p0, @p1)", "Interfaces\GatActive", "Interfaces\DorActive")
             IO.Directory.Delete(Folder, True)
         End Try
     End Sub
@@ -103,11 +104,8 @@ Public Class EmployeeListJobsTests
 
     <Fact>
     Public Sub TerminalExportWritesTheCardsOfBothTerminals()
-        For Each k In {"GatActive", "DorActive"}
-            ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True')", "Interfaces\" & k)
-        Next
-        For Each k In {"GatExportPath", "DorExportPath", "GatImportPath", "DorImportPath"}
-            ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, @p1)", "Interfaces\" & k, IO.Path.Combine(Folder, k))
+        For Each k In {"GatActive", "DorActive", "GatExportPath", "DorExportPath", "GatImportPath", "DorImportPath"}
+            ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, @p1) ON DUPLICATE KEY UPDATE Value=@p1", "Interfaces\" & k, If(k.EndsWith("Active"), "True", IO.Path.Combine(Folder, k)))
         Next
         AtEmployee(Anna, Sub(main, list)
                              ' Export › zu Gantner-Terminal(s), zu Dormakaba-Terminal(s).

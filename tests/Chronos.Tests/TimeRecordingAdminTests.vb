@@ -34,7 +34,8 @@ Public Class TimeRecordingAdminTests
                        End Sub)
         Finally
             ChronosTestDb.Use()
-            ChronosTestDb.Exec("UPDATE firma_settings SET Value='0' WHERE FirmaID=1 AND `Key`=@p0; DELETE FROM firma_settings WHERE FirmaID=1 AND (`Key` LIKE 'Interfaces%' OR `Key` LIKE 'BezahltePause%'); DELETE FROM admin_global WHERE MitarbeiterID=1", "General\ErfassungsArt")
+            ' Switched off rather than deleted: the program keeps a setting it has read until the database gives another value.
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value=IF(`Key`=@p0, '0', 'False') WHERE FirmaID=1 AND `Key` IN (@p0, @p1, @p2); DELETE FROM admin_global WHERE MitarbeiterID=1", "General\ErfassungsArt", "Interfaces\GatActive", "BezahltePause\Aktiv")
             IO.Directory.Delete(Folder, True)
         End Try
     End Sub
@@ -57,9 +58,9 @@ Public Class TimeRecordingAdminTests
     End Sub
 
     <Fact>
-    Public Sub GantnerImportReadsTheTerminalFileIntoTheImportList()
+    Public Sub GantnerImportListsTheBookingsOfTheTerminalFile()
         Dim file = IO.Path.Combine(Folder, "buchungen.csv")
-        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, @p2)", "Interfaces\GatActive", "Interfaces\GatImportPath", file)
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, @p2) ON DUPLICATE KEY UPDATE Value=VALUES(Value)", "Interfaces\GatActive", "Interfaces\GatImportPath", file)
         InWindow(Of frmEchtzeitverwaltung)("miTimeimport", Sub(main, f)
                                                               ' The terminal's file: the card number in the seventh field, the time in the third.
                                                               IO.File.WriteAllLines(file, {$"1;1;{Day:yyyyMMdd}080000;0;0;0;8303;0", $"1;1;{Day:yyyyMMdd}163000;0;0;0;8303;0"})
@@ -92,7 +93,7 @@ Public Class TimeRecordingAdminTests
 
     <Fact>
     Public Sub BezahltePausenBooksTheTickedGapAsPaidBreak()
-        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True')", "BezahltePause\Aktiv")
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True') ON DUPLICATE KEY UPDATE Value='True'", "BezahltePause\Aktiv")
         ' Today 08:00-10:00 and 10:10-12:00: a gap of ten minutes in the morning.
         ChronosTestDb.Exec("INSERT INTO istzeiten (MitarbeiterID, IstZeit, Beginn, Ende, TaetigkeitID) VALUES (@p0, 2, @p1, @p2, 1), (@p0, 1.83, @p3, @p4, 1)", Dora, Today.AddHours(8), Today.AddHours(10), Today.AddHours(10 + 1 / 6), Today.AddHours(12))
         InWindow(Of frmBezahltePausen)("miBezahltePausen", Sub(main, f)
