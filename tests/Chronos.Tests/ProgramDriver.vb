@@ -6,7 +6,7 @@ Imports Xunit
 ''' </summary>
 Friend Module ProgramDriver
 
-    ''' <summary>The start of My.Application against the test database, then test; the settings file, which the login's driver switch rewrites, is put back.</summary>
+    ''' <summary>The start of My.Application against the test database, then test; the settings file, which the login's driver switch rewrites, is put back, and the test database is used again.</summary>
     Sub RunProgram(test As Action(Of frmMain))
         Dim shipped = IO.File.ReadAllText(mdlConfig.IniPath)
         Assert.True(mdlConfig.LoadIni())
@@ -24,6 +24,7 @@ Friend Module ProgramDriver
             main.Dispose()
             IO.File.WriteAllText(mdlConfig.IniPath, shipped)
             mdlConfig.LoadIni()
+            ChronosTestDb.Use()
         End Try
     End Sub
 
