@@ -53,10 +53,10 @@ Public Class frmAbwesenheit
         kbDetails.UserId = UserId
 
         'Filter füllen
-        Dim strEnumItem As String
+        ' The saved filter is read first: each tick of the filler below saves the filter anew.
+        Dim strEnumItem As String = CurrentUser.Settings.Abwesenheit.StatusFilter()
         FillCCB.mdlFillCCB.[Enum](ccbStatusFilter, Absences.AbsenceState.Erstellt.ToDataTable(), FillCCB.mdlFillCCB.CheckedComboboxDisplayMemer.Desc, False)
         ccbStatusFilter.FilterColumnName = Query.Abwesenheit.enGetAbwesenheitenListByMA.Status.ToString()
-        strEnumItem = CurrentUser.Settings.Abwesenheit.StatusFilter()
         ' An empty setting keeps the checks made by the filler above.
         If strEnumItem.Length > 0 Then ccbStatusFilter.SetCheckedValues(strEnumItem.ToListOfInt())
     End Sub
