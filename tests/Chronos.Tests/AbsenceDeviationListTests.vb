@@ -1,0 +1,112 @@
+Imports Xunit
+
+''' <summary>
+''' Benutzer › Meine Abwesenheiten and Benutzer › Meine Turnusabweichungen for an employee of the
+''' seed company without any rights, who logs in himself (selbst21), against chronos_test.
+''' </summary>
+<Collection("chronos_test")>
+Public Class AbsenceDeviationListTests
+    Private Const Uid As Integer = 81001
+
+    Public Sub New()
+        ChronosTestDb.Use()
+        ChronosTestDb.Exec("DELETE l FROM sz_deviation_rep_lines l JOIN sz_deviation_rep r ON r.ID=l.Sz_Deviation_RepID WHERE r.MitarbeiterID=@p0; DELETE m FROM sz_deviation_rep_meta m JOIN sz_deviation_rep r ON r.ID=m.Sz_Deviation_RepID WHERE r.MitarbeiterID=@p0", Uid)
+        For Each t In {"sz_deviation_rep", "sollzeiten_ohneturnus", "sollzeiten_abwesend", "usr_settings"}
+            ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Uid)
+        Next
+        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0", Uid)
+        ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID=@p0; INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum, Benutzername, Passwort, PwdSalt, PwdHash) VALUES (@p0, 1, 'Selbst', 'Sina', 1, 2, 1, '2020-01-01', 'selbst21', 'x', 'c2FsejIx', TO_BASE64(UNHEX(SHA2(CONCAT('Selbst2025', FROM_BASE64('c2FsejIx')), 256))))", Uid)
+        ' Leave asked for in July, sick leave confirmed in March; a day's deviation asked for on 05.05., one confirmed on 06.05.
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, '2031-07-01', '2031-07-04', 6, 1), (@p0, '2031-03-03', '2031-03-04', 2, 2)", Uid)
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID, Status, DateCreate) VALUES (@p0, 4, 4, '2031-05-05 08:00', '2031-05-05 12:00', 1, 2, NOW()), (@p0, 4, 4, '2031-05-06 13:00', '2031-05-06 17:00', 1, 3, NOW())", Uid)
+        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", Uid)
+        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '08:00', '12:00', 1 FROM seq_1_to_7", rota)
+        Dim rep = ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 2); SELECT LAST_INSERT_ID();", Uid)
+        ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2031-06-02', '2031-06-30', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", rep)
+    End Sub
+
+    ''' <summary>Logs in as selbst21 and opens the window of menu item name.</summary>
+    Private Shared Function Open(Of T As Form)(main As frmMain, name As String) As T
+        Assert.Empty(Login(main, "selbst21", "Selbst2025"))
+        Item(main, name).PerformClick()
+        Dim f = main.MdiChildren.OfType(Of T).Last
+        WaitFor(Function() Descendants(f).OfType(Of DataGridView).Any(Function(g) g.RowCount > 0))
+        Return f
+    End Function
+
+    ''' <summary>Day and status of each row as the grid shows them.</summary>
+    Private Shared Function Shown(g As DataGridView, day As DataGridViewColumn, status As DataGridViewColumn) As String()
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(day.Index).FormattedValue} {r.Cells(status.Index).FormattedValue}").ToArray
+    End Function
+
+    <Fact>
+    Public Sub MyAbsencesAreListedAndTheStatusFilterIsKept()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmAbwesenheit)(main, "miAbwesenheit")
+                       Assert.Equal({"01.07.2031 Erstellt", "03.03.2031 Bestätigt"}, Shown(f.dgAbwesenheit, f.cBeginn, f.cStatusFull))
+                       f.ccbStatusFilter.SetItemChecked(f.ccbStatusFilter.Items.Cast(Of CCBoxItem).ToList.FindIndex(Function(c) c.Value = 1), False)
+                       Assert.Equal({"03.03.2031 Bestätigt"}, Shown(f.dgAbwesenheit, f.cBeginn, f.cStatusFull))
+                       ' Opened again, the window keeps the filter.
+                       Item(main, "miAbwesenheit").PerformClick()
+                       Dim again = main.MdiChildren.OfType(Of frmAbwesenheit).Last
+                       WaitFor(Function() again.dgAbwesenheit.RowCount > 0)
+                       Assert.Equal({"03.03.2031 Bestätigt"}, Shown(again.dgAbwesenheit, again.cBeginn, again.cStatusFull))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RequestedAbsenceIsDeletedAndAConfirmedOneGetsADeletionRequest()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmAbwesenheit)(main, "miAbwesenheit")
+                       For Each i In {1, 0}
+                           f.dgAbwesenheit.CurrentCell = f.dgAbwesenheit.Rows(i).Cells(f.cBeginn.Index)
+                           Assert.Equal({"Um mit dem Löschen fortzufahren, bestätigen Sie bitte mit 'Ja'."}, Messages(Sub() f.tscmdLoeschen.PerformClick()))
+                       Next
+                       Assert.Equal({"03.03.2031 Löschanfrage"}, Shown(f.dgAbwesenheit, f.cBeginn, f.cStatusFull))
+                       Assert.Equal("2 10 0|6 1 2", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(GrundID, ' ', Status, ' ', Geloschen) ORDER BY GrundID SEPARATOR '|') FROM sollzeiten_abwesend WHERE MitarbeiterID=@p0", Uid))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MyDeviationsAreListedOnceAndCyclic()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
+                       Assert.Equal({"05.05.2031 Erstellt", "06.05.2031 Bestätigt"}, Shown(f.dgSollzeiten, f.cDatum, f.cStatusFull).OrderBy(Function(s) s))
+                       Assert.Equal(1, f.dgSollzeitenZyklisch.RowCount)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeviationPlannedForTodayIsSavedAndListed()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
+                       ' Vorlage einfügen takes the pattern's 08:00-12:00; the end is changed to 13:00.
+                       Dim plan = Sub(d As frmSollOhneTurnusEdit)
+                                      d.tscmdTurnusTemplate.PerformClick()
+                                      Dim g = d.dgTurnusAbw
+                                      g.CurrentCell = g.Rows(0).Cells(frmSollOhneTurnusEdit.enDG.Ende)
+                                      Assert.True(g.BeginEdit(True))
+                                      g.EditingControl.Text = "1300"
+                                      g.EndEdit()
+                                      Assert.Empty(Messages(Sub() d.cmdSpeichern.PerformClick()))
+                                  End Sub
+                       Answer(Of frmSollOhneTurnusEdit)(Sub() f.tscmdNew.PerformButtonClick(), Sub(d) AddHandler d.Shown, Sub() plan(d))
+                       Assert.Equal("08:00-13:00 1 5 2", ChronosTestDb.Exec("SELECT CONCAT(TIME_FORMAT(Beginn, '%H:%i'), '-', TIME_FORMAT(Ende, '%H:%i'), ' ', TaetigkeitID, ' ', SollArbeitszeit, ' ', Status) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@p0 AND DATE(Beginn)=CURDATE()", Uid))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RequestedDeviationIsDeletedAndAConfirmedOneGetsADeletionRequest()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
+                       For Each day In {"05.05.2031", "06.05.2031"}
+                           Dim row = f.dgSollzeiten.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(f.cDatum.Index).FormattedValue.ToString = day)
+                           f.dgSollzeiten.CurrentCell = row.Cells(f.cDatum.Index)
+                           row.Selected = True
+                           Assert.Single(Messages(Sub() f.tscmdLoeschen.PerformClick()))
+                       Next
+                       Assert.Equal({"06.05.2031 Löschanfrage"}, Shown(f.dgSollzeiten, f.cDatum, f.cStatusFull))
+                       Assert.Equal("2031-05-06 10", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(DATE(Beginn), ' ', Status)) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@p0 AND Geloschen=0", Uid))
+                   End Sub)
+    End Sub
+End Class

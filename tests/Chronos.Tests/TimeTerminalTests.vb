@@ -1,0 +1,68 @@
+Imports Xunit
+
+''' <summary>
+''' Benutzer › Zeitterminal and Benutzer › Ein-/Ausbuchen for an employee of the seed company who
+''' logs in himself (selbst21), against chronos_test.
+''' </summary>
+<Collection("chronos_test")>
+Public Class TimeTerminalTests
+    Implements IDisposable
+    Private Const Uid As Integer = 81001
+    Private Const DelSetting As String = "General\BlockTerminalDel"
+
+    Public Sub New()
+        ChronosTestDb.Use()
+        For Each t In {"istzeiten", "istzeiten_imp", "sollzeiten_ohneturnus", "usr_settings"}
+            ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Uid)
+        Next
+        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0; DELETE FROM mitarbeiter WHERE ID=@p0", Uid)
+        ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum, Benutzername, Passwort, PwdSalt, PwdHash) VALUES (@p0, 1, 'Selbst', 'Sina', 1, 2, 1, '2020-01-01', 'selbst21', 'x', 'c2FsejIx', TO_BASE64(UNHEX(SHA2(CONCAT('Selbst2025', FROM_BASE64('c2FsejIx')), 256))))", Uid)
+        ' A pattern of 08:00-12:00 on every day; the company lets its employees delete a day's times.
+        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", Uid)
+        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '08:00', '12:00', 1 FROM seq_1_to_7", rota)
+        ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '0')", DelSetting)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ChronosTestDb.Use()
+        ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '1')", DelSetting)
+    End Sub
+
+    <Fact>
+    Public Sub TodayIsConfirmedDeletedAndConfirmedAgainAmongSeveralDays()
+        RunProgram(Sub(main)
+                       Login(main, "selbst21", "Selbst2025")
+                       Item(main, "miTerminal").PerformClick()
+                       Dim t = main.MdiChildren.OfType(Of frmZeitterminalV2).Last
+                       WaitFor(Function() t.dgTerminal.RowCount > 1)
+                       Dim today = Function() t.dgTerminal.Rows.Cast(Of DataGridViewRow).Single(Function(r) Equals(r.Cells(t.cDatum.Index).Value, Now.Date)).Index
+                       Dim booked = Function() ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(TIME_FORMAT(Beginn, '%H:%i'), '-', TIME_FORMAT(Ende, '%H:%i'))) FROM istzeiten WHERE MitarbeiterID=@p0 AND DATE(Beginn)=CURDATE()", Uid)
+                       Assert.Empty(Messages(Sub() ClickCell(t.dgTerminal, today(), t.cOK.Index)))
+                       Assert.Equal("08:00-12:00", booked())
+                       Assert.Equal("Bestätigt", t.dgTerminal.Rows(today()).Cells(t.cOK.Index).Value)
+                       Assert.Equal({"Sollen die hinterlegten Zeiten gelöscht werden? "}, Messages(Sub() ClickCell(t.dgTerminal, today(), t.cDel.Index)))
+                       Assert.Equal(DBNull.Value, booked())
+                       Assert.Single(Messages(Sub() t.tscmdAcceptDays.PerformClick()))
+                       Assert.Equal("08:00-12:00", booked())
+                   End Sub)
+    End Sub
+
+    Private Shared Sub ClickCell(g As DataGridView, row As Integer, col As Integer)
+        g.CurrentCell = g.Rows(row).Cells(col)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(col, row)})
+    End Sub
+
+    <Fact>
+    Public Sub KommenAndGehenAreBookedOnceEach()
+        RunProgram(Sub(main)
+                       Assert.Empty(Login(main, "selbst21", "Selbst2025"))
+                       Item(main, "miEchtzeitTerminal").PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of frmEchtzeitTerminal).Single
+                       Assert.Empty(Messages(Sub() f.EchtzeitErfassung1.cmdLogIn.PerformClick()))
+                       Assert.Equal({"Sie sind bereits anwesend. Bitte buchen Sie sich zuerst aus."}, Messages(Sub() f.EchtzeitErfassung1.cmdLogIn.PerformClick()))
+                       Assert.Empty(Messages(Sub() f.EchtzeitErfassung1.cmdLogOff.PerformClick()))
+                       Assert.StartsWith("'Geht'-Buchung erfolgreich.", f.EchtzeitErfassung1.lblStatus.Text)
+                       Assert.Equal("1,2", ChronosTestDb.Exec("SELECT GROUP_CONCAT(KoGe ORDER BY ID) FROM istzeiten_imp WHERE MitarbeiterID=@p0", Uid))
+                   End Sub)
+    End Sub
+End Class
