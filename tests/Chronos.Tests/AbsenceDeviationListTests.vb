@@ -77,7 +77,7 @@ Public Class AbsenceDeviationListTests
     End Sub
 
     <Fact>
-    Public Sub DeviationPlannedForTodayIsSavedAndListed()
+    Public Sub DeviationPlannedFromThePatternIsSaved()
         RunProgram(Sub(main)
                        Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
                        ' Vorlage einfügen takes the pattern's 08:00-12:00; the end is changed to 13:00.

@@ -29,7 +29,7 @@ Public Class TimeTerminalTests
     End Sub
 
     <Fact>
-    Public Sub TodayIsConfirmedDeletedAndConfirmedAgainAmongSeveralDays()
+    Public Sub TodayIsConfirmedDeletedAndConfirmedAgainWithSeveralDays()
         RunProgram(Sub(main)
                        Login(main, "selbst21", "Selbst2025")
                        Item(main, "miTerminal").PerformClick()
@@ -42,7 +42,7 @@ Public Class TimeTerminalTests
                        Assert.Equal("Bestätigt", t.dgTerminal.Rows(today()).Cells(t.cOK.Index).Value)
                        Assert.Equal({"Sollen die hinterlegten Zeiten gelöscht werden? "}, Messages(Sub() ClickCell(t.dgTerminal, today(), t.cDel.Index)))
                        Assert.Equal(DBNull.Value, booked())
-                       Assert.Single(Messages(Sub() t.tscmdAcceptDays.PerformClick()))
+                       Assert.Contains($"{Now:dd.MM.yyyy}", Messages(Sub() t.tscmdAcceptDays.PerformClick()).Single)
                        Assert.Equal("08:00-12:00", booked())
                    End Sub)
     End Sub
