@@ -41,6 +41,7 @@ Public Class DateTimeExtensionsTests
         Assert.Equal("Mariä H.", New Date(2025, 8, 15, 10, 0, 0).GetFeiertag(True))
         Assert.Equal("", New Date(2025, 4, 22).GetFeiertag())
         Assert.True(New Date(2024, 4, 1).IsFeiertag()) ' Ostermontag 2024
+        Assert.Equal("Staatsfeiertag", New Date(2008, 5, 1).GetFeiertag()) ' also Christi Himmelfahrt 2008
     End Sub
 
 End Class

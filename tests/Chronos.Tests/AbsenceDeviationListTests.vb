@@ -90,7 +90,7 @@ Public Class AbsenceDeviationListTests
                                       g.EndEdit()
                                       Assert.Empty(Messages(Sub() d.cmdSpeichern.PerformClick()))
                                   End Sub
-                       Answer(Of frmSollOhneTurnusEdit)(Sub() f.tscmdNew.PerformButtonClick(), Sub(d) AddHandler d.Shown, Sub() plan(d))
+                       Answer(Of frmSollOhneTurnusEdit)(Sub() f.tscmdNew.PerformButtonClick(), Sub(d) AddHandler d.Shown, Sub() d.BeginInvoke(plan, d))
                        Assert.Equal("08:00-13:00 1 5 2", ChronosTestDb.Exec("SELECT CONCAT(TIME_FORMAT(Beginn, '%H:%i'), '-', TIME_FORMAT(Ende, '%H:%i'), ' ', TaetigkeitID, ' ', SollArbeitszeit, ' ', Status) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@p0 AND DATE(Beginn)=CURDATE()", Uid))
                    End Sub)
     End Sub

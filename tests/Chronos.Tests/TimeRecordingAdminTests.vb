@@ -17,6 +17,8 @@ Public Class TimeRecordingAdminTests
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Dora)
         Next
         ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID=@p0", Dora)
+        ' Bookings that other classes left in company 1 would be ticked in the import list too.
+        ChronosTestDb.Exec("DELETE i FROM istzeiten_imp i JOIN mitarbeiter m ON m.ID=i.MitarbeiterID WHERE m.FirmaID=1")
         ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, ExterneMAID, TaetigkeitID, FunktionID, EintrittsDatum) VALUES (@p0, 1, 'T23 Dorn', 'Dora', '8303', 1, 3, '2020-01-01')", Dora)
         ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '2') ON DUPLICATE KEY UPDATE Value='2'", "General\ErfassungsArt")
         IO.Directory.CreateDirectory(Folder)

@@ -129,8 +129,9 @@ Namespace Extensions
         Private Function GetFeiertage(year As Integer) As Dictionary(Of Date, String)
             SyncLock Holidays
                 If Not Holidays.ContainsKey(year) Then
+                    ' Two holidays can fall on one day (Staatsfeiertag and Christi Himmelfahrt in 2008); the first name stands.
                     Holidays(year) = New PublicHoliday.AustriaPublicHoliday().GetHolidaysInDateRange(New Date(year, 1, 1), New Date(year, 12, 31)).
-                        ToDictionary(Function(h) h.HolidayDate.Date, Function(h) h.Name)
+                        GroupBy(Function(h) h.HolidayDate.Date).ToDictionary(Function(g) g.Key, Function(g) g.First.Name)
                 End If
                 Return Holidays(year)
             End SyncLock
