@@ -14,13 +14,10 @@ Public Class AbsenceDeviationListTests
         For Each t In {"sz_deviation_rep", "sollzeiten_ohneturnus", "sollzeiten_abwesend", "usr_settings"}
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Uid)
         Next
-        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0", Uid)
-        ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID=@p0; INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum, Benutzername, Passwort, PwdSalt, PwdHash) VALUES (@p0, 1, 'Selbst', 'Sina', 1, 2, 1, '2020-01-01', 'selbst21', 'x', 'c2FsejIx', TO_BASE64(UNHEX(SHA2(CONCAT('Selbst2025', FROM_BASE64('c2FsejIx')), 256))))", Uid)
+        ChronosTestDb.AddSelbst(Uid)
         ' Leave asked for in July, sick leave confirmed in March; a day's deviation asked for on 05.05., one confirmed on 06.05.
         ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, '2031-07-01', '2031-07-04', 6, 1), (@p0, '2031-03-03', '2031-03-04', 2, 2)", Uid)
         ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID, Status, DateCreate) VALUES (@p0, 4, 4, '2031-05-05 08:00', '2031-05-05 12:00', 1, 2, NOW()), (@p0, 4, 4, '2031-05-06 13:00', '2031-05-06 17:00', 1, 3, NOW())", Uid)
-        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", Uid)
-        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '08:00', '12:00', 1 FROM seq_1_to_7", rota)
         Dim rep = ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 2); SELECT LAST_INSERT_ID();", Uid)
         ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2031-06-02', '2031-06-30', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', 1)", rep)
     End Sub

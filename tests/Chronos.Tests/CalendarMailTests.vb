@@ -37,30 +37,26 @@ Public Class CalendarMailTests
     ''' <summary>Without the iCal module the link is refused; switched on in the admin panel (and back off), it is made from a new token.</summary>
     <Fact>
     Public Sub DienstplanVerknuepfenNeedsTheModuleAndMakesTheLink()
-        Dim iCal = Sub(isOn As Boolean)
-                       Using p As New frmAdminPanel
-                           p.Show()
-                           p.dgFirmen.CurrentCell = p.dgFirmen.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = 1).Cells(1)
-                           p.ckiCal.Checked = isOn
-                           p.cmdSave.PerformClick()
-                       End Using
-                   End Sub
         RunProgram(Sub(main)
                        Login(main, "admin", "Chronos2025")
                        Assert.Contains("'KalenderSync (iCal)'", Assert.Single(Messages(Sub() Item(main, "miiCal").PerformClick())))
                        Assert.Empty(main.MdiChildren.OfType(Of frmCalSync))
-                       iCal(True)
-                       Try
+                   End Sub)
+        ' Switched while no program window is open: the panel's save waits on the database, and other windows' work run meanwhile failed on Mono.
+        SetModule(Function(p) p.ckiCal, True)
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
                            Item(main, "miiCal").PerformClick()
                            Dim f = main.MdiChildren.OfType(Of frmCalSync).Single
                            f.tscmdCreateLink.PerformClick()
                            Dim token = CStr(ChronosTestDb.Exec("SELECT Token FROM mitarbeiter WHERE ID=1"))
                            Assert.Equal(32, token.Length)
                            Assert.Equal("http://127.0.0.1:8085/ical.php?token=" & token, f.llblLink.Text)
-                       Finally
-                           iCal(False)
-                       End Try
-                   End Sub)
+                       End Sub)
+        Finally
+            SetModule(Function(p) p.ckiCal, False)
+        End Try
     End Sub
 
     <Fact>

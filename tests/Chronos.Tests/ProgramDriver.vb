@@ -72,6 +72,16 @@ Friend Module ProgramDriver
         Next
     End Sub
 
+    ''' <summary>Ticks or unticks a licence module of company 1 in the admin panel and saves it, as the system administrator does.</summary>
+    Sub SetModule(box As Func(Of frmAdminPanel, CheckBox), isOn As Boolean)
+        Using p As New frmAdminPanel
+            p.Show()
+            p.dgFirmen.CurrentCell = p.dgFirmen.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = 1).Cells(1)
+            box(p).Checked = isOn
+            p.cmdSave.PerformClick()
+        End Using
+    End Sub
+
     Function Descendants(parent As Control) As IEnumerable(Of Control)
         Return parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(Descendants(c)))
     End Function

@@ -30,11 +30,14 @@ Public Class RosterJobsTests
             Roster(Sub(f)
                        Dim was = f.mickShowEchtzeitStatus.Checked
                        If Not was Then f.mickShowEchtzeitStatus.PerformClick()
+                       ' The dot in the middle of the status cell, on the plan drawn whole (as its print does), since other classes' employees push ours below the window's edge.
                        Dim dot = Function(uid As Integer)
-                                     Dim cell = f.dgDienstplan.GetCellDisplayRectangle(frmDienstplanV2.enDG.EchtzeitStatus, Row(f, uid).Index, False)
-                                     Using bmp As New Bitmap(f.dgDienstplan.Width, f.dgDienstplan.Height)
-                                         f.dgDienstplan.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
-                                         Return bmp.GetPixel(cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2).ToArgb
+                                     Dim g = f.dgDienstplan
+                                     Dim r = Row(f, uid)
+                                     Dim col = g.GetColumnDisplayRectangle(frmDienstplanV2.enDG.EchtzeitStatus, False)
+                                     Dim y = g.ColumnHeadersHeight + g.Rows.Cast(Of DataGridViewRow).Take(r.Index).Where(Function(x) x.Visible).Sum(Function(x) x.Height) + r.Height \ 2
+                                     Using bmp = DirectCast(GetType(frmDienstplanV2).GetMethod("RenderPlan", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing), Bitmap)
+                                         Return bmp.GetPixel(col.X + col.Width \ 2, y).ToArgb
                                      End Using
                                  End Function
                        WaitFor(Function() dot(84001) = Color.LimeGreen.ToArgb)
@@ -148,27 +151,22 @@ Public Class RosterJobsTests
     ''' </summary>
     <Fact>
     Public Sub PraesentationsModusNeedsTheLicenceModule()
-        Dim setModule = Sub(value As Boolean)
-                            Using p As New frmAdminPanel
-                                p.Show()
-                                p.dgFirmen.CurrentCell = p.dgFirmen.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(0).Value) = 1).Cells(1)
-                                p.ckPlannerDisplay.Checked = value
-                                p.cmdSave.PerformClick()
-                            End Using
-                        End Sub
         Roster(Sub(f)
                    Assert.StartsWith("Sie haben nicht die geeignete Lizenz um das Modul 'Dienstplan-Anzeige' zu verwenden.", Messages(Sub() f.tscmdActivatePlannerDisplay.PerformClick()).Single)
                    Assert.False(f.PresentationMode)
-                   setModule(True)
-                   Try
+               End Sub)
+        ' The module is switched while no roster is open: the panel's save waits on the database, and a roster reload run meanwhile failed on Mono.
+        SetModule(Function(p) p.ckPlannerDisplay, True)
+        Try
+            Roster(Sub(f)
                        Assert.Empty(Messages(Sub() f.tscmdActivatePlannerDisplay.PerformClick()))
                        Assert.Equal({True, False, False}, {f.PresentationMode, f.tsHeader.Visible, f.dgDienstplan.Enabled})
                        f.miDeactivatePlannerDisplay.PerformClick()
                        Assert.False(f.PresentationMode)
-                   Finally
-                       setModule(False)
-                   End Try
-               End Sub)
+                   End Sub)
+        Finally
+            SetModule(Function(p) p.ckPlannerDisplay, False)
+        End Try
     End Sub
 
 #Region "Helpers"

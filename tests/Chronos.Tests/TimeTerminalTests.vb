@@ -15,11 +15,8 @@ Public Class TimeTerminalTests
         For Each t In {"istzeiten", "istzeiten_imp", "sollzeiten_ohneturnus", "usr_settings"}
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Uid)
         Next
-        ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0; DELETE FROM mitarbeiter WHERE ID=@p0", Uid)
-        ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum, Benutzername, Passwort, PwdSalt, PwdHash) VALUES (@p0, 1, 'Selbst', 'Sina', 1, 2, 1, '2020-01-01', 'selbst21', 'x', 'c2FsejIx', TO_BASE64(UNHEX(SHA2(CONCAT('Selbst2025', FROM_BASE64('c2FsejIx')), 256))))", Uid)
-        ' A pattern of 08:00-12:00 on every day; the company lets its employees delete a day's times.
-        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", Uid)
-        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '08:00', '12:00', 1 FROM seq_1_to_7", rota)
+        ' Sina with her pattern; the company lets its employees delete a day's times.
+        ChronosTestDb.AddSelbst(Uid)
         ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '0')", DelSetting)
     End Sub
 
