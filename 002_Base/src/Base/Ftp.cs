@@ -27,6 +27,7 @@ namespace Base
         private frmFtpProgress Progress_Dialog;
         private bool bProgress_DialogIsShown;
         private bool prv_IsDownloading;
+        private Exception prv_DownloadError;
 
         /// <summary>
         /// Makes a blocking TCP connection attempt and returns true only if it succeeds. A
@@ -500,11 +501,13 @@ namespace Base
 
             try
             {
+                prv_DownloadError = null;
                 wc.DownloadFileAsync ( new Uri ( FTPFile_Source ) , File_Destination );
             }
             catch ( Exception ex )
             {
                 ShowMessage.ShowMessage.Exception ( ex , "Fehler beim Download der Datei '" + Path.GetFileName ( File_Source ) );
+                return;
             }
 
             dDownloadStart = DateAndTime.Now;
@@ -531,12 +534,18 @@ namespace Base
                 System.Threading.Thread.Sleep ( 25 );
                 Application.DoEvents ();
             }
+
+            if ( prv_DownloadError != null )
+            {
+                throw new WebException ( "Fehler beim Download der Datei '" + Path.GetFileName ( File_Source ) + "'" , prv_DownloadError );
+            }
         }
 
         private void wc_DownloadFileCompleted(object sender, AsyncCompletedEventArgs e)
         {
             // Raised for success, failure and cancellation alike, and each of them ends the wait
             // in DownloadFileV2.
+            prv_DownloadError = e.Error ?? ( e.Cancelled ? new OperationCanceledException () : null );
             prv_IsDownloading = false;
         }
 
