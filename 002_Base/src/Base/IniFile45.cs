@@ -92,7 +92,9 @@ namespace Base
             // not properties.
             prv_SolvodexIni.TryGetValue(CommonEntrys.Server_myServer, ref ConnectionString.Host);
             string port = ConnectionString.Port.ToString();
-            prv_SolvodexIni.TryGetValue(CommonEntrys.Server_myPort, ref port);
+            int parsedPort;
+            if (prv_SolvodexIni.TryGetValue(CommonEntrys.Server_myPort, ref port) && int.TryParse(port, out parsedPort))
+                ConnectionString.Port = parsedPort;
             prv_SolvodexIni.TryGetValue(CommonEntrys.Server_myDataBase, ref ConnectionString.DB);
             prv_SolvodexIni.TryGetValue(CommonEntrys.Server_myUsername, ref ConnectionString.User);
             string _pwd1 = string.Empty;
