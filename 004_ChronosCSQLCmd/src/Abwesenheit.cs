@@ -69,7 +69,9 @@ SELECT
             AND s.geloschen=0
             AND (s.Beginn BETWEEN @Beginn AND @Ende
                  OR
-                 s.Ende BETWEEN @Beginn AND @Ende)
+                 s.Ende BETWEEN @Beginn AND @Ende
+                 OR
+                 (s.Beginn<@Beginn AND s.Ende>@Ende))
        ORDER BY s.Beginn DESC;
 
         ";
@@ -302,7 +304,7 @@ ON DUPLICATE KEY UPDATE
         status=@Status,
         dateupdate=NOW();
 
-SELECT IF(@ID=0,MAX(ID),@ID) AS AbwID FROM sollzeiten_abwesend;
+SELECT IF(@ID=0,LAST_INSERT_ID(),@ID) AS AbwID;
 
         ";
         #endregion
@@ -464,7 +466,7 @@ WHERE MitarbeiterID=@MitarbeiterID
       AND (
           Beginn BETWEEN @Beginn_Start AND @Beginn_Ende 
           OR Ende BETWEEN @Beginn_Start AND @Beginn_Ende
-          OR (@Beginn_Start <= Beginn AND @Beginn_Ende >= Ende)
+          OR (Beginn < @Beginn_Start AND Ende > @Beginn_Ende)
           ) 
 ORDER BY beginn ASC;
 
@@ -558,7 +560,7 @@ WHERE fg.id=@fgID
       AND  (
           sz.Beginn BETWEEN @Beginn AND @Ende 
           OR sz.Ende BETWEEN @Beginn AND @Ende
-          OR (@Beginn <= sz.Beginn AND @Ende >= sz.Ende)
+          OR (sz.Beginn < @Beginn AND sz.Ende > @Ende)
           )
        #AND ig.zeichen='URL'  
        AND m.geloschen=0 
