@@ -65,6 +65,7 @@ LEFT JOIN funktion AS f ON m.funktionid=f.id
 
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -82,9 +83,11 @@ LEFT JOIN
         WHERE i.GrundID=2 #Krank
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS krk ON m.ID=krk.UID
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -102,9 +105,11 @@ LEFT JOIN
         WHERE i.GrundID=4 #Arzt
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS arz ON arz.UID=m.ID
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -122,6 +127,7 @@ LEFT JOIN
         WHERE i.GrundID=7 #Pflegeurlaub
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS plf ON plf.UID=m.ID
 WHERE m.firmaid=@FIrmaID AND m.geloschen=0 AND m.EintrittsDatum <= @Ende
 GROUP BY m.ID
@@ -177,7 +183,7 @@ LEFT JOIN (
 	  AND a.Geloschen=0
 	  AND a.GrundID NOT IN(0,1,3,6)
 	  AND a.Tagesdatum BETWEEN @Beginn AND @Ende
-	#GROUP BY a.GrundID,m1.id
+	GROUP BY a.GrundID,m1.id
 
 ) abw ON m.id=abw.MitarbeiterID AND ig.Id=abw.GrundID
 LEFT JOIN (
@@ -261,12 +267,12 @@ SELECT
     m.Nachname,
     m.Vorname,
     IFNULL(f.Name,'') as Funktion,
-    IFNULL(SUM(IstZeit + LZ50 + LZ75 + LZ100),0) EffAnw
+    IFNULL(SUM(IF(t.id IS NULL, IstZeit + LZ50 + LZ75 + LZ100, 0)),0) EffAnw
 
 FROM mitarbeiter m
 LEFT JOIN funktion f ON m.funktionid=f.id
 LEFT JOIN istzeiten iz ON iz.mitarbeiterID=m.id AND iz.beginn BETWEEN @Beginn AND @Ende AND iz.GrundID=1
-LEFT JOIN taetigkeit t ON iz.TaetigkeitID=t.id   AND t.AllIn=0
+LEFT JOIN taetigkeit t ON iz.TaetigkeitID=t.id   AND t.AllIn<>0
 WHERE m.firmaid=@FIrmaID AND m.geloschen=0 AND m.EintrittsDatum <= @Ende
 GROUP BY m.ID
 ORDER BY m.Nachname;
