@@ -9,8 +9,7 @@ namespace Chronos.CSQLCmd
     {
         /// <summary>
         /// Upserts the header row and then its meta row. An ID of 0 inserts a new header, and the
-        /// following SELECT then takes MAX(ID) as the new key, so that value is only right while no
-        /// other insert into sz_deviation_rep runs between the two statements. The final SELECT
+        /// following SELECT then takes this connection's LAST_INSERT_ID() as the new key. The final SELECT
         /// returns the ID actually used, so callers can store lines against it.
         /// </summary>
         public static readonly string SetDeviation_Rep = @"
@@ -56,7 +55,7 @@ ON DUPLICATE KEY UPDATE
     Status=@Status,
     dateupdate=NOW();
          
-SELECT IF(@ID>0,@ID,(SELECT MAX(ID) FROM sz_deviation_rep)) LastInsertedID INTO @ID;
+SELECT IF(@ID>0,@ID,LAST_INSERT_ID()) LastInsertedID INTO @ID;
 
 INSERT INTO sz_deviation_rep_meta
     (
@@ -232,7 +231,7 @@ ORDER BY szm.Date_Start DESC;
 
         /// <summary>
         /// A status of 0 returns every status. Asking for 3 also returns rows with status 10,
-        /// because the IF compares a status-3 row against 10. The date filter is an inclusive
+        /// because the IF compares the row against 10 when 3 is requested. The date filter is an inclusive
         /// overlap test on the meta range.
         /// </summary>
         public static readonly string GetDeviationRepBetweenDates = @"
@@ -271,7 +270,7 @@ LEFT JOIN taetigkeit AS t ON szl.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE MitarbeiterID=@MitarbeiterID
   AND sz.geloschen=0 
-  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(sz.status=3,10,@Status)))
+  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
   AND @Beginn<=Date_End AND @Ende>=Date_Start
 ORDER BY szm.Date_Start DESC;
 
@@ -321,7 +320,7 @@ LEFT JOIN taetigkeit AS t ON szl.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE m.FirmaID=@CompanyID
   AND sz.geloschen=0 
-  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(sz.status=3,10,@Status)))
+  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
   AND @Beginn<Date_End AND @Ende>Date_Start
 ORDER BY sz.mitarbeiterid,szm.Date_Start DESC;
 
