@@ -305,8 +305,8 @@ SELECT
 	dp.Name,
 	f.Name Funktion,
 	CASE
-		WHEN LENGTH(TurAbw_Zeiten)>0 THEN 'Zyklische Abweichung'
-		WHEN LENGTH(DevRep_Zeiten)>0 THEN 'Turnusabweichung'
+		WHEN LENGTH(TurAbw_Zeiten)>0 THEN 'Turnusabweichung'
+		WHEN LENGTH(DevRep_Zeiten)>0 THEN 'Zyklische Abweichung'
 		WHEN Abw_GrundID>0 THEN 'Abwesend'
 		ELSE 'Turnus'
 	END AS Art,
@@ -400,7 +400,7 @@ FROM
 		IFNULL(k.NAZ_2412_Ende,TIME('12:00:00')) AS Day243112 
 	FROM (SELECT @Date Tagesdatum) a
 	CROSS JOIN (SELECT ID as MitarbeiterID,FunktionID,Nachname,Vorname,Austrittsdatum FROM mitarbeiter WHERE FirmaID=@FIrmaID AND mitarbeiter.geloschen=0
-							AND @Date BETWEEN EintrittsDatum AND IF(AustrittsDatum=DATE('1900-01-01'),CURDATE(),AustrittsDatum)
+							AND @Date BETWEEN EintrittsDatum AND IF(AustrittsDatum=DATE('1900-01-01'),@Date,AustrittsDatum)
 							) AS ma 
 	LEFT JOIN feiertage AS f ON f.Datum=@Date
 	LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID
@@ -624,7 +624,7 @@ LEFT JOIN (SELECT
 #Sollzeiten_Abwesend
 LEFT JOIN sollzeiten_abwesend as SA 
 	ON SA.MitarbeiterID = temp.MitarbeiterID
-	AND temp.Tagesdatum BETWEEN SA.beginn AND SA.ende
+	AND temp.Tagesdatum BETWEEN DATE(SA.beginn) AND DATE(SA.ende)
 	AND SA.geloschen=0 AND (SA.`Status`= 2 OR SA.`Status`= 10 OR SA.`Status`= 99)
 LEFT JOIN istgrund IG ON SA.GrundID=IG.id
 
