@@ -258,7 +258,7 @@ FROM (
 	  WHERE f.FirmengruppeID=@FGID AND m2.firmaid<>@firmaid 
 	    AND (t2.firmaid=@firmaid OR t3.FirmaID=@firmaid)
       AND m2.geloschen=0
-    GROUP BY sa.MitarbeiterID
+    GROUP BY m2.id
 ) AS m
 LEFT JOIN mitarbeiter_image AS mi ON m.id=mi.MitarbeiterID
 LEFT JOIN taetigkeit as t ON t.id=m.taetigkeitid 
@@ -1220,7 +1220,7 @@ SET @UID=?;
 
 ###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
 
-DELETE FROM membergroups_member WHERE MembergroupID=@ID AND MitarbeiterID=@UID;
+DELETE FROM membergroups_members WHERE MembergroupID=@ID AND MitarbeiterID=@UID;
 
         ";
 
