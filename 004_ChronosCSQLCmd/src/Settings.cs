@@ -63,8 +63,8 @@ WHERE FirmaID=@FirmaID;
         ";
 
         /// <summary>
-        /// Same upsert per company; the table is written Firma_settings here but read as
-        /// firma_settings, which matters where table names are case-sensitive.
+        /// Same upsert per company; the table is written firma_settings here, exactly as it is
+        /// read, which matters where table names are case-sensitive.
         /// </summary>
         public static readonly string SetSettings_Comp = @"
 
@@ -74,7 +74,7 @@ set @Value=?;
 
 ###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
 
-INSERT INTO Firma_settings (
+INSERT INTO firma_settings (
         FirmaID,
         `Key`,
         Value
