@@ -548,7 +548,7 @@ SET @Day243112=TIME('12:00:00');
 SELECT
     t.id,
     MOD(DAYOFWEEK(@CurrentDate) +5,7)+1,
-    (MOD(FLOOR((DATEDIFF(@CurrentDate,t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7)+1)) / 7),t.rythmus)+1),
+    (MOD(FLOOR((DATEDIFF(@CurrentDate,t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7))) / 7),t.rythmus)+1),
     k.NAZ_2412_Ende
 INTO
     @TurnusID,
@@ -973,12 +973,12 @@ LEFT JOIN turnus AS t ON  t.MitarbeiterID =izGe.MitarbeiterID
 
 #Weist der Buchung die gültige Beginnzeit zu
 LEFT JOIN turnustag as ttb ON ttb.turnusid    = t.id
-                          AND ttb.TurnusWoche = (MOD(FLOOR((DATEDIFF(DATE(izGe.Zeitstempel),t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7)+1)) / 7),t.rythmus)+1)
+                          AND ttb.TurnusWoche = (MOD(FLOOR((DATEDIFF(DATE(izGe.Zeitstempel),t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7))) / 7),t.rythmus)+1)
                           AND ttb.Tag         = (MOD(DAYOFWEEK(DATE(izKo.Zeitstempel)) +5,7)+1)
                           AND TIME(izKo.Zeitstempel) BETWEEN ADDTIME(ttb.Beginn,SEC_TO_TIME(-@Dev_PreCheckIn*60)) AND ADDTIME(ttb.Beginn,SEC_TO_TIME(@Dev_PostCheckIn*60))
 #Weist der Buchung die gültige Endezeit zu
 LEFT JOIN turnustag as tte ON tte.turnusid    = t.id
-                          AND tte.TurnusWoche = (MOD(FLOOR((DATEDIFF(DATE(izGe.Zeitstempel),t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7)+1)) / 7),t.rythmus)+1)
+                          AND tte.TurnusWoche = (MOD(FLOOR((DATEDIFF(DATE(izGe.Zeitstempel),t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7))) / 7),t.rythmus)+1)
                           AND tte.Tag         = (MOD(DAYOFWEEK(DATE(izGe.Zeitstempel)) +5,7)+1)
                           AND TIME(izGe.Zeitstempel) BETWEEN ADDTIME(tte.Ende,SEC_TO_TIME(-@Dev_PreCheckOut*60)) AND ADDTIME(tte.Ende,SEC_TO_TIME(@Dev_PostCheckOut*60))
 ##### TURNUS HOLEN ENDE
