@@ -103,8 +103,7 @@ ORDER BY sz.Beginn;
         /// <summary>
         /// Parameters bind in order: user id, range start, range end. Returns one negated sum, so
         /// planned holiday hours come out below zero. Days up to today are moved to tomorrow, so
-        /// only future use counts. UNION without ALL drops a duplicate row, so if both parts give
-        /// the same total it is counted once.
+        /// only future use counts. UNION ALL keeps both parts, so equal totals are both counted.
         /// </summary>
         public static readonly string GetVacFutureConsumption = @"
 
@@ -149,7 +148,7 @@ FROM (
 			AND GrundID=6 
 			AND (Status=2 OR Status=10)
 	) temp
-	UNION
+	UNION ALL
 	SELECT 
 		-IF(@AbsenceHasLZ=1,
 			SUM(sz.Sollarbeitszeit + sz.lz50 + sz.lz75 + sz.lz100),
