@@ -260,7 +260,7 @@ ON DUPLICATE KEY UPDATE
         ReadOnly=@ReadOnly,
         dateupdate=NOW();
 
-SELECT MAX(ID) FROM mail_nachricht;
+SELECT IF(@ID=0,LAST_INSERT_ID(),@ID);
 
         ";
 		// @@@ DUP:oblige QN:CSQLCmd.Mail.SetMail END

@@ -1151,7 +1151,7 @@ ON DUPLICATE KEY UPDATE
         name=@Name,
         dateupdate=NOW();
 
-SELECT IF(@id=0,MAX(ID),@id) FROM membergroups;
+SELECT IF(@id=0,LAST_INSERT_ID(),@id);
 
         ";
 

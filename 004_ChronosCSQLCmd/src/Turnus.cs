@@ -598,7 +598,7 @@ ON DUPLICATE KEY UPDATE
     dateupdate=NOW(); 
 
 #Select TurnusID
-SELECT CONVERT(IF(@TurnusID<>0,@TurnusID,(SELECT MAX(ID) FROM turnus)),SIGNED);
+SELECT CONVERT(IF(@TurnusID<>0,@TurnusID,LAST_INSERT_ID()),SIGNED);
         
         ";
 

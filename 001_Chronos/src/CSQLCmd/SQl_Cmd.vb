@@ -553,8 +553,8 @@ LEFT JOIN mitarbeiter receiver ON receiver.id = me.MitarbeiterID
 
 
     ''' <summary>
-    ''' Upsert on ID that keeps datecreate. The second statement returns MAX(ID) over the whole
-    ''' table.
+    ''' Upsert on ID that keeps datecreate. The second statement returns the given ID, or for a new
+    ''' mail this connection's LAST_INSERT_ID().
     ''' </summary>
     Public Shared ReadOnly SetMail As String = "
 
@@ -601,7 +601,7 @@ ON DUPLICATE KEY UPDATE
         ReadOnly=@ReadOnly,
         dateupdate=NOW();
 
-SELECT MAX(ID) FROM mail_nachricht;
+SELECT IF(@ID=0,LAST_INSERT_ID(),@ID);
 
         "
 
