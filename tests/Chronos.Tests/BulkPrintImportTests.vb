@@ -13,7 +13,7 @@ Public Class BulkPrintImportTests
     Public Sub New()
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID IN (@p0, @p1)", Zora, Yannick)
-        For Each t In {"turnus", "istzeiten", "istzeiten_imp"}
+        For Each t In {"turnus", "istzeiten", "istzeiten_imp", "sollzeiten_abwesend"}
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID IN (@p0, @p1)", Zora, Yannick)
         Next
         ChronosTestDb.Exec("DELETE FROM mitarbeiter WHERE ID IN (@p0, @p1)", Zora, Yannick)
@@ -50,6 +50,34 @@ Public Class BulkPrintImportTests
                    End Sub)
         ChronosTestDb.Use()
         Assert.Equal("03.06.,04.06.,05.06.", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.') ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=@p1", Zora, CInt(Enums.GrundID.Urlaub)))
+    End Sub
+
+    ''' <summary>Massenerfassung, present on 04.06. and 05.06.2030 within Zora's confirmed vacation of 03.06.–07.06.: the vacation is booked, as on its first and last day.</summary>
+    <Fact>
+    Public Sub MassenerfassungPresentBooksTheVacationThatEnclosesTheDays()
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, '2030-06-03', '2030-06-07', @p1, 2)", Zora, CInt(Enums.GrundID.Urlaub))
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Messages(Sub()
+                                    Item(main, "miMember").PerformClick()
+                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                End Sub)
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                       Dim book = Sub(f As frmMassenerfassung)
+                                      f.dtpEnde.Value = #6/5/2030#
+                                      f.dtpBeginn.Value = #6/4/2030#
+                                      f.radAnwesend.Checked = True
+                                      Messages(Sub()
+                                                   f.cmdOK.PerformClick()
+                                                   WaitFor(Function() f.cmdOK.Enabled)
+                                               End Sub)
+                                      f.Close()
+                                  End Sub
+                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
+                   End Sub)
+        ChronosTestDb.Use()
+        Assert.Equal("04.06. 6,05.06. 6", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.'), ' ', GrundID ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0", Zora))
     End Sub
 
     ''' <summary>Druckmanager: Zora's sheet of this month printed to a file, under the name that the mailing looks for (OutsideServersTests).</summary>

@@ -35,7 +35,8 @@ SELECT
         "
 
     ''' <summary>
-    ''' A period matches when its begin or end falls inside the inclusive range.
+    ''' A period matches when its begin or end falls inside the inclusive range, or when it
+    ''' encloses the range.
     ''' </summary>
     Public Shared ReadOnly GetAbwesenheitenListByMA_BetweenDates As String = "
 
@@ -65,6 +66,8 @@ SELECT
             AND (s.Beginn BETWEEN @Beginn AND @Ende
                  OR
                  s.Ende BETWEEN @Beginn AND @Ende
+                 OR
+                 (s.Beginn<@Beginn AND s.Ende>@Ende)
             )
        ORDER BY s.Beginn DESC;
 
@@ -355,7 +358,7 @@ WHERE fg.id=@fgID
       AND  (
           sz.Beginn BETWEEN @Beginn AND @Ende 
           OR sz.Ende BETWEEN @Beginn AND @Ende
-          OR (@Beginn <= sz.Beginn AND @Ende >= sz.Ende)
+          OR (sz.Beginn < @Beginn AND sz.Ende > @Ende)
           )
        #AND ig.zeichen='URL'  
        AND m.geloschen=0 
