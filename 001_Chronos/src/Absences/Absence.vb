@@ -426,8 +426,8 @@ WHERE s.id=@AbwID;
         ' Id 0 inserts, any other Id updates through ON DUPLICATE KEY. In the update part, the
         ' ChefBestaetigtUserId assignment must stay above status=@Status. MySQL applies
         ' assignments left to right, so Status there still holds the old value and the confirmer
-        ' is kept from the first confirmation. For a new row the returned id is the highest ID in
-        ' the table.
+        ' is kept from the first confirmation. For a new row the returned id is the one this
+        ' insert got.
         Dim AbwId As Integer = SqlHelper.ExecuteScalar(ConnStr.ConnectionString(DriverTypes.MySql), "
 
 /*
@@ -504,7 +504,7 @@ ON DUPLICATE KEY UPDATE
     dateupdate=NOW()
 ;
 
-SELECT IF(@ID=0,MAX(ID),@ID) AS AbwID FROM sollzeiten_abwesend;
+SELECT IF(@ID=0,LAST_INSERT_ID(),@ID) AS AbwID;
 
 ", parameters.ToArray)
 
