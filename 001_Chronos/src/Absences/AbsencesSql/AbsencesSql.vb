@@ -84,7 +84,7 @@ ON DUPLICATE KEY UPDATE
     dateupdate=NOW()
 ;
 
-SELECT IF(@ID=0,MAX(ID),@ID) AS AbwID FROM sollzeiten_abwesend;
+SELECT IF(@ID=0,LAST_INSERT_ID(),@ID) AS AbwID;
 
 "
 
