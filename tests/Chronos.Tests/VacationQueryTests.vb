@@ -8,7 +8,7 @@ Public Class VacationQueryTests
 
     Public Sub New()
         ChronosTestDb.Use()
-        For Each t In {"mitarbeiter WHERE ID", "turnus WHERE MitarbeiterID", "abwkonten WHERE MitarbeiterID", "istzeiten WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "usr_flags_date WHERE MitarbeiterID"}
+        For Each t In {"mitarbeiter WHERE ID", "turnus WHERE MitarbeiterID", "abwkonten WHERE MitarbeiterID", "istzeiten WHERE MitarbeiterID", "sollzeiten_abwesend WHERE MitarbeiterID", "sollzeiten_ohneturnus WHERE MitarbeiterID", "usr_flags_date WHERE MitarbeiterID"}
             ChronosTestDb.Exec("DELETE FROM " & t & "=@p0", Uid)
         Next
         ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, EintrittsDatum, URL_IsAutoCalc, URL_MonateAliquot) VALUES (@p0, 901, 'Urlaub', 'Uta', '2020-03-01', 1, 6)", Uid)
@@ -45,6 +45,15 @@ Public Class VacationQueryTests
         Dim rows = GetVacMaternityLeaveList(Uid, #1/1/2022#).Rows
         Assert.Equal(1, rows.Count)
         Assert.Equal(#1/1/2023#, Convert.ToDateTime(rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub FutureConsumptionCountsPlannedVacationAndScheduleFreeVacationOfEqualHours()
+        Dim rota = ChronosTestDb.Exec("SELECT ID FROM turnus WHERE MitarbeiterID=@p0 AND Ende IS NULL", Uid)
+        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, Tag, SollArbeitszeit, Beginn, Ende) SELECT @p0, seq, 4, '08:00', '12:00' FROM seq_1_to_7", rota)
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, @p1, @p1, 6, 2)", Uid, Today.AddDays(10))
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, Beginn, Ende, GrundID, Status) VALUES (@p0, 4, @p1, @p1, 6, 3)", Uid, Today.AddDays(11).AddHours(8))
+        Assert.Equal(-8D, GetVacFutureConsumption(Uid, Today.AddDays(1), Today.AddDays(30)))
     End Sub
 
     <Fact>

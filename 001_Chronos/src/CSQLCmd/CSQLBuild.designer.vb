@@ -162,7 +162,7 @@ FROM (
 			AND GrundID=6 
 			AND (Status=2 OR Status=10)
 	) temp
-	UNION
+	UNION ALL
 	SELECT 
 		-IF(@AbsenceHasLZ=1,
 			SUM(sz.Sollarbeitszeit + sz.lz50 + sz.lz75 + sz.lz100),
