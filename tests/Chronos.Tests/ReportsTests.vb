@@ -148,6 +148,18 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub KranklisteCountsAccountAndTimeEntriesOfTheMonthOnce()
+        ChronosTestDb.Exec("INSERT INTO istzeiten (MitarbeiterID, IstZeit, Beginn, Ende, GrundID) VALUES (@p0, 8, '2023-05-03 08:00', '2023-05-03 16:00', 2), (@p0, 2, '2023-05-04 08:00', '2023-05-04 10:00', 4)", Anna)
+        ChronosTestDb.Exec("INSERT INTO abwkonten (MitarbeiterID, GrundID, Tagesdatum, Wert, AbwKommentarID) VALUES (@p0, 2, '2023-05-10', 20, 100), (@p0, 4, '2023-05-10', 5, 100), (@p0, 7, '2023-05-20', -4, 100)", Anna)
+        Report(Of frmKrankliste)("miKrankliste",
+            Sub(f)
+                f.tsdpMonth.Selector.SelectedDate = #5/1/2023#
+                f.tscmdRefresh.PerformClick()
+                Assert.Equal({"Zander 12,00 3,00 -4,00", "Zeller 0,00 0,00 0,00"}, Shown(f.dgDaten, 1, 4, 5, 6))
+            End Sub)
+    End Sub
+
     ''' <summary>Thirteen weeks of the third quarter 2023 at 40 hours, one of them sick: 13 - 5 * 13 / 52 - 1 = 10.75 weeks at 2 €.</summary>
     <Fact>
     Public Sub MantelwaescheCountsTheWeeksWithoutVacationAndAbsence()

@@ -35,6 +35,7 @@ LEFT JOIN funktion AS f ON m.funktionid=f.id
 
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -52,9 +53,11 @@ LEFT JOIN
         WHERE i.GrundID=2 #Krank
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS krk ON m.ID=krk.UID
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -72,9 +75,11 @@ LEFT JOIN
         WHERE i.GrundID=4 #Arzt
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS arz ON arz.UID=m.ID
 LEFT JOIN
     (
+      SELECT UID, SUM(Wert) Wert FROM (
         SELECT 
             a.MitarbeiterID UID,
             SUM(Wert) Wert
@@ -92,6 +97,7 @@ LEFT JOIN
         WHERE i.GrundID=7 #Pflegeurlaub
             AND Beginn BETWEEN @Beginn AND @Ende
         GROUP BY i.MitarbeiterID
+      ) AS u GROUP BY UID
     ) AS plf ON plf.UID=m.ID
 WHERE m.firmaid=@FIrmaID AND m.geloschen=0 AND m.EintrittsDatum <= @Ende
 GROUP BY m.ID
