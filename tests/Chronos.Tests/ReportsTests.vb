@@ -77,6 +77,22 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub EffektiveAnwesenheitLeavesOutTheHoursOnAllInActivities()
+        Dim allIn = ChronosTestDb.Exec("INSERT INTO taetigkeit (FirmaID, Name, Kurz, AllIn) VALUES (1, 'All-In 85', 'T85', 1); SELECT LAST_INSERT_ID();")
+        ChronosTestDb.Exec("INSERT INTO istzeiten (MitarbeiterID, IstZeit, Beginn, Ende, GrundID, TaetigkeitID) VALUES (@p0, 6, '2023-05-03 08:00', '2023-05-03 14:00', 1, 1), (@p0, 5, '2023-05-04 19:00', '2023-05-05 00:00', 1, @p1)", Anna, allIn)
+        Try
+            Report(Of frmEffektiveAnwesenheit)("miEffektiveAnweseheit",
+                Sub(f)
+                    f.tsdpMonth.Selector.SelectedDate = #5/1/2023#
+                    f.tscmdRefresh.PerformClick()
+                    Assert.Equal({"Zander PKA 6,00", "Zeller Pharmazeut 0,00"}, Shown(f.dgDaten, 1, 3, 4))
+                End Sub)
+        Finally
+            ChronosTestDb.Exec("DELETE FROM taetigkeit WHERE ID=@p0", allIn)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub GeburtstageListsTheEmployeesWithTheirYearsOfService()
         ChronosTestDb.Exec("UPDATE mitarbeiter SET Geburtsdatum='1990-06-15', EintrittsDatum=@p1, Adresse1='Hauptstraße 1', PLZ=1010, Ort='Wien' WHERE ID=@p0", Anna, Today.AddYears(-10))
         ChronosTestDb.Exec("UPDATE mitarbeiter SET AustrittsDatum=@p1 WHERE ID=@p0", Bernd, Today.AddDays(-1))

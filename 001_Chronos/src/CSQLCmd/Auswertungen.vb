@@ -357,12 +357,12 @@ SELECT
     m.Nachname,
     m.Vorname,
     IFNULL(f.Name,'') as Funktion,
-    IFNULL(SUM(IstZeit + LZ50 + LZ75 + LZ100),0) EffAnw
+    IFNULL(SUM(IF(t.id IS NULL, IstZeit + LZ50 + LZ75 + LZ100, 0)),0) EffAnw
 
 FROM mitarbeiter m
 LEFT JOIN funktion f ON m.funktionid=f.id
 LEFT JOIN istzeiten iz ON iz.mitarbeiterID=m.id AND iz.beginn BETWEEN @Beginn AND @Ende AND iz.GrundID=1
-LEFT JOIN taetigkeit t ON iz.TaetigkeitID=t.id   AND t.AllIn=0
+LEFT JOIN taetigkeit t ON iz.TaetigkeitID=t.id   AND t.AllIn<>0
 WHERE m.firmaid=@FIrmaID AND m.geloschen=0 AND m.EintrittsDatum <= @Ende
 GROUP BY m.ID
 ORDER BY m.Nachname;
