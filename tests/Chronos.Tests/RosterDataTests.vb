@@ -49,4 +49,13 @@ Public Class RosterDataTests
         Assert.Equal(expected, fromRule)
         Assert.Equal(expected, fromDatabase)
     End Sub
+
+    <Fact>
+    Public Sub SecondRotaFromTheSameDayReplacesTheFirst()
+        AddRota("2024-01-18", 1, {(1, 1, "11:00", "19:00")})
+        Dim von = #1/22/2024#, bis = #1/28/2024#
+        Dim shifts = Function(m As TimePlanner.Data.Member) m.Turnus.Select(Function(t) $"{t.Begin:dd.MM. HH:mm}-{t.End:HH:mm}").ToList()
+        Assert.Equal({"22.01. 11:00-19:00"}, shifts(New TimePlanner.Data.Company(CompanyId, von, bis, False).Members.Get(Uid)))
+        Assert.Equal({"22.01. 11:00-19:00"}, shifts(New TimePlanner.Data.Company(0, von, bis, False).GetData(Uid)))
+    End Sub
 End Class

@@ -167,7 +167,7 @@ FROM (
 LEFT JOIN feiertage AS f ON a.Tagesdatum=f.Datum #AND ISNULL(f.Id)
 CROSS JOIN (SELECT ID as MitarbeiterID,Nachname,Austrittsdatum FROM mitarbeiter WHERE FirmaID=@FIrmaID AND mitarbeiter.geloschen=0) AS ma  
 LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID AND IF(Austrittsdatum=DATE('1900-01-01'),a.Tagesdatum,Austrittsdatum)>=a.Tagesdatum
-	    AND t.beginn= (SELECT Beginn FROM turnus 
+	    AND t.id= (SELECT id FROM turnus 
 	                        WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=a.Tagesdatum 
 	                        ORDER BY beginn DESC, id DESC LIMIT 1)
 	JOIN turnustag tt ON t.id=tt.TurnusID
@@ -331,7 +331,7 @@ FROM (
 LEFT JOIN feiertage AS f ON a.Tagesdatum=f.Datum #AND ISNULL(f.Id)
 JOIN (SELECT ID as MitarbeiterID,Nachname,Austrittsdatum FROM mitarbeiter WHERE ID=@UID AND mitarbeiter.geloschen=0) AS ma  
 LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID AND IF(Austrittsdatum=DATE('1900-01-01'),a.Tagesdatum,Austrittsdatum)>=a.Tagesdatum
-	    AND t.beginn= (SELECT Beginn FROM turnus 
+	    AND t.id= (SELECT id FROM turnus 
 	                        WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=a.Tagesdatum 
 	                        ORDER BY beginn DESC, id DESC LIMIT 1)
 	JOIN turnustag tt ON t.id=tt.TurnusID
