@@ -139,7 +139,7 @@ FROM (
 LEFT JOIN feiertage AS f ON a.Tagesdatum=f.Datum
 CROSS JOIN (SELECT ID as MitarbeiterID,Nachname,Austrittsdatum FROM mitarbeiter WHERE FirmaID=@FIrmaID AND mitarbeiter.geloschen=0) AS ma  
 LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID AND IF(Austrittsdatum=DATE('1900-01-01'),a.Tagesdatum,Austrittsdatum)>=a.Tagesdatum
-     AND t.beginn= (SELECT Beginn FROM turnus 
+     AND t.id= (SELECT id FROM turnus 
                            WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=a.Tagesdatum 
                            ORDER BY beginn DESC, id DESC LIMIT 1)
 LEFT JOIN kvitems AS k ON t.kvitem=k.id
@@ -327,8 +327,8 @@ SELECT
 	dp.Name,
 	f.Name Funktion,
 	CASE
-		WHEN LENGTH(TurAbw_Zeiten)>0 THEN 'Zyklische Abweichung'
-		WHEN LENGTH(DevRep_Zeiten)>0 THEN 'Turnusabweichung'
+		WHEN LENGTH(TurAbw_Zeiten)>0 THEN 'Turnusabweichung'
+		WHEN LENGTH(DevRep_Zeiten)>0 THEN 'Zyklische Abweichung'
 		WHEN Abw_GrundID>0 THEN 'Abwesend'
 		ELSE 'Turnus'
 	END AS Art,
@@ -437,7 +437,7 @@ FROM
 							) AS ma 
 	LEFT JOIN feiertage AS f ON f.Datum=@Date
 	LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID
-	     AND t.beginn= (SELECT Beginn FROM turnus 
+	     AND t.id= (SELECT id FROM turnus 
 	                           WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=@Date 
 	                           ORDER BY beginn DESC, id DESC LIMIT 1) 
 	LEFT JOIN kvitems AS k ON t.kvitem=k.id
@@ -544,7 +544,7 @@ ORDER BY f.Name,dp.name
     ''' only deviations and absences fill a day. It shares the 999-day limit and the temp table name
     ''' with GetDienstplanV2. A sollzeiten_ohneturnus entry without an existing taetigkeit row is
     ''' left out here, because of the inner join. IsTurAbw is 1 whenever TurAbw_Zeiten is present.
-    ''' Absence rows compare the day with beginn and ende as stored, not with their DATE() parts.
+    ''' Absence rows compare the day with the DATE() parts of beginn and ende.
     ''' </summary>
     Public Shared ReadOnly DienstplanV2_CompGroupTasks As String = "
 
@@ -658,7 +658,7 @@ LEFT JOIN (SELECT
 #Sollzeiten_Abwesend
 LEFT JOIN sollzeiten_abwesend as SA 
 	ON SA.MitarbeiterID = temp.MitarbeiterID
-	AND temp.Tagesdatum BETWEEN SA.beginn AND SA.ende
+	AND temp.Tagesdatum BETWEEN DATE(SA.beginn) AND DATE(SA.ende)
 	AND SA.geloschen=0 AND (SA.`Status`= 2 OR SA.`Status`= 10 OR SA.`Status`= 99)
 LEFT JOIN istgrund IG ON SA.GrundID=IG.id
 
