@@ -132,7 +132,7 @@ FROM (
 LEFT JOIN feiertage AS f ON a.Tagesdatum=f.Datum
 CROSS JOIN (SELECT ID as MitarbeiterID,Nachname,Austrittsdatum FROM mitarbeiter WHERE FirmaID=@FIrmaID AND mitarbeiter.geloschen=0) AS ma  
 LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID AND IF(Austrittsdatum=DATE('1900-01-01'),a.Tagesdatum,Austrittsdatum)>=a.Tagesdatum
-     AND t.beginn= (SELECT Beginn FROM turnus 
+     AND t.id= (SELECT id FROM turnus 
                            WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=a.Tagesdatum 
                            ORDER BY beginn DESC, id DESC LIMIT 1)
 LEFT JOIN kvitems AS k ON t.kvitem=k.id
@@ -404,7 +404,7 @@ FROM
 							) AS ma 
 	LEFT JOIN feiertage AS f ON f.Datum=@Date
 	LEFT JOIN turnus as t ON t.MitarbeiterID=ma.MitarbeiterID
-	     AND t.beginn= (SELECT Beginn FROM turnus 
+	     AND t.id= (SELECT id FROM turnus 
 	                           WHERE mitarbeiterid=ma.MitarbeiterID  AND Beginn<=@Date 
 	                           ORDER BY beginn DESC, id DESC LIMIT 1) 
 	LEFT JOIN kvitems AS k ON t.kvitem=k.id

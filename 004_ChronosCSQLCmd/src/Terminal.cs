@@ -242,7 +242,7 @@ FROM (
 ) a
 LEFT JOIN mitarbeiter as m ON m.id=@MitarbeiterID
 LEFT JOIN turnus as t ON t.MitarbeiterID=@MitarbeiterID AND IF(m.Austrittsdatum=DATE('1900-01-01'),a.Tagesdatum,m.Austrittsdatum)>=a.Tagesdatum
-     AND t.beginn= (SELECT Beginn FROM turnus 
+     AND t.id= (SELECT id FROM turnus 
                            WHERE mitarbeiterid=@MitarbeiterID AND Beginn<=a.Tagesdatum 
                            ORDER BY beginn DESC, id DESC LIMIT 1)
 LEFT JOIN kvitems AS k ON t.kvitem=k.id
