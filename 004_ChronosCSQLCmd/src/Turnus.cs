@@ -331,7 +331,7 @@ SELECT MOD(DAYOFWEEK(@CurrentDate) +5,7)+1 INTO @Turnustag;
 
 /*#Turnuswoche_WithOut_Calc*/
 SELECT
-      (MOD(FLOOR((DATEDIFF(@CurrentDate,t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7)+1)) / 7),t.rythmus)+1) INTO @Turnuswoche_WithOut_Calc
+      (MOD(FLOOR((DATEDIFF(@CurrentDate,t.Beginn) + (MOD(DAYOFWEEK(t.beginn)+5,7))) / 7),t.rythmus)+1) INTO @Turnuswoche_WithOut_Calc
 FROM turnus as t
 WHERE t.id=@TurnusID;
 
