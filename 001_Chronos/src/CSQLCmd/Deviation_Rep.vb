@@ -276,7 +276,7 @@ LEFT JOIN taetigkeit AS t ON szl.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE MitarbeiterID=@MitarbeiterID
   AND sz.geloschen=0 
-  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(sz.status=3,10,@Status)))
+  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
   AND @Beginn<=Date_End AND @Ende>=Date_Start
 ORDER BY szm.Date_Start DESC;
 
@@ -323,7 +323,7 @@ LEFT JOIN taetigkeit AS t ON szl.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE m.FirmaID=@CompanyID
   AND sz.geloschen=0 
-  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(sz.status=3,10,@Status)))
+  AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
   AND @Beginn<Date_End AND @Ende>Date_Start
 ORDER BY sz.mitarbeiterid,szm.Date_Start DESC;
 
