@@ -927,7 +927,7 @@ LEFT JOIN taetigkeit AS t ON so.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON so.grundid=ig.id
 WHERE MitarbeiterID=@MitarbeiterID
   AND so.geloschen=0 
-  AND (@Status=0 OR (status=@Status OR status=IF(status=3,10,@Status)))
+  AND (@Status=0 OR (status=@Status OR status=IF(@Status=3,10,@Status)))
   AND Beginn BETWEEN @Beginn AND @Ende 
 ORDER BY Beginn DESC;
 
@@ -978,7 +978,7 @@ LEFT JOIN taetigkeit AS t ON so.taetigkeitid=t.id
 LEFT JOIN istgrund AS ig ON so.grundid=ig.id
 WHERE m.FirmaID=@CompanyID
   AND so.geloschen=0 
-  AND (@Status=0 OR (status=@Status OR status=IF(status=3,10,@Status)))
+  AND (@Status=0 OR (status=@Status OR status=IF(@Status=3,10,@Status)))
   AND Beginn BETWEEN @Beginn AND @Ende 
 ORDER BY so.mitarbeiterid,Beginn DESC;
 
