@@ -386,7 +386,7 @@ SELECT
 
 FROM mitarbeiter as m
 JOIN firma as f on m.firmaid = f.id 
-LEFT JOIN ADMIN as a on a.mitarbeiterid=m.id
+LEFT JOIN admin as a on a.mitarbeiterid=m.id
 
 WHERE m.Benutzername =  @Benutzername AND m.firmaID = @FirmaID AND m.geloschen=0;
 
