@@ -16,7 +16,7 @@ Public Class AccountReportWindowsTests
     Public Sub New()
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID IN (@p0, @p1)", Uid, Uid2)
-        For Each t In {"turnus", "abwkonten", "sollzeiten_abwesend", "istzeiten", "nachtdienst_taxgr_ma"}
+        For Each t In {"turnus", "abwkonten", "sollzeiten_abwesend", "sollzeiten_ohneturnus", "sz_deviation_rep", "istzeiten", "nachtdienst_taxgr_ma"}
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID IN (@p0, @p1)", Uid, Uid2)
         Next
         For Each t In {"mitarbeiter", "taetigkeit", "nachtdienst_taxgruppen"}
@@ -153,6 +153,26 @@ Public Class AccountReportWindowsTests
             f.tscmdRefresh.PerformClick()
             Assert.Equal({"Alt Anna 0", "Berg Bernd 8"},
                          f.dgDaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(1).Value} {CDec(r.Cells(5).Value):0.##}"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A confirmed deviation with a deletion request still counts until it is deleted: a one-time one
+    ''' of 2 hours on Monday 08.07.2024 and a cyclic one of 4 hours on Monday 01.07.2024 replace Bernd's 8.
+    ''' </summary>
+    <Fact>
+    Public Sub DurchrechnungsperiodenCountsConfirmedDeviationsWithADeletionRequest()
+        Dim job = CInt(ChronosTestDb.Exec("INSERT INTO taetigkeit (FirmaID, Name, Kurz) VALUES (@p0, 'Schulung', 'S'); SELECT LAST_INSERT_ID();", CompanyId))
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, Beginn, Ende, TaetigkeitID, Status) VALUES (@p0, 2, '2024-07-08 08:00', '2024-07-08 10:00', @p1, 10)", Uid2, job)
+        Dim rep = ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, MABestaetigt, ChefBestaetigt, Status) VALUES (@p0, @p1, @p1, 10); SELECT LAST_INSERT_ID();", Uid2, #6/3/2024#)
+        ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, '2024-07-01', '2024-07-01', 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID) VALUES (@p0, '10:00', '14:00', @p1)", rep, job)
+        Using f As New frmDurchrechnungsperioden With {.CompanyId = CompanyId}
+            f.Show()
+            For Each d In {(#7/1/2024#, 4), (#7/8/2024#, 2)}
+                f.tsdpDate.Selector.SelectedDate = d.Item1
+                f.tscmdRefresh.PerformClick()
+                Assert.Equal($"Berg Bernd {d.Item2}", f.dgDaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(1).Value} {CDec(r.Cells(5).Value):0.##}").Last())
+            Next
         End Using
     End Sub
 End Class
