@@ -1,5 +1,0 @@
-Namespace CSQLCmd
-Partial Friend Class Firma
-
-End Class
-End Namespace
