@@ -1,5 +1,0 @@
-Partial Class frmMain
-    Inherits System.Windows.Forms.Form
-    Implements IMessageFilter
-
-End Class
