@@ -2,7 +2,7 @@ Imports Chronos.Query.Nachtdienst.mdlQuery_Nachtdienst
 Imports Xunit
 
 ''' <summary>
-''' The fee, rota-template, time-balance, group-booking and report windows of issue 13, driven through
+''' The fee, rota-template, time-balance, group-booking and report windows, driven through
 ''' their own controls against chronos_test for company 920 with two employees.
 ''' </summary>
 <Collection("chronos_test")>

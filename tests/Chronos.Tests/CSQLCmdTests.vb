@@ -4,7 +4,7 @@ Imports Base.Database
 Imports Xunit
 
 ''' <summary>
-''' Issue 7 against chronos_test: every SQL text of CSQLCmd runs on the loaded schema as the program runs it on
+''' Against chronos_test: every SQL text of CSQLCmd runs on the loaded schema as the program runs it on
 ''' the ADO.NET driver (through Base's DBCommand, which drops the ODBC header), with one typed value per header
 ''' parameter, each in its own connection and a transaction that is rolled back; the overlap trigger on istzeiten refuses overlapping times.
 ''' </summary>

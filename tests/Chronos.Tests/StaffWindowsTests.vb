@@ -4,7 +4,7 @@ Imports Chronos.Query.Mitarbeiter
 Imports Xunit
 
 ''' <summary>
-''' The staff and absence windows of issue 13, driven through their own controls against chronos_test:
+''' The staff and absence windows, driven through their own controls against chronos_test:
 ''' an absence request, a deviation confirmation, the employee editor and the employee pickers.
 ''' Message boxes are answered with Ja/OK and their texts collected.
 ''' </summary>

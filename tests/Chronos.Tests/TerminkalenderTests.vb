@@ -4,7 +4,7 @@ Imports Base.Extensions
 Imports Xunit
 
 ''' <summary>
-''' Issue 14: an appointment made in Benutzer › Terminkalender and saved with the window's own save button comes
+''' An appointment made in Benutzer › Terminkalender and saved with the window's own save button comes
 ''' back from chronos_test for its week and only there. Test data: company 940 in a company group of its own and
 ''' its administrator 94001; saving needs the Professional edition, which the test writes for that company after
 ''' the Standard edition was refused.
