@@ -22,7 +22,7 @@ Partial Public Class frmEchtzeitverwaltung
                     ' DirectCast only accepts a boxed Integer. Any other stored type throws here.
                     cbTaetigkeit.SelectedValue = DirectCast(dgImport.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value, Integer)
                 Else
-                    dgImport.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value = CInt(0)
+                    dgImport.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value = 0
 
                     cbTaetigkeit.SelectedValue = 0
                 End If
@@ -59,7 +59,7 @@ Partial Public Class frmEchtzeitverwaltung
                     ' checks Visible, so this preset is not written back into the row.
                     cbTaetigkeitFilter.SelectedValue = DirectCast(dgImportFilter.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value, Integer)
                 Else
-                    dgImportFilter.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value = CInt(0)
+                    dgImportFilter.Rows(e.RowIndex).Cells(e.ColumnIndex - 1).Value = 0
 
                     cbTaetigkeitFilter.SelectedValue = 0
                 End If

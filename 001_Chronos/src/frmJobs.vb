@@ -189,7 +189,7 @@ Public Class frmJobs : Inherits ATFormEx
                         For i = 1 To dt.Columns.Item("So").Ordinal
                             dr.Item(i) = Linesplit(i)
                         Next
-                        dr.Item(dt.Columns.Item("Visible").Ordinal) = CInt(1)
+                        dr.Item(dt.Columns.Item("Visible").Ordinal) = 1
                         IsInside = True
                     End If
                 Next
@@ -198,7 +198,7 @@ Public Class frmJobs : Inherits ATFormEx
                     ' The loop runs through Visible as well, so hours missing from the text get
                     ' zeros and are hidden.
                     For i = 1 To dt.Columns.Item("Visible").Ordinal
-                        dr.Item(i) = CInt(0)
+                        dr.Item(i) = 0
                     Next
                 End If
             Next
@@ -460,7 +460,7 @@ Public Class frmJobs : Inherits ATFormEx
                 Dim time As TimeSpan = TimeSpan.Parse(dr("Zeit").ToString & ":00")
                 ' Both ends are inclusive, so 08:00 to 12:00 shows five rows (08 to 12). Hidden
                 ' rows keep their values, but CellValidated writes only visible rows into field 9.
-                dr("Visible") = If(time >= timeFrom AndAlso time <= timeTo, CInt(1), CInt(0))
+                dr("Visible") = If(time >= timeFrom AndAlso time <= timeTo, 1, 0)
             Next
         End If
     End Sub
@@ -472,14 +472,14 @@ Public Class frmJobs : Inherits ATFormEx
     Private Sub CreateMinAnzAdvTable()
         Dim dt = New DataTable
         dt.Columns.Add("Zeit", GetType(System.String))
-        dt.Columns.Add("Mo", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Di", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Mi", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Do", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Fr", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Sa", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("So", GetType(Int32)).DefaultValue = CInt(0)
-        dt.Columns.Add("Visible", GetType(Int32)).DefaultValue = CInt(0)
+        dt.Columns.Add("Mo", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Di", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Mi", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Do", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Fr", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Sa", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("So", GetType(Int32)).DefaultValue = 0
+        dt.Columns.Add("Visible", GetType(Int32)).DefaultValue = 0
         'Datatable füllen mit Zeiten
         For i = 0 To 23
             Dim dr = dt.NewRow
@@ -525,7 +525,7 @@ Public Class frmJobs : Inherits ATFormEx
                 Dim valInt As Integer = 0
                 ' Non-numeric, zero or negative input becomes "0" instead of cancelling, so the
                 ' cell never traps focus. MaxInputLength 2 limits values to 0–99.
-                If Integer.TryParse(e.FormattedValue.ToString, valInt) AndAlso valInt > CInt(0) Then
+                If Integer.TryParse(e.FormattedValue.ToString, valInt) AndAlso valInt > 0 Then
                     'gültig - nichts zu tun
                 Else
                     If dgMinAnzAdvanced.EditingControl IsNot Nothing Then

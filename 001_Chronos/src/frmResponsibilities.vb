@@ -20,7 +20,7 @@ Public Class frmResponsibilities
     End Sub
     Private Sub frmResponsibilities_Load(sender As Object, e As EventArgs) Handles Me.Load
         tsHeader.BackColor = Base.ColorTable.Background.Form_Light
-        DirectCast(Me, Form).BackColor = Base.ColorTable.Background.Form_Light
+        Me.BackColor = Base.ColorTable.Background.Form_Light
         ssFooter.BackColor = Base.ColorTable.Background.Form_Light
 
         CompanyIDLabel = Me.tslblFirmaID
@@ -105,7 +105,7 @@ Public Class frmResponsibilities
     Private Sub tscmdSave_Click(sender As Object, e As EventArgs) Handles tscmdSave.Click
 
         ' Commits a grid edit still in progress so it is part of the changes collected below.
-        If dgResponsibilities.IsCurrentCellInEditMode Then DirectCast(Me, Form).ValidateChildren()
+        If dgResponsibilities.IsCurrentCellInEditMode Then Me.ValidateChildren()
         Using New Base.WaitCursor
             SetFormReloading(True)
             Try

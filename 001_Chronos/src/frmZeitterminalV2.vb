@@ -128,7 +128,7 @@ Public Class frmZeitterminalV2
         tsMail.Renderer = New ToolstripW10Renderer
 
         ' Farben für Color
-        DirectCast(Me, Form).BackColor = ColorTable.Background.Form_Light
+        Me.BackColor = ColorTable.Background.Form_Light
 
         ' Firmensettings
         IsBookAbsenceIgnoresTimeRestriction = Settings.Companys(CompanyId).BookAbsenceIgnoresTimeRestriction
