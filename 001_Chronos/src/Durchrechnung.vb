@@ -166,8 +166,7 @@ Public Class Durchrechnung
         Get
 
             ' Counts both ends, so Begin equal to End gives 1.
-            Dim value As Decimal = DateDiff(DateInterval.Day, Begin, [End]) + 1
-            Return value
+            Return DateDiff(DateInterval.Day, Begin, [End]) + 1
 
         End Get
     End Property

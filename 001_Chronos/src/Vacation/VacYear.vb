@@ -132,8 +132,7 @@ Namespace Vacation
             Get
                 ' Five base weeks plus the sixth and seventh week shares, for example 5 + 0.50 + 1
                 ' = 6.50.
-                Dim result As Decimal = 5 + Me.SixthWeekValue + Me.SeventhWeekValue
-                Return result
+                Return 5 + Me.SixthWeekValue + Me.SeventhWeekValue
             End Get
         End Property
 
