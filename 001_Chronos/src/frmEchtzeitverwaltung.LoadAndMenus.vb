@@ -217,15 +217,15 @@ Partial Public Class frmEchtzeitverwaltung
                     ' Otherwise they reach back to the earliest import date.
                     If ImportData.Any Then MinDate = ImportData.Min(Function(d) d.Datum)
 
-                    rp.Reportine("ImportData", ImportData.Count)
+                    rp.ReportLine("ImportData", ImportData.Count)
 
                     '--- Turnusse:
                     Dim myTurnusse = Query.Turnus.mdlQuery_Turnus.GetTurnusseBetweenDates(CompanyId, Query.Turnus.mdlQuery_Turnus.IdType.CompanyId, MinDate, Now.Date)
-                    rp.Reportine("Turnusse", myTurnusse.Count)
+                    rp.ReportLine("Turnusse", myTurnusse.Count)
 
                     '--- Abweichungen:
                     Dim myDeviations = Deviations.Deviations.ToHeaderList(GetDeviationsBetweenDatesCompany(CompanyId, MinDate, Now.Date, 0))
-                    rp.Reportine("Abweichungen", myDeviations.Count)
+                    rp.ReportLine("Abweichungen", myDeviations.Count)
 
                     '--- Nachbereitung:
                     ImportFilterData = New SortableBindingList(Of EchtzeitImport)
@@ -294,13 +294,13 @@ Partial Public Class frmEchtzeitverwaltung
                         AnomaliesData.Where(Function(a) a.Datum = Now.Date).ToList.ForEach(Sub(a) AnomaliesData.Remove(a))
                     End If
                     dgAnomalies.DataSource = AnomaliesData
-                    rp.Reportine("Anomalien", AnomaliesData.Count)
+                    rp.ReportLine("Anomalien", AnomaliesData.Count)
 
                     '--- Unzugeordnete laden:
                     Base.AnimationControls.SetText(Me, "Lade Unzugeordnete...")
                     UnallocatedData = GetUnallocated(CompanyId)
                     dgUnallocated.DataSource = UnallocatedData
-                    rp.Reportine("Unzugeordnete", UnallocatedData.Count)
+                    rp.ReportLine("Unzugeordnete", UnallocatedData.Count)
 
                     '--- Spalten anpassen:
                     Base.AnimationControls.SetText(Me, "Spaltenbreiten anpassen...")

@@ -8,7 +8,7 @@ Partial Public Class frmMain
     ''' Vor dem Ende des Programmstarts (Verbindung, Edition, Sitzung) keine Anmeldung und keine
     ''' Admin-Konfiguration: meldet das und gibt True zurück.
     ''' </summary>
-    Private Function WarnNotInialized() As Boolean
+    Private Function WarnNotInitialized() As Boolean
         If IsInitialized Then Return False
         Base.ShowMessage.ShowMessage.Information("Das Programm wird noch gestartet. Bitte versuchen Sie es gleich noch einmal.")
         Return True

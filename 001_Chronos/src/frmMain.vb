@@ -241,7 +241,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub miLogon_Click(sender As Object, e As EventArgs) Handles miLogin.Click
-        If WarnNotInialized() Then Return
+        If WarnNotInitialized() Then Return
         Try
             Dim w = frmVersionInfo.GetNewUpdater(Base.Database.Database.CompanyID)
             If w.UpdateAvailable Then
@@ -367,7 +367,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub miAdminConfig_Click(sender As Object, e As EventArgs) Handles miAdminConfig.Click
-        If WarnNotInialized() Then Return
+        If WarnNotInitialized() Then Return
         OpenMDIChild_Once(My.Forms.frmAdminPanel)
     End Sub
 

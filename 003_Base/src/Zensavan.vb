@@ -117,7 +117,7 @@ Public Class Zensavan
 			Restart()
 		End Sub
 
-		Public Sub Reportine(nameOfLoadedObject As String, rowCount As Integer)
+		Public Sub ReportLine(nameOfLoadedObject As String, rowCount As Integer)
 			stringBuilder.AppendLine(String.Format("{0} (Anzahl: {1}) geladen. (Dauer: {2}ms)", nameOfLoadedObject, rowCount, Me.ElapsedMilliseconds))
 			Restart()
 		End Sub
