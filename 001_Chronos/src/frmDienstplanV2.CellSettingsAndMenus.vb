@@ -287,13 +287,13 @@ Partial Public Class frmDienstplanV2
         If DienstplanDisplay.IsDisplayMode Then Exit Sub
         If dgDienstplan.CurrentCell Is Nothing Then Exit Sub
         ' Cells left of column 12 never open the menu.
-        If dgDienstplan.CurrentCell.ColumnIndex < 12 Then Exit Sub
+        If dgDienstplan.CurrentCell.ColumnIndex < enDG.AutoTablesBeginn Then Exit Sub
 
-        Dim CurrentEmployeeNo = DirectCast(dgDienstplan.CurrentRow.Cells(4).Value, Integer)
+        Dim CurrentEmployeeNo = DirectCast(dgDienstplan.CurrentRow.Cells(enDG.mID).Value, Integer)
         ' An employee number of zero or less keeps the menu closed.
         If CurrentEmployeeNo <= 0 Then Exit Sub
 
-        miMAInfo.Text = DirectCast(dgDienstplan.CurrentRow.Cells(7).Value, String) & " verwalten..."
+        miMAInfo.Text = DirectCast(dgDienstplan.CurrentRow.Cells(enDG.Name).Value, String) & " verwalten..."
 
         'Ausgewählte Zelle: Zeittyp ermitteln
         Dim currentCellSettings As CellSettings = CS(dgDienstplan.CurrentCell.RowIndex)(dgDienstplan.CurrentCell.ColumnIndex)

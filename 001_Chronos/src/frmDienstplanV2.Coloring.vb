@@ -31,10 +31,10 @@ Partial Public Class frmDienstplanV2
         WeeklyHoursSumsByUser.Clear()
 
         For Each Row As DataGridViewRow In dgDienstplan.Rows
-            Dim CurrUserID As Integer = Row.Cells(4).Value
+            Dim CurrUserID As Integer = Row.Cells(enDG.mID).Value
             Dim CurrUserGroupID As Integer = CType(Row.Cells(1).Value, Integer)
             Dim CurrUserFirstLetter As String = String.Empty
-            If Not Row.Cells(5).Value Is Nothing AndAlso Row.Cells(5).Value.ToString.Length > 0 Then CurrUserFirstLetter = Row.Cells(5).Value.ToString.Cut(1)
+            If Not Row.Cells(enDG.Kuerzel).Value Is Nothing AndAlso Row.Cells(enDG.Kuerzel).Value.ToString.Length > 0 Then CurrUserFirstLetter = Row.Cells(enDG.Kuerzel).Value.ToString.Cut(1)
             Dim CurrRowIndex As Integer = Row.Index
 
             If CurrUserID > 0 Then
@@ -48,7 +48,7 @@ Partial Public Class frmDienstplanV2
                 If uData Is Nothing Then
                     ' Columns 0 to 11 hold row data and columns from 12 on are time slots. CS is
                     ' indexed the same way, by row and then column.
-                    For CurrColumnIndex As Integer = 12 To dgDienstplan.ColumnCount - 1
+                    For CurrColumnIndex As Integer = enDG.AutoTablesBeginn To dgDienstplan.ColumnCount - 1
                         Dim CurrCS As CellSettings = CS(CurrRowIndex)(CurrColumnIndex)
                         CurrCS.CellPaintType = CellSettings.CellPaintTypes.Empty
                         CurrCS.DeviationHourType = CellSettings.DeviationTypes.None
@@ -58,10 +58,10 @@ Partial Public Class frmDienstplanV2
 
                 Select Case CType(cbColor.SelectedValue, enColor)
                     Case enColor.Funktion
-                        CurrColor = Color.FromArgb(CInt(Row.Cells(8).Value))
+                        CurrColor = Color.FromArgb(CInt(Row.Cells(enDG.FarbeFunktion).Value))
 
                     Case enColor.Name
-                        CurrColor = Color.FromArgb(CInt(Row.Cells(2).Value))
+                        CurrColor = Color.FromArgb(CInt(Row.Cells(enDG.mFarbe).Value))
 
                     Case enColor.Taetigkeit
 
@@ -71,7 +71,7 @@ Partial Public Class frmDienstplanV2
                 If CurrColor.ToArgb = -1 OrElse CurrColor.IsEmpty OrElse (CurrColor.R = 255 AndAlso CurrColor.B = 255 AndAlso CurrColor.G = 255) Then CurrColor = Color.Silver
 
                 CurrDate = Date.MinValue
-                For CurrColumnIndex As Integer = 12 To dgDienstplan.ColumnCount - 1
+                For CurrColumnIndex As Integer = enDG.AutoTablesBeginn To dgDienstplan.ColumnCount - 1
                     Dim CurrCS As CellSettings = CS(CurrRowIndex)(CurrColumnIndex)
 
                     ' Each slot column's tooltip holds the date, a comma, then either a time range
@@ -375,20 +375,20 @@ Partial Public Class frmDienstplanV2
             ' Scheduled hours against pattern hours: equal shows black, fewer red, more green. For
             ' example, pattern 40.00 and scheduled 38.50 give -1.50 in red. PadLeft(5) aligns
             ' values up to 99.99.
-            If dgDienstplan.Columns(11).Visible Then
+            If dgDienstplan.Columns(enDG.SumHours).Visible Then
                 Dim CurrTurnusZeitSum As Decimal = WeeklyHoursSumsByUser.TurnusZeitSum(CurrUserID)
                 Dim CurrSollZeitSum As Decimal = WeeklyHoursSumsByUser.SollZeitSum(CurrUserID)
-                Row.Cells(11).Value = CurrSollZeitSum.ToString("F2")
-                Row.Cells(11).ToolTipText = String.Format("Eingeteilt laut Turnus: {0} Stunden" & Environment.NewLine & "Tatsächlich eingeteilt: {1} Stunden" & Environment.NewLine & "             Differenz: {2} Stunden", CurrTurnusZeitSum.ToString("F2").PadLeft(5, " "c), CurrSollZeitSum.ToString("F2").PadLeft(5, " "c), (CurrSollZeitSum - CurrTurnusZeitSum).ToString("F2").PadLeft(5, " "c))
+                Row.Cells(enDG.SumHours).Value = CurrSollZeitSum.ToString("F2")
+                Row.Cells(enDG.SumHours).ToolTipText = String.Format("Eingeteilt laut Turnus: {0} Stunden" & Environment.NewLine & "Tatsächlich eingeteilt: {1} Stunden" & Environment.NewLine & "             Differenz: {2} Stunden", CurrTurnusZeitSum.ToString("F2").PadLeft(5, " "c), CurrSollZeitSum.ToString("F2").PadLeft(5, " "c), (CurrSollZeitSum - CurrTurnusZeitSum).ToString("F2").PadLeft(5, " "c))
                 Select Case CurrSollZeitSum
                     Case Is = CurrTurnusZeitSum
-                        Row.Cells(11).Style.ForeColor = Color.Black
+                        Row.Cells(enDG.SumHours).Style.ForeColor = Color.Black
 
                     Case Is < CurrTurnusZeitSum
-                        Row.Cells(11).Style.ForeColor = Color.Red
+                        Row.Cells(enDG.SumHours).Style.ForeColor = Color.Red
 
                     Case Is > CurrTurnusZeitSum
-                        Row.Cells(11).Style.ForeColor = Color.Green
+                        Row.Cells(enDG.SumHours).Style.ForeColor = Color.Green
 
                 End Select
             End If

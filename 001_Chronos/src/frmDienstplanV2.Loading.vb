@@ -295,7 +295,7 @@ Partial Public Class frmDienstplanV2
 
                     For Each row As DataGridViewRow In dgDienstplan.Rows
                         ' Cell 4 holds the member id compared with field 1 of the night-duty row.
-                        If CInt(rowNachtdienst.Item(1)) = CInt(row.Cells(4).Value) Then
+                        If CInt(rowNachtdienst.Item(1)) = CInt(row.Cells(enDG.mID).Value) Then
 
                             ' Start value far in the past, so the first column never counts as
                             ' leaving the night-duty date.
@@ -305,7 +305,7 @@ Partial Public Class frmDienstplanV2
                             ' is only known to have ended when the next column shows another date,
                             ' so each step marks column dtCol - 1, and the extra step (dtCol =
                             ' Count) handles the last column in the Else branch.
-                            For dtCol As Integer = 12 To dgDienstplan.Columns.Count
+                            For dtCol As Integer = enDG.AutoTablesBeginn To dgDienstplan.Columns.Count
 
                                 If dtCol < dgDienstplan.Columns.Count Then
                                     ' Header tooltips hold comma-separated fields: the date first,

@@ -10,10 +10,10 @@ Partial Public Class frmDienstplanV2
     Private Sub AddSumRows()
         Dim startindex As Integer = dgDienstplan.RowCount
         If (mickFuncSum.Checked OrElse mickJobSum.Checked) AndAlso startindex > 0 Then
-            Dim firstID As Integer = dgDienstplan.Rows(startindex - 1).Cells(0).Value.ToString.ToInt32
+            Dim firstID As Integer = dgDienstplan.Rows(startindex - 1).Cells(enDG.fgID).Value.ToString.ToInt32
             ' Sum rows copy the last staff row's ID and take its order value plus 0.4. This reads
             ' the row before any sum row is added, and it is why an empty grid is skipped.
-            Dim firstOrder As Double = dgDienstplan.Rows(startindex - 1).Cells(1).Value.ToString.ToInt32 + 0.4
+            Dim firstOrder As Double = dgDienstplan.Rows(startindex - 1).Cells(enDG.fID).Value.ToString.ToInt32 + 0.4
             Dim sumValues As New Dictionary(Of String, Integer)
             Dim clearcolor As Color = ColorTable.Background.Datagrid_HeaderCell_Light.Light
             If mickFuncSum.Checked OrElse mickJobSum.Checked Then
@@ -55,21 +55,21 @@ Partial Public Class frmDienstplanV2
                         CS(S.BoundDataGridRow.Index).Item(SR.ColumnIndex).Color = clearcolor
                         CS(S.BoundDataGridRow.Index).Item(SR.ColumnIndex).JobColor = clearcolor
                     Next
-                    S.BoundDataGridRow.Cells(0).Value = firstID
-                    S.BoundDataGridRow.Cells(1).Value = firstOrder
-                    S.BoundDataGridRow.Cells(2).Value = 0
-                    S.BoundDataGridRow.Cells(3).Value = New Byte(-1) {}
-                    S.BoundDataGridRow.Cells(4).Value = 0
+                    S.BoundDataGridRow.Cells(enDG.fgID).Value = firstID
+                    S.BoundDataGridRow.Cells(enDG.fID).Value = firstOrder
+                    S.BoundDataGridRow.Cells(enDG.mFarbe).Value = 0
+                    S.BoundDataGridRow.Cells(enDG.Foto).Value = New Byte(-1) {}
+                    S.BoundDataGridRow.Cells(enDG.mID).Value = 0
                     Select Case S.MinAnzMode
                         Case MinAnzMode.Simple
-                            S.BoundDataGridRow.Cells(7).Value = "Minimum: " & S.GetMinAnz(Nothing).ToString
+                            S.BoundDataGridRow.Cells(enDG.Name).Value = "Minimum: " & S.GetMinAnz(Nothing).ToString
                         Case MinAnzMode.Advanced, MinAnzMode.Personaldata
-                            S.BoundDataGridRow.Cells(7).Value = "Summen:"
+                            S.BoundDataGridRow.Cells(enDG.Name).Value = "Summen:"
                     End Select
                     If S.RowType = CellSettings.RowTypes.JobSum Then
-                        S.BoundDataGridRow.Cells(9).Value = "[T]" & S.Name
+                        S.BoundDataGridRow.Cells(enDG.Funktion).Value = "[T]" & S.Name
                     Else
-                        S.BoundDataGridRow.Cells(9).Value = S.Name
+                        S.BoundDataGridRow.Cells(enDG.Funktion).Value = S.Name
                     End If
                 Next
             End If
@@ -78,11 +78,11 @@ Partial Public Class frmDienstplanV2
             For Each R As DataGridViewRow In dgDienstplan.Rows
                 ' Sum rows got 0 in column 4, so only staff rows with a positive value there are
                 ' counted, and sum rows never count themselves.
-                If CInt(R.Cells(4).Value) > 0 Then
+                If CInt(R.Cells(enDG.mID).Value) > 0 Then
                     ' Function sums are keyed by the staff row's text in column 9, so it must
                     ' equal the SumItem's Name to be counted.
-                    CRow = R.Cells(9).Value.ToString
-                    For index As Integer = 12 To dgDienstplan.ColumnCount - 1
+                    CRow = R.Cells(enDG.Funktion).Value.ToString
+                    For index As Integer = enDG.AutoTablesBeginn To dgDienstplan.ColumnCount - 1
                         Dim CC As CellSettings = CS(R.Index).Item(index)
                         Dim FunctionCellName As String = String.Format("{0}_{1}_{2}", CellSettings.RowTypes.FuncSum.ToString, CRow, index)
                         Dim JobCellNameL As String = String.Format("{0}_{1}_{2}", CellSettings.RowTypes.JobSum.ToString, CC.JobName_L, index)
@@ -146,7 +146,7 @@ Partial Public Class frmDienstplanV2
                     Next
                 End If
             Next
-            For index As Integer = 12 To dgDienstplan.ColumnCount - 1
+            For index As Integer = enDG.AutoTablesBeginn To dgDienstplan.ColumnCount - 1
                 For Each S As SumItem In SumItems
                     ' Index > -1 confirms the row still belongs to the grid. Items filtered out by
                     ' the function list have no bound row.
