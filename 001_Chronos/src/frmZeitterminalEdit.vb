@@ -483,22 +483,22 @@ Public Class frmZeitterminalEdit
             IsNotEditedYet = True
         ElseIf rCurrentDay(9).ToString.Length > 0 AndAlso LoadData Then
             'Mehrfach abwesend
-            Dim v1 As String() = Split(rCurrentDay(9).ToString, ",")
-            Dim l1 As String() = Split(rCurrentDay(12).ToString, ";")
-            Dim z1 As String() = Split(rCurrentDay(13).ToString, ";")
-            Dim z2 As String() = Split(rCurrentDay(14).ToString, ";")
-            Dim z3 As String() = Split(rCurrentDay(15).ToString, ";")
-            Dim l2 As String() = Split(rCurrentDay(10).ToString, ";")
-            Dim l3 As String() = Split(rCurrentDay(11).ToString, ";")
+            Dim zeitraeume As String() = Split(rCurrentDay(9).ToString, ",")
+            Dim istZeiten As String() = Split(rCurrentDay(12).ToString, ";")
+            Dim lz50Werte As String() = Split(rCurrentDay(13).ToString, ";")
+            Dim lz75Werte As String() = Split(rCurrentDay(14).ToString, ";")
+            Dim lz100Werte As String() = Split(rCurrentDay(15).ToString, ";")
+            Dim taetigkeitIds As String() = Split(rCurrentDay(10).ToString, ";")
+            Dim grundIds As String() = Split(rCurrentDay(11).ToString, ";")
 
-            For Each strId In l2
+            For Each strId In taetigkeitIds
                 If JobList.ById(strId.ToInt32) Is Nothing Then mickCompGrpTasks.Checked = True : Exit For
             Next
 
-            For rowIndex = 0 To v1.GetUpperBound(0)
-                Dim v2 As String() = Split(v1(rowIndex), "-")
+            For rowIndex = 0 To zeitraeume.GetUpperBound(0)
+                Dim vonBis As String() = Split(zeitraeume(rowIndex), "-")
 
-                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, l1(rowIndex).Replace(".", ",").ToDouble, z1(rowIndex).Replace(".", ",").ToDouble, z2(rowIndex).Replace(".", ",").ToDouble, z3(rowIndex).Replace(".", ",").ToDouble, "", "", v2(0).Trim, v2(1).Trim, l2(rowIndex), JobList.ById(CInt(l2(rowIndex))).Name, l3(rowIndex), mdlPubFunc.getGrundName(CInt(l3(rowIndex)), dtISTGrundFullDay), Updated.Ok)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, istZeiten(rowIndex).Replace(".", ",").ToDouble, lz50Werte(rowIndex).Replace(".", ",").ToDouble, lz75Werte(rowIndex).Replace(".", ",").ToDouble, lz100Werte(rowIndex).Replace(".", ",").ToDouble, "", "", vonBis(0).Trim, vonBis(1).Trim, taetigkeitIds(rowIndex), JobList.ById(CInt(taetigkeitIds(rowIndex))).Name, grundIds(rowIndex), mdlPubFunc.getGrundName(CInt(grundIds(rowIndex)), dtISTGrundFullDay), Updated.Ok)
             Next
 
             ckWholeDay.Checked = False
@@ -506,51 +506,47 @@ Public Class frmZeitterminalEdit
             IsNotEditedYet = False
         ElseIf rCurrentDay(17).ToString.Length > 0 AndAlso strFeiertag.Length = 0 AndAlso LoadData Then
             'Mehrtägig abwesend
-            Dim v1 As String() = Split(rCurrentDay(17).ToString, ", ")
-            Dim l1 As String() = Split(rCurrentDay(18).ToString, ", ")
-            Dim z1 As String() = Split(rCurrentDay(19).ToString, ", ")
+            Dim zeitraeume As String() = Split(rCurrentDay(17).ToString, ", ")
+            Dim taetigkeitIds As String() = Split(rCurrentDay(18).ToString, ", ")
+            Dim grundIds As String() = Split(rCurrentDay(19).ToString, ", ")
 
-            For Each strId In l1
+            For Each strId In taetigkeitIds
                 If JobList.ById(strId.ToInt32) Is Nothing Then mickCompGrpTasks.Checked = True : Exit For
             Next
 
 
-            For rowIndex = 0 To v1.GetUpperBound(0)
-                Dim v2 As String() = Split(v1(rowIndex), "-")
-                Dim sollJob = JobList.ById(CInt(l1(rowIndex)))
+            For rowIndex = 0 To zeitraeume.GetUpperBound(0)
+                Dim vonBis As String() = Split(zeitraeume(rowIndex), "-")
+                Dim sollJob = JobList.ById(CInt(taetigkeitIds(rowIndex)))
                 ' Surcharges are computed from the day plus each range's times, using the planned
                 ' job's flags.
-                Dim kvresult = myKV.CheckForLZ(prv_Today.Date + Convert.ToDateTime(v2(0) + ":00").TimeOfDay, prv_Today.Date + Convert.ToDateTime(v2(1) + ":00").TimeOfDay, sollJob.Bereitschaft, sollJob.Turnus1)
+                Dim kvresult = myKV.CheckForLZ(prv_Today.Date + Convert.ToDateTime(vonBis(0) + ":00").TimeOfDay, prv_Today.Date + Convert.ToDateTime(vonBis(1) + ":00").TimeOfDay, sollJob.Bereitschaft, sollJob.Turnus1)
 
-                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, l1(rowIndex), JobList.ById(CInt(l1(rowIndex))).Name, z1(rowIndex), mdlPubFunc.getGrundName(CInt(z1(rowIndex)), dtISTGrundFullDay), Updated.Ok)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", vonBis(0).Trim, vonBis(1).Trim, taetigkeitIds(rowIndex), JobList.ById(CInt(taetigkeitIds(rowIndex))).Name, grundIds(rowIndex), mdlPubFunc.getGrundName(CInt(grundIds(rowIndex)), dtISTGrundFullDay), Updated.Ok)
             Next
 
             ckWholeDay.Checked = False
             IsNotEditedYet = False
         ElseIf rCurrentDay(2).ToString.Length > 0 AndAlso strFeiertag.Length = 0 Then
             'Keine Zeiten gestempelt, aber Turnustag vorhanden
-            Dim v1 As String() = Split(rCurrentDay(2).ToString, ",")
-            Dim l1 As String() = Split(rCurrentDay(4).ToString, ";")
-            Dim z1 As String() = Split(rCurrentDay(5).ToString, ";")
-            Dim z2 As String() = Split(rCurrentDay(6).ToString, ";")
-            Dim z3 As String() = Split(rCurrentDay(7).ToString, ";")
-            Dim l2 As String() = Split(rCurrentDay(3).ToString, ";")
+            Dim zeitraeume As String() = Split(rCurrentDay(2).ToString, ",")
+            Dim taetigkeitIds As String() = Split(rCurrentDay(3).ToString, ";")
 
-            For Each strId In l2
+            For Each strId In taetigkeitIds
                 If JobList.ById(strId.ToInt32) Is Nothing Then mickCompGrpTasks.Checked = True : Exit For
             Next
 
-            For rowIndex = 0 To v1.GetUpperBound(0)
-                Dim v2 As String() = Split(v1(rowIndex), "-")
-                Dim sollJob = JobList.ById(CInt(l2(rowIndex)))
-                Dim kvresult = myKV.CheckForLZ(prv_Today.Date + Convert.ToDateTime(v2(0) + ":00").TimeOfDay, prv_Today.Date + Convert.ToDateTime(v2(1) + ":00").TimeOfDay, sollJob.Bereitschaft, sollJob.Turnus1)
+            For rowIndex = 0 To zeitraeume.GetUpperBound(0)
+                Dim vonBis As String() = Split(zeitraeume(rowIndex), "-")
+                Dim sollJob = JobList.ById(CInt(taetigkeitIds(rowIndex)))
+                Dim kvresult = myKV.CheckForLZ(prv_Today.Date + Convert.ToDateTime(vonBis(0) + ":00").TimeOfDay, prv_Today.Date + Convert.ToDateTime(vonBis(1) + ":00").TimeOfDay, sollJob.Bereitschaft, sollJob.Turnus1)
                 Dim upd As Updated = Updated.Ok
 
                 ' In whole-day mode these rows are Not_saveable: saving skips them, the sums
                 ' exclude them, and Save stays disabled until Übernehmen marks them Dirty.
                 If ckWholeDay.Checked Then upd = Updated.Not_saveable
 
-                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", v2(0).Trim, v2(1).Trim, sollJob.Id, sollJob.Name, 0, mdlPubFunc.getGrundName(0, dtISTGrundFullDay), upd)
+                dgEditTerminal.Rows.Insert(dgEditTerminal.RowCount, 0, UserID, kvresult.SZ, kvresult.LZ50, kvresult.LZ75, kvresult.LZ100, "", "", vonBis(0).Trim, vonBis(1).Trim, sollJob.Id, sollJob.Name, 0, mdlPubFunc.getGrundName(0, dtISTGrundFullDay), upd)
             Next
 
             IsNotEditedYet = False
