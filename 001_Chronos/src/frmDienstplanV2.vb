@@ -18,6 +18,18 @@ Partial Public Class frmDienstplanV2
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Friend WithEvents miExport As ToolStripDropDownButton
     Friend WithEvents miExportCSV As ToolStripMenuItem
     Friend WithEvents miSplitDevRep As ToolStripSeparator

@@ -16,6 +16,18 @@ Partial Public Class frmEchtzeitverwaltung
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Friend WithEvents cZeitstempelUnallocated As DataGridViewTextBoxColumn
     Friend WithEvents cKoGeUnallocated As DataGridViewTextBoxColumn
     Friend WithEvents cStatusUnallocated As DataGridViewTextBoxColumn

@@ -13,6 +13,18 @@ Partial Public Class frmMonatszettel : Inherits ATFormEx
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 
+	'Form overrides dispose to clean up the component list.
+	<System.Diagnostics.DebuggerNonUserCode()> _
+	Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+		Try
+			If disposing AndAlso components IsNot Nothing Then
+				components.Dispose()
+			End If
+		Finally
+			MyBase.Dispose(disposing)
+		End Try
+	End Sub
+
 	Friend WithEvents lblNDValue As Label
 	Friend WithEvents lblNDValueDesc As Label
 	Friend WithEvents lblBDValueDesc As Label

@@ -2,7 +2,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Benutzer › Mein Monatszettel of the seed administrator (company 1, this month) against
-''' chronos_test: night duty assigned to a day and taken back, and the sheet exported as CSV.
+''' chronos_test: night duty assigned to a day and taken back, the sheet exported as CSV, and the sheet closed right after paging.
 ''' </summary>
 <Collection("chronos_test")>
 Public Class TimeSheetTests
@@ -33,6 +33,17 @@ Public Class TimeSheetTests
                            Assert.Empty(Messages(Sub() sheet.tscmdNachtdienst.PerformClick()))
                            Assert.Equal(If(expected.EndsWith("zuweisen"), 1, 0), nightDuty())
                        Next
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SheetClosedRightAfterPagingStopsItsPendingAccountLoad()
+        RunProgram(Sub(main)
+                       Dim sheet = MySheet(main)
+                       sheet.cmdKWForward.PerformClick()
+                       WaitFor(Function() sheet.tDelayKontoblock.Enabled)
+                       sheet.Close()
+                       Assert.False(sheet.tDelayKontoblock.Enabled)
                    End Sub)
     End Sub
 
