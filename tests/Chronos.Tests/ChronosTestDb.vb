@@ -28,7 +28,12 @@ Friend Module ChronosTestDb
     Sub AddSelbst(uid As Integer)
         Exec("DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0; DELETE FROM mitarbeiter WHERE ID=@p0", uid)
         Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, FunktionID, AbteilungID, EintrittsDatum, Benutzername, Passwort, PwdSalt, PwdHash) VALUES (@p0, 1, 'Selbst', 'Sina', 1, 2, 1, '2020-01-01', 'selbst21', 'x', 'c2FsejIx', TO_BASE64(UNHEX(SHA2(CONCAT('Selbst2025', FROM_BASE64('c2FsejIx')), 256))))", uid)
-        Dim rota = Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", uid)
-        Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '08:00', '12:00', 1 FROM seq_1_to_7", rota)
+        AddPattern(uid, 4, "08:00", "12:00")
+    End Sub
+
+    ''' <summary>A one-week pattern for uid since 06.01.2020: hours on every day, from von to bis.</summary>
+    Sub AddPattern(uid As Integer, hours As Integer, von As String, bis As String)
+        Dim rota = Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, @p1); SELECT LAST_INSERT_ID();", uid, hours * 7)
+        Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, @p1, @p2, @p3, 1 FROM seq_1_to_7", rota, hours, von, bis)
     End Sub
 End Module

@@ -73,8 +73,7 @@ Public Class TimeSheetTests
     <Fact>
     Public Sub SecondPatternFromTheSameDayReplacesTheFirst()
         ChronosTestDb.AddSelbst(81001)
-        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (81001, '2020-01-06', 1, 14); SELECT LAST_INSERT_ID();")
-        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 2, '13:00', '15:00', 1 FROM seq_1_to_7", rota)
+        ChronosTestDb.AddPattern(81001, 2, "13:00", "15:00")
         Dim sheet = Query.Mitarbeiter.mdlQuery_Mitarbeiter.GetStundenzettel(81001, #1/6/2025#, #1/12/2025#)
         Assert.Equal(7, sheet.Rows.Count)
         Assert.All(sheet.Rows.Cast(Of DataRow), Sub(r) Assert.Equal("13:00 - 15:00", r("Turnuszeiten")))

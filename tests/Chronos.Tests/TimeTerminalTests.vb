@@ -46,8 +46,7 @@ Public Class TimeTerminalTests
 
     <Fact>
     Public Sub SecondPatternFromTheSameDayReplacesTheFirst()
-        Dim rota = ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (@p0, '2020-01-06', 1, 28); SELECT LAST_INSERT_ID();", Uid)
-        ChronosTestDb.Exec("INSERT INTO turnustag (TurnusID, TurnusWoche, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT @p0, 1, seq, 4, '13:00', '17:00', 1 FROM seq_1_to_7", rota)
+        ChronosTestDb.AddPattern(Uid, 4, "13:00", "17:00")
         Dim days = Query.Terminal.mdlQuery_Terminal.GetZeitterminalV2(Uid, #1/6/2025#, #1/12/2025#)
         Assert.Equal(7, days.Count)
         Assert.All(days, Sub(d) Assert.Equal("13:00 - 17:00", d.Turnuszeit))
