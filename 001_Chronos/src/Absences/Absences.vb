@@ -335,7 +335,7 @@ ORDER BY beginn ASC;
             ' 10.
             params.AddWithValue("Status", MySqlDbType.Int32, CInt(Sts))
 
-            If StartDate > Date.MinValue OrElse Not (EndDate > Date.MaxValue) Then
+            If StartDate > Date.MinValue OrElse EndDate < Date.MaxValue Then
                 params.AddWithValue("Beginn_Start", MySqlDbType.DateTime, StartDate.Date)
                 ' The end is pushed to the end of its day, so absences that begin on EndDate are
                 ' included. A row matches when its span overlaps the range at all.
@@ -418,7 +418,7 @@ ORDER BY mitarbeiterid,beginn ASC;
             ' 10.
             params.AddWithValue("Status", MySqlDbType.Int32, CInt(Status))
 
-            If StartDate > Date.MinValue OrElse Not (EndDate > Date.MaxValue) Then
+            If StartDate > Date.MinValue OrElse EndDate < Date.MaxValue Then
                 params.AddWithValue("Beginn_Start", MySqlDbType.DateTime, StartDate.Date)
                 params.AddWithValue("Beginn_Ende", MySqlDbType.DateTime, EndDate.Date.ToEndOfDay)
                 sql = sql.Replace("{CLAUSE_DATE_RANGE}", "AND (Beginn <= @Beginn_Ende AND Ende >= @Beginn_Start)")
