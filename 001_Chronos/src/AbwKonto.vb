@@ -99,7 +99,7 @@ Public Class AbwKonto
                     If GrundID <> Enums.GrundID.Zeitausgleich Then prv_KontoSaldo += CDec(row.Cells(5).Value) 'Abweichender Saldo bei Zeitausgleich
                     ' Rows with KommentarID 1 fill dUebertrag, which prefills the carryover
                     ' dialog. If there are several, the last one wins.
-                    If DirectCast(row.Cells(2).Value, Integer) = 1 Then
+                    If Not IsDBNull(row.Cells(2).Value) AndAlso DirectCast(row.Cells(2).Value, Integer) = 1 Then
                         dUebertrag = CDbl(row.Cells(5).Value)
                     End If
                 Next
@@ -190,7 +190,9 @@ Public Class AbwKonto
                                                      dUebertrag.ToString, 10, "Übertrag ändern")
         If _result.DialogResult = DialogResult.OK Then
             ' If parsing fails, nothing is saved and no message is shown.
-            If Double.TryParse(_result.Result, dUebertrag) Then
+            Dim dNeuUebertrag As Double
+            If Double.TryParse(_result.Result, dNeuUebertrag) Then
+                dUebertrag = dNeuUebertrag
                 ' The carryover is always stored with ID 0 and the date 01.01.1900.
                 SetKontoValue(0, UserID, GrundID, New Date(1900, 1, 1), dUebertrag, AbwKommentarId.Uebertrag, "", 0)
                 ' In the new vacation mode every change to the account resets the calculation
