@@ -121,8 +121,8 @@ ORDER BY a.Id_Head;
     End Function
     ''' <summary>
     ''' Header fields come only from the first row read into an empty item; later rows just add
-    ''' their user. A user already in Items makes Dictionary.Add throw, including on a Reload of an
-    ''' already filled item.
+    ''' their user. A user already in Items makes Dictionary.Add throw; Reload clears Items before
+    ''' reading.
     ''' </summary>
     Private Shared Function ReadReader(r As MySqlDataReader, item As AbwKontoGroupItem) As AbwKontoGroupItem
         If item.Items.Count = 0 Then
@@ -218,6 +218,7 @@ ORDER BY a.Id_Head;
         Reload(IdHead)
     End Sub
     Private Sub Reload(idHead As Integer)
+        Items.Clear()
         Dim parameters As New List(Of MySqlParameter)
         parameters.AddWithValue("IdHead", MySqlDbType.Int32, idHead)
 
@@ -243,7 +244,8 @@ SELECT
     a.DateUpdate,
     a.DateCreate 
 FROM abwkonten a
-WHERE Id_Head=@IdHead;
+WHERE Id_Head=@IdHead
+    AND a.geloschen = 0;
 
 
 ", parameters.ToArray)
