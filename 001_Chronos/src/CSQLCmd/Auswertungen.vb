@@ -217,7 +217,7 @@ LEFT JOIN (
 		SUM(Wert) Wert
 	FROM abwkonten a
 	JOIN mitarbeiter m1 ON a.mitarbeiterID=m1.id AND m1.firmaid=@FirmaID
-	WHERE m1.Geloschen=0
+	WHERE m1.Geloschen<=@ShowArchive
 	  AND a.Geloschen=0
 	  AND a.GrundID NOT IN(0,1,3,6)
 	  AND a.Tagesdatum BETWEEN @Beginn AND @Ende
@@ -234,7 +234,7 @@ LEFT JOIN (
 		) as Wert
 	FROM mitarbeiter m1 
 	join istzeiten AS i ON i.mitarbeiterID=m1.id AND m1.firmaid=@FirmaID
-	WHERE m1.geloschen=0
+	WHERE m1.geloschen<=@ShowArchive
 	  AND i.GrundID NOT IN(0,1,3,6)
 	  AND Beginn BETWEEN @Beginn AND @Ende
 	GROUP BY i.GrundID,m1.id
