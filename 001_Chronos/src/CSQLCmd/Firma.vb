@@ -52,7 +52,7 @@ SELECT
 	f.ID,
 	f.NameIntern,
 	f.Name,
-	IF(f.Id=a.AdminfirmaID ,1,0) IsAdmin,
+	MAX(IF(f.Id=a.AdminfirmaID ,1,0)) IsAdmin,
 	IFNULL(IF(fi.ContractType=1 AND fi.DemoEndDate<CURDATE(),1,0),0) IsDemoExpired
 FROM (SELECT @UserId Id) u
 LEFT JOIN admin a           ON u.Id = a.MitarbeiterID
@@ -224,7 +224,7 @@ SELECT
 	NOW() AS DateCreate
 FROM mitarbeiter m
 JOIN turnus t ON m.ExterneMAID = t.MitarbeiterID AND t.Beginn = (SELECT MAX(Beginn) FROM turnus WHERE Mitarbeiterid=m.ExterneMAID )
-LEFT JOIN turnustag tt ON t.Id = tt.TurnusID 
+JOIN turnustag tt ON t.Id = tt.TurnusID 
 JOIN turnus t2 ON m.id = t2.MitarbeiterID 
 WHERE m.firmaid=@NewFirmaId AND m.geloschen=0;
 
