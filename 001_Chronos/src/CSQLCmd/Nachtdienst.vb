@@ -451,10 +451,9 @@ SELECT
 	tg.Name,
 	IFNULL(SUM(tm.Anzahl),0) Anzahl  
 FROM nachtdienst_taxgruppen tg
-LEFT JOIN nachtdienst_taxgr_ma tm ON tg.ID=tm.TaxGrpID AND tm.MitarbeiterID=@MitarbeiterID AND tm.Geloschen=0
+LEFT JOIN nachtdienst_taxgr_ma tm ON tg.ID=tm.TaxGrpID AND tm.MitarbeiterID=@MitarbeiterID AND tm.Geloschen=0 AND tm.Datum BETWEEN @Beginn AND @Ende
 WHERE tg.FirmaID=@FirmaID
   AND tg.Geloschen=0
-  AND tm.Datum BETWEEN @Beginn AND @Ende
 GROUP BY tg.ID
 
     
@@ -479,7 +478,7 @@ SELECT
 	COUNT(nd.Datum) Nachtdienste,
 	IFNULL(Bereitschaft,0) Bereitschaft
 FROM (SELECT @MitarbeiterID MitarbeiterID) temp 
-LEFT JOIN nachtdienst_dienste nd ON nd.MitarbeiterID=temp.MitarbeiterID
+LEFT JOIN nachtdienst_dienste nd ON nd.MitarbeiterID=temp.MitarbeiterID AND nd.Datum BETWEEN @Beginn AND @Ende
 LEFT JOIN (
 	SELECT
 		MitarbeiterID,
@@ -490,7 +489,6 @@ LEFT JOIN (
 	  AND i.GrundID=1 AND i.Beginn BETWEEN @Beginn AND @Ende
 	  AND t.Bereitschaft=1 AND t.AllIn=1
 ) iz ON iz.MitarbeiterID=temp.MitarbeiterID
-WHERE nd.Datum BETWEEN @Beginn AND @Ende
 ;
 
     
