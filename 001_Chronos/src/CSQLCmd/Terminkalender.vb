@@ -81,7 +81,7 @@ vbCrLf &
 "# Muss 0 Uhr sein" & vbCrLf &
 "SET @StartDate=?;" & vbCrLf &
 "# Muss 23:59:59 sein" & vbCrLf &
-"SET @EndDate=?';" & vbCrLf &
+"SET @EndDate=?;" & vbCrLf &
 vbCrLf &
 "###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###" & vbCrLf &
 vbCrLf &
