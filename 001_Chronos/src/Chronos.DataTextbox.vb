@@ -7,7 +7,7 @@ Public Class DataTextbox
   ''' <summary>
   ''' Raised on Enter only while the text differs from the last accepted text.
   ''' </summary>
-  Event SaveRequest(ByVal Sender As Object, ByVal Value As String, ByVal SavingCanceled As Boolean)
+  Event SaveRequest(ByVal Sender As Object, ByVal Value As String, ByRef SavingCanceled As Boolean)
 
   Public Key As Object
 
@@ -19,9 +19,10 @@ Public Class DataTextbox
   ''' </summary>
   Private prv_OldText As String = String.Empty
   Private prv_Unsaved_Internal As Boolean = False
+  Private prv_Font As Font
 
   ''' <summary>
-  ''' The italic font marks unsaved text. Every assignment replaces Font with a new instance.
+  ''' The italic font marks unsaved text. A change of style replaces Font with a new instance.
   ''' </summary>
   Private Property prv_Unsaved As Boolean
     Get
@@ -29,11 +30,15 @@ Public Class DataTextbox
     End Get
     Set(value As Boolean)
       prv_Unsaved_Internal = value
+      If Me.Font.Style = If(value, FontStyle.Italic, FontStyle.Regular) Then Return
+      Dim prv_OldFont As Font = prv_Font
       If value Then
-        Me.Font = New Font(Me.Font, FontStyle.Italic)
+        prv_Font = New Font(Me.Font, FontStyle.Italic)
       Else
-        Me.Font = New Font(Me.Font, FontStyle.Regular)
+        prv_Font = New Font(Me.Font, FontStyle.Regular)
       End If
+      Me.Font = prv_Font
+      If prv_OldFont IsNot Nothing Then prv_OldFont.Dispose()
 
     End Set
   End Property
@@ -85,6 +90,7 @@ Public Class DataTextbox
           RaiseEvent SaveRequest(Me, Text, Cancel)
           If Cancel = False Then
             AcceptChanges()
+            If prv_tt IsNot Nothing Then prv_tt.Dispose()
             prv_tt = New ToolTip()
             prv_tt.ToolTipIcon = ToolTipIcon.Info
             ' A key whose string carries a midnight time shows only its date part in the title.
@@ -92,6 +98,7 @@ Public Class DataTextbox
             prv_tt.InitialDelay = 0
             prv_tt.Show("Notiz gespeichert!", Me, 3000)
             ' The timer disposes the tooltip after the same 3000 ms for which it is shown.
+            prv_tt_Timer.Stop()
             prv_tt_Timer.Start()
           End If
         End If
@@ -121,5 +128,6 @@ Public Class DataTextbox
     If prv_tt IsNot Nothing Then
       prv_tt.Dispose()
     End If
+    If prv_Font IsNot Nothing Then prv_Font.Dispose()
   End Sub
 End Class

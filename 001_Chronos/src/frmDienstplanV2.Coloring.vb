@@ -554,13 +554,13 @@ Partial Public Class frmDienstplanV2
 
     End Sub
 
-    Private Sub DataTextboxes_SaveRequest(sender As Object, Value As String, SavingCanceled As Boolean)
+    Private Sub DataTextboxes_SaveRequest(sender As Object, Value As String, ByRef SavingCanceled As Boolean)
         Try
             If TypeOf sender Is DataTextbox Then
                 Dim tb As DataTextbox = CType(sender, DataTextbox)
                 ' The textbox Key holds the date the note belongs to. Notes are stored per
                 ' company.
-                Query.Dienstplan.mdlQuery_Dienstplan.SetPlannerNote(CompanyID, CDate(tb.Key), tb.Text)
+                If Not Query.Dienstplan.mdlQuery_Dienstplan.SetPlannerNote(CompanyID, CDate(tb.Key), tb.Text) Then SavingCanceled = True
             Else
                 SavingCanceled = True
             End If
