@@ -73,9 +73,9 @@ Public Class DateTimePickerX
     Select Case e.KeyCode
       Case Keys.Delete
         Me.Value = NullValue
-        ' Cached too, so a later cancelled change reverts to empty rather than to the earlier
-        ' date.
-        cachedValue = NullValue
+        ' Cached as the value now held, so a later cancelled change reverts to what is shown
+        ' rather than to an earlier date.
+        cachedValue = Me.Value
     End Select
   End Sub
 
