@@ -529,7 +529,7 @@ Public Class frmManagementRights
                             End Select
                         Next
 
-                        mlUser.AcceptChanges()
+                        rlRights.AcceptChanges()
                         RecordSaved = True
 
                     End If

@@ -235,6 +235,12 @@ Public Class RightsList
 
     End Sub
 
+    Public Sub AcceptChanges()
+        prv_dtData.AcceptChanges()
+        prv_UnsavedChanges = False
+        RaiseEvent DataChanged(prv_UnsavedChanges)
+    End Sub
+
     Public Sub RejectChanges()
         ' This restores the table's last accepted state, and the tree is then rebuilt from it.
         prv_dtData.RejectChanges()
