@@ -65,7 +65,7 @@ Public Class DRDay
     End Property
     Public ReadOnly Property IsBereitschaft As Boolean
         Get
-            Return Me.TimeSum <> Me.BDSum
+            Return Me.BDSum > 0
         End Get
     End Property
     Public ReadOnly Property IsND As Boolean
