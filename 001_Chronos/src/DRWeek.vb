@@ -108,6 +108,9 @@ Public Class DRWeek
     End Function
     Public Sub Clear()
         DRDays.Clear()
+        prv_TimeSum = 0
+        prv_BDSum = 0
+        prv_NDCount = 0
     End Sub
 
     Public Function CompareTo(other As DRWeek) As Integer Implements IComparable(Of DRWeek).CompareTo
