@@ -81,6 +81,8 @@ Public Class DataGridZoomHelper
         Public Property DefaultWidth As Integer
 
         Private Column As DataGridViewColumn
+        Private ZoomFont As Font
+        Private ZoomHeaderFont As Font
 
         Public Sub New(ByVal column As DataGridViewColumn)
             Me.Column = column
@@ -94,8 +96,14 @@ Public Class DataGridZoomHelper
 
             Column.Width = CInt(DefaultWidth * zoom)
 
-            Column.DefaultCellStyle.Font = New Font(DefaultFont.Name, DefaultFont.Size * zoom, DefaultFont.Style)
-            Column.HeaderCell.Style.Font = New Font(DefaultHeaderFont.Name, DefaultHeaderFont.Size * zoom, DefaultHeaderFont.Style)
+            Dim oldFont As Font = ZoomFont
+            Dim oldHeaderFont As Font = ZoomHeaderFont
+            ZoomFont = New Font(DefaultFont.Name, DefaultFont.Size * zoom, DefaultFont.Style)
+            ZoomHeaderFont = New Font(DefaultHeaderFont.Name, DefaultHeaderFont.Size * zoom, DefaultHeaderFont.Style)
+            Column.DefaultCellStyle.Font = ZoomFont
+            Column.HeaderCell.Style.Font = ZoomHeaderFont
+            oldFont?.Dispose()
+            oldHeaderFont?.Dispose()
 
         End Sub
 
@@ -106,6 +114,8 @@ Public Class DataGridZoomHelper
         Public Property DefaultHeight As Integer
         Private Row As DataGridViewRow
         Private CellFonts As New Dictionary(Of Integer, Font)
+        Private ZoomFont As Font
+        Private CellZoomFonts As New Dictionary(Of Integer, Font)
 
         Public Sub New(ByVal row As DataGridViewRow)
             Me.Row = row
@@ -119,9 +129,21 @@ Public Class DataGridZoomHelper
 
         Public Sub DoZoom(ByVal zoom As Single)
             Row.Height = CInt(DefaultHeight * zoom)
-            If DefaultFont IsNot Nothing Then Row.DefaultCellStyle.Font = New Font(DefaultFont.Name, DefaultFont.Size * zoom, DefaultFont.Style)
+            If DefaultFont IsNot Nothing Then
+                Dim oldFont As Font = ZoomFont
+                ZoomFont = New Font(DefaultFont.Name, DefaultFont.Size * zoom, DefaultFont.Style)
+                Row.DefaultCellStyle.Font = ZoomFont
+                oldFont?.Dispose()
+            End If
             For i As Integer = 0 To Row.Cells.Count - 1
-                If Row.Cells(i).Style?.Font IsNot Nothing Then Row.Cells(i).Style.Font = New Font(CellFonts(i).Name, CellFonts(i).Size * zoom, CellFonts(i).Style)
+                If Row.Cells(i).Style?.Font IsNot Nothing Then
+                    If Not CellFonts.ContainsKey(i) Then CellFonts.Add(i, Row.Cells(i).Style.Font)
+                    Dim oldCellFont As Font = Nothing
+                    CellZoomFonts.TryGetValue(i, oldCellFont)
+                    CellZoomFonts(i) = New Font(CellFonts(i).Name, CellFonts(i).Size * zoom, CellFonts(i).Style)
+                    Row.Cells(i).Style.Font = CellZoomFonts(i)
+                    oldCellFont?.Dispose()
+                End If
             Next
 
 
