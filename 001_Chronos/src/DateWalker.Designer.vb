@@ -45,7 +45,7 @@ Partial Class DateWalker
         Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.tlpMain.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.tlpMain.Controls.Add(Me.cmdGojumpPrevious, 1, 0)
+        Me.tlpMain.Controls.Add(Me.cmdGojumpPrevious, 2, 0)
         Me.tlpMain.Controls.Add(Me.cmdGoLast, 7, 0)
         Me.tlpMain.Controls.Add(Me.cmdGoJumpNext, 6, 0)
         Me.tlpMain.Controls.Add(Me.cmdGoPrevious, 3, 0)
