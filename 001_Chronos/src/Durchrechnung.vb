@@ -252,9 +252,10 @@ Public Class Durchrechnung
             Dim loadTeilNachtdienste As Boolean = False
             prv_Turnusse = Chronos.Query.Turnus.mdlQuery_Turnus.GetTurnusseBetweenDates(UserID, Chronos.Query.Turnus.mdlQuery_Turnus.IdType.UserId, currDate_, currDate_)
             If prv_Turnusse.Count > 0 Then
-                ' Everything is reloaded only when the Turnus valid on currDate_ differs from the
-                ' one cached at the end of the last load.
-                If CurrTurnus Is Nothing OrElse CurrTurnus.ID <> Turnusse(0).ID Then
+                ' Everything is reloaded when the Turnus valid on currDate_ differs from the
+                ' one cached at the end of the last load, when currDate_ lies outside the loaded
+                ' period, or when there is no averaging.
+                If CurrTurnus Is Nothing OrElse CurrTurnus.ID <> Turnusse(0).ID OrElse currDate_ < prv_Begin OrElse currDate_ > prv_End OrElse Not HasDR Then
                     KVitem.KVID = Turnusse(0).KVItemID
                     loadTeilNachtdienste = True
                 End If
@@ -264,6 +265,12 @@ Public Class Durchrechnung
             End If
 
             If loadTeilNachtdienste Then
+
+                Dim turnusOnDate As Chronos.Turnus.TurnusItem = Turnusse(0)
+                prv_DrWeeks.Clear()
+                prv_TimeSum = 0D
+                prv_BDSum = 0D
+                prv_NDCount = 0
 
                 'im Fall, dass DR-Unit-Monat oder -Woche (war defaultmäßig hier vorbelegt)
                 prv_Begin = DRStart
@@ -285,7 +292,7 @@ Public Class Durchrechnung
                             ' AddMonths clamps to the last day of shorter months, so a start on
                             ' the 31st moves to an earlier day of the month once it is stepped
                             ' past a shorter month.
-                            While prv_Begin.AddMonths(months) < currDate_
+                            While prv_Begin.AddMonths(months) <= currDate_
                                 prv_Begin = prv_Begin.AddMonths(months)
                             End While
                             ' The period ends the day before the next period would begin.
@@ -425,13 +432,14 @@ Public Class Durchrechnung
                 Sort()
 
                 ' Cached for the comparison at the start of the next LoadOnDate call.
-                prv_CurrTurnus = Turnusse(0)
+                prv_CurrTurnus = turnusOnDate
             ElseIf Not HasDR Then
                 prv_Begin = currDate_
                 prv_End = currDate_
                 prv_BDSum = 0D
                 prv_TimeSum = 0D
                 prv_NDCount = 0
+                prv_DrWeeks.Clear()
             End If
         Catch ex As Exception
             ShowMessage.ShowMessage.Exception(ex, "Durchrechnung.LoadOnDate: Fehler für MitarbeiterID " & UserID.ToString)
