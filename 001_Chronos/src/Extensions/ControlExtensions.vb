@@ -62,12 +62,15 @@ Public Module ControlExtensions
         While ((target.Width - target.Margin.Left - target.Margin.Right) <= length.Width) OrElse
                 ((target.Height - target.Margin.Top - target.Margin.Bottom) <= length.Height)
 
-            neu = New Font(neu.Name, neu.Size - 1)
+            Dim smaller As New Font(neu.Name, neu.Size - 1)
 
-            If neu.Size < 7 Then
+            If smaller.Size < 7 Then
+                smaller.Dispose()
                 Exit While
             End If
 
+            If bChanged Then neu.Dispose()
+            neu = smaller
             bChanged = True
             length = Base.Extensions.MeasureString(target.Text, neu)
         End While
