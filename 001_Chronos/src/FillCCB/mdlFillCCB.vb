@@ -94,6 +94,8 @@ Module mdlFillCCB
         ccbBox.MaxDropDownItems = 10
         ccbBox.ValueSeparator = ", "
 
+        ccbBox.Items.Clear()
+
         Dim i = 0
         For Each row As DataRow In dt.Rows
             ccbBox.Items.Add(New CCBoxItem(row.Item(DisplayMember).ToString(), CInt(row.Item(0))))
