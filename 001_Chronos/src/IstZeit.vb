@@ -108,8 +108,10 @@ Public Class IstZeit
         ' Brutto is passed in place of Netto, and the Decimal values go to the query as Double.
         Dim intResult As Integer = Query.Terminal.SetISTZeit_Manually(Me.Id, Me.MitarbeiterId, CDbl(Me.LZ50), CDbl(Me.LZ75), CDbl(Me.LZ100), CDbl(Me.Brutto), Me.Beginn, Me.Ende, Me.TaetigkeitID, Me.GrundId, Me.Status, Me.Kommt, Me.Geht)
 
-        ' Id always takes the returned value, even when it is zero or less and Save returns False.
-        prv_Id = intResult
+        ' Id takes the returned value only when it is greater than zero; otherwise Save returns False.
+        If intResult > 0 Then
+            prv_Id = intResult
+        End If
 
         Return intResult > 0
     End Function
