@@ -35,8 +35,7 @@ Public Class KVItem
     End Function
 
     ''' <summary>
-    ''' Taken from CurrentUser when the instance is created, not from the company ID passed to the
-    ''' constructor.
+    ''' Starts as CurrentUser.CompanyID and is set to the company ID whose data Reload loads.
     ''' </summary>
     Private prv_FirmaID As Integer = CurrentUser.CompanyID
     ReadOnly Property FirmaID As Integer
@@ -80,39 +79,39 @@ Public Class KVItem
             Me.prv_NAZ_2412_Ende = If(IsDBNull(rKV(8)), New DateTime, rKV(8))
             Me.prv_NAZ_3112_Ende = If(IsDBNull(rKV(9)), New DateTime, rKV(9))
 
-            Me.NAZ_d = rKV(10)
-            Me.NAZ_w = rKV(11)
-            Me.DrUnit = rKV(12)
-            Me.DrInWeeks = rKV(14)
-            Me.DrInMonths = rKV(13)
+            Me.NAZ_d = If(IsDBNull(rKV(10)), 0, rKV(10))
+            Me.NAZ_w = If(IsDBNull(rKV(11)), 0, rKV(11))
+            Me.DrUnit = If(IsDBNull(rKV(12)), 0, rKV(12))
+            Me.DrInWeeks = If(IsDBNull(rKV(14)), 0, rKV(14))
+            Me.DrInMonths = If(IsDBNull(rKV(13)), 0, rKV(13))
 
-            Me.maxNAZ_d_DR = rKV(15)
-            Me.maxNAZ_w_DR = rKV(16)
-            Me.maxUebertragPos_DR = rKV(17)
-            Me.maxUebertragNeg_DR = rKV(18)
-            Me.HAZ_d = rKV(19)
-            Me.HAZ_w = rKV(20)
-            Me.maxHAZab_d_DR = rKV(21)
-            Me.maxHAZab_w_DR = rKV(22)
+            Me.maxNAZ_d_DR = If(IsDBNull(rKV(15)), 0, rKV(15))
+            Me.maxNAZ_w_DR = If(IsDBNull(rKV(16)), 0, rKV(16))
+            Me.maxUebertragPos_DR = If(IsDBNull(rKV(17)), 0, rKV(17))
+            Me.maxUebertragNeg_DR = If(IsDBNull(rKV(18)), 0, rKV(18))
+            Me.HAZ_d = If(IsDBNull(rKV(19)), 0, rKV(19))
+            Me.HAZ_w = If(IsDBNull(rKV(20)), 0, rKV(20))
+            Me.maxHAZab_d_DR = If(IsDBNull(rKV(21)), 0, rKV(21))
+            Me.maxHAZab_w_DR = If(IsDBNull(rKV(22)), 0, rKV(22))
 
-            Me.HAZab_w = rKV(23)
-            Me.minPause_1hWV = rKV(24)
+            Me.HAZab_w = If(IsDBNull(rKV(23)), 0, rKV(23))
+            Me.minPause_1hWV = If(IsDBNull(rKV(24)), 0, rKV(24))
 
-            Me.UeZ = rKV(25)
-            Me.UeZ_20bis6_SoFT = rKV(26)
+            Me.UeZ = If(IsDBNull(rKV(25)), 0, rKV(25))
+            Me.UeZ_20bis6_SoFT = If(IsDBNull(rKV(26)), 0, rKV(26))
 
             Me.LZ_VM_Beginn = If(IsDBNull(rKV(27)), New DateTime, rKV(27))
             Me.LZ_VM_Ende = If(IsDBNull(rKV(28)), New DateTime, rKV(28))
-            Me.LZ_VM = rKV(29)
+            Me.LZ_VM = If(IsDBNull(rKV(29)), 0, rKV(29))
             Me.LZ_NM_Beginn = If(IsDBNull(rKV(30)), New DateTime, rKV(30))
             Me.LZ_NM_Ende = If(IsDBNull(rKV(31)), New DateTime, rKV(31))
-            Me.LZ_NM = rKV(32)
-            Me.LZ_20bis6_SoFT = rKV(33)
-            Me.LZ_8Dez = rKV(34)
+            Me.LZ_NM = If(IsDBNull(rKV(32)), 0, rKV(32))
+            Me.LZ_20bis6_SoFT = If(IsDBNull(rKV(33)), 0, rKV(33))
+            Me.LZ_8Dez = If(IsDBNull(rKV(34)), 0, rKV(34))
             Me.LZ_Sa_NM_Beginn = If(IsDBNull(rKV(35)), New DateTime, rKV(35))
             Me.LZ_Sa_NM_Ende = If(IsDBNull(rKV(36)), New DateTime, rKV(36))
-            Me.LZ_Sa = rKV(37)
-            Me.LZ_4Sa_beforeChristmas = rKV(38)
+            Me.LZ_Sa = If(IsDBNull(rKV(37)), 0, rKV(37))
+            Me.LZ_4Sa_beforeChristmas = If(IsDBNull(rKV(38)), 0, rKV(38))
         End Set
     End Property
 
@@ -231,6 +230,7 @@ Public Class KVItem
         If (Not prv_IsLoaded) OrElse (prv_IsLoaded AndAlso intFirmaID <> prv_FirmaID) Then
             'only load again if not already loaded or set to other intFirmaID
             dtData = Query.KV.mdlQuery_KV.GetKVitems(intFirmaID)
+            prv_FirmaID = intFirmaID
         End If
         prv_IsLoaded = True
         ' Reassigning the same ID reruns the setter, so the cached row and fields come from the
