@@ -334,7 +334,7 @@ Public Class Mailview
     End Sub
     Private Sub dgMail_MouseMove(sender As Object, e As MouseEventArgs) Handles dgMail.MouseMove
         If e.Button = MouseButtons.Left Then
-            If dragBoxFromMouseDown <> Rectangle.Empty AndAlso dragBoxFromMouseDown.Contains(e.X, e.Y) Then
+            If dragBoxFromMouseDown <> Rectangle.Empty AndAlso Not dragBoxFromMouseDown.Contains(e.X, e.Y) Then
                 Dim Liste As New List(Of MailPreview)
                 For Each Row As DataGridViewRow In dgMail.SelectedRows
                     Liste.Add(Row.DataBoundItem)
@@ -364,6 +364,23 @@ Public Class Mailview
     Private Sub RefreshOnClientClosed(sender As Object, e As FormClosedEventArgs)
         ReloadMails()
     End Sub
+    Private ReadOnly EmptyCellImage As New Bitmap(1, 1)
+    Private ReadOnly StyledFonts As New Dictionary(Of Tuple(Of Font, FontStyle), Font)
+    Private Function GetStyledFont(baseFont As Font, style As FontStyle) As Font
+        Dim key = Tuple.Create(baseFont, style)
+        Dim styledFont As Font = Nothing
+        If Not StyledFonts.TryGetValue(key, styledFont) Then
+            styledFont = New Font(baseFont, style)
+            StyledFonts.Add(key, styledFont)
+        End If
+        Return styledFont
+    End Function
+    Private Sub Mailview_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        EmptyCellImage.Dispose()
+        For Each f As Font In StyledFonts.Values
+            f.Dispose()
+        Next
+    End Sub
     Private Sub dgMail_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgMail.CellFormatting
         If (e.ColumnIndex = -1 Or e.RowIndex = -1) Then Exit Sub
         Dim MailView As MailPreview = dgMail.Rows(e.RowIndex).DataBoundItem
@@ -372,7 +389,7 @@ Public Class Mailview
                 ' Sender UserId 0 is shown as the system sender, in italics.
                 If MailView.Sender.UserId = 0 Then
                     e.Value = "ApoTimer System"
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Italic)
+                    e.CellStyle.Font = GetStyledFont(e.CellStyle.Font, FontStyle.Italic)
                 End If
             Case cImportant.Index
                 If MailView.Important = True Then
@@ -380,12 +397,12 @@ Public Class Mailview
                 Else
                     ' A 1x1 bitmap is used instead of Nothing, because an image cell with no value
                     ' shows the grid's missing-image icon.
-                    e.Value = New Bitmap(1, 1)
+                    e.Value = EmptyCellImage
                 End If
         End Select
         ' Unread mails are shown in bold in every column, not only in the subject.
         If Not MailView.IsRead Then
-            e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Bold)
+            e.CellStyle.Font = GetStyledFont(e.CellStyle.Font, FontStyle.Bold)
         End If
     End Sub
     Private Sub dgMail_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgMail.CellMouseDown
@@ -466,7 +483,7 @@ Public Class Mailview
     End Sub
     Private Sub tscmdHide_Click(sender As Object, e As EventArgs) Handles tscmdHide.Click
         tstxtSearch.Text = ""
-        tsFilter.Visible = False
+        SearchbarVisible = False
         dgMail.Focus()
     End Sub
 #End Region
@@ -553,10 +570,9 @@ Public Class Mailview
         If tvFolders.SelectedNode?.Tag IsNot Nothing Then
             Dim currentFolder As mdlQuery_Mail.MailFolder = tvFolders.SelectedNode.Tag
             If ShowMessage.ShowMessage.ConfirmDelete($"Order '{currentFolder.Name}' wird permanent gelöscht!") = True Then
-                ' RowCount is the number of grid rows shown for this folder after the search
-                ' filter, not a separate count of its contents.
-                If dgMail.RowCount > 0 AndAlso
-                    ShowMessage.ShowMessage.Question($"Der Ordner '{currentFolder.Name}' ist NICHT leer!", $"Sollen die {dgMail.RowCount} Nachrichten ebenfalls gelöscht werden?", MessageButtons.YesNo, MessageDefaultButton.Button2, MessageImage.Exclamation) = DialogResult.No Then Exit Sub
+                ' MailList holds all mails loaded for this folder, before the search filter.
+                If MailList.Count > 0 AndAlso
+                    ShowMessage.ShowMessage.Question($"Der Ordner '{currentFolder.Name}' ist NICHT leer!", $"Sollen die {MailList.Count} Nachrichten ebenfalls gelöscht werden?", MessageButtons.YesNo, MessageDefaultButton.Button2, MessageImage.Exclamation) = DialogResult.No Then Exit Sub
                 DelFolder(currentFolder.Id)
                 ' The node is removed without a reload; the next selection change loads the mails.
                 tvFolders.Nodes.Remove(tvFolders.SelectedNode)
