@@ -131,6 +131,8 @@ Public Class MemberGroupSelector
                 Case = -1
                     'Neu eingeben
                     StartEdit(0)
+                    ' A real group selected by the dialog has already been handled by the nested call.
+                    If Me.SelectedValue IsNot Nothing AndAlso CInt(Me.SelectedValue) > 0 Then Exit Sub
                     Editable = False
                 Case = 0
                     prv_UIDs = Nothing
