@@ -71,12 +71,14 @@ Public Class MemberList
     Public Function SelectedUIDs() As List(Of Integer)
         SelectedUIDs = New List(Of Integer)
         For Each dr As DataRow In DataSource.Rows
+            If dr.RowState = DataRowState.Deleted Then Continue For
             SelectedUIDs.Add(CInt(dr.Item(0)))
         Next
     End Function
     Public Function SelectedUserNames() As List(Of String)
         SelectedUserNames = New List(Of String)
         For Each dr As DataRow In DataSource.Rows
+            If dr.RowState = DataRowState.Deleted Then Continue For
             SelectedUserNames.Add(dr.Item(2).ToString & " " & dr.Item(1).ToString)
         Next
     End Function
@@ -123,6 +125,7 @@ Public Class MemberList
             prv_UnsavedChanges = DiffTab IsNot Nothing AndAlso DiffTab.Rows.Count > 0
             RaiseEvent DataChanged(prv_UnsavedChanges)
         End If
+        frmDialog.Dispose()
         dgData.AutoResizeColumns()
     End Sub
 
