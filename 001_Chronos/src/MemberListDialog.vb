@@ -132,7 +132,7 @@ Public Class MemberListDialog
 
     Private Sub Update_RowCount()
         Dim selRows() As DataRow = prv_dtTemp.Select("checked = 1")
-        tslblCount.Text = (selRows.Count & " von " & prv_dtTemp.Rows.Count & " ausgewählt.")
+        tslblCount.Text = (selRows.Count & " von " & prv_dtTemp.Select("", "", DataViewRowState.CurrentRows).Length & " ausgewählt.")
     End Sub
 
     Private Sub miSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miSelectAll.Click
