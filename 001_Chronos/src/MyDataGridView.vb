@@ -82,6 +82,10 @@ Public Class MyDataGridView
     ''' colour ramp.
     ''' </summary>
     Protected Overrides Sub PaintBackground(ByVal graphics As Graphics, ByVal clipBounds As Rectangle, ByVal gridBounds As Rectangle)
+        If Not m_GradientBackground Then
+            MyBase.PaintBackground(graphics, clipBounds, gridBounds)
+            Return
+        End If
         Dim gradientBrush As LinearGradientBrush = New LinearGradientBrush(clipBounds, m_GradientStartColor, m_GradientEndColor, m_GradientOrientation)
         graphics.FillRectangle(gradientBrush, clipBounds)
         ' GDI+ brushes hold unmanaged resources, so the brush is released as soon as the fill is
