@@ -23,8 +23,9 @@ Public Module Obsidian
     ''' <returns></returns>
     Public Function CreateSaltBase64(ByVal hashAlgorithm As AlgorithmType) As String
         Dim salt As Byte() = New Byte((hashAlgorithm \ 8) - 1) {}
-        Dim prng As New RNGCryptoServiceProvider()
-        prng.GetNonZeroBytes(salt)
+        Using prng As New RNGCryptoServiceProvider()
+            prng.GetNonZeroBytes(salt)
+        End Using
         Return Convert.ToBase64String(salt)
     End Function
 
@@ -59,7 +60,10 @@ Public Module Obsidian
         plainTextWithSalt.AddRange(Encoding.UTF8.GetBytes(plainText))
         plainTextWithSalt.AddRange(Convert.FromBase64String(SaltBase64))
 
-        Dim hashBytes As Byte() = hash.ComputeHash(plainTextWithSalt.ToArray())
+        Dim hashBytes As Byte()
+        Using hash
+            hashBytes = hash.ComputeHash(plainTextWithSalt.ToArray())
+        End Using
         Return Convert.ToBase64String(hashBytes)
     End Function
 
