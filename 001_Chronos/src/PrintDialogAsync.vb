@@ -62,6 +62,7 @@ Friend Class PrintDialogAsync
                         previewDialog.PrintPreviewControl.Zoom = 1
 
                         previewDialog.ShowDialog(myparent)
+                        previewDialog.Dispose()
                     Case Printing.PrintRange.SomePages
                         printDlg.Document = printDlg.Document
                         printDlg.Document.Print()
