@@ -7,9 +7,11 @@ Public Class ProgressBarX
     'Increments Value by Step, if it reaches the maximum increase the maximum by Step
     Public Overloads Sub PerformStep()
 
-        If Value + [Step] < Maximum Then
+        If Value + ([Step] * 2) <= Maximum Then
             Value = Value + ([Step] * 2)
             Value = Value - ([Step])
+        ElseIf Value + [Step] < Maximum Then
+            Value = Value + [Step]
         ElseIf Value + [Step] = Maximum Then
             Maximum = Maximum + [Step]
             Value = Value + ([Step] * 2)
