@@ -369,14 +369,14 @@ Namespace Query.Deviation_Rep
 
                             RepId = Id
 
-                            ' MABestaetigt and ChefBestaetigt are cast directly here, so a NULL in
-                            ' either fails the row and ends up in the Catch below.
+                            ' A NULL MABestaetigt or ChefBestaetigt becomes 1900-01-01, the same
+                            ' "not confirmed" value SetDeviation_Rep turns into NULL.
                             ReturnList.Add(New Deviations.RepDeviation(Id,
                                                                        UID,
                                                          DirectCast(Dr.Item(enGetDeviationRepBetweenDates.Start), Date),
                                                          DirectCast(Dr.Item(enGetDeviationRepBetweenDates.[End]), Date),
-                                                         DirectCast(Dr.Item(enGetDeviationRepBetweenDates.MABestaetigt), Date),
-                                                         DirectCast(Dr.Item(enGetDeviationRepBetweenDates.ChefBestaetigt), Date),
+                                                         If(IsDBNull(Dr.Item(enGetDeviationRepBetweenDates.MABestaetigt)), New Date(1900, 1, 1), DirectCast(Dr.Item(enGetDeviationRepBetweenDates.MABestaetigt), Date)),
+                                                         If(IsDBNull(Dr.Item(enGetDeviationRepBetweenDates.ChefBestaetigt)), New Date(1900, 1, 1), DirectCast(Dr.Item(enGetDeviationRepBetweenDates.ChefBestaetigt), Date)),
                                                          Dr.Item(enGetDeviationRepBetweenDates.Kommentar).ToString,
                                                          DirectCast(Dr.Item(enGetDeviationRepBetweenDates.Status), Deviations.DeviationState),
                                                          DirectCast(Dr.Item(enGetDeviationRepBetweenDates.Repeat_Intervall), Integer)))
@@ -490,10 +490,9 @@ Namespace Query.Deviation_Rep
 
                         If Not _RepId = RepId Then
                             _RepId = RepId
-                            ' A NULL ChefBestaetigt becomes 1900-01-01, the same "not confirmed"
-                            ' value SetDeviation_Rep turns into NULL. MABestaetigt has no such
-                            ' mapping and must not be NULL.
-                            ReturnList.Add(New Deviations.RepDeviation(RepId, DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.MitarbeiterID), Integer), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Start), Date), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.[End]), Date), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.MABestaetigt), Date), If(IsDBNull(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.ChefBestaetigt)), New Date(1900, 1, 1), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.ChefBestaetigt), Date)), Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Kommentar).ToString(), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Status), Deviations.DeviationState), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Repeat_Intervall), Integer)))
+                            ' A NULL MABestaetigt or ChefBestaetigt becomes 1900-01-01, the same
+                            ' "not confirmed" value SetDeviation_Rep turns into NULL.
+                            ReturnList.Add(New Deviations.RepDeviation(RepId, DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.MitarbeiterID), Integer), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Start), Date), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.[End]), Date), If(IsDBNull(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.MABestaetigt)), New Date(1900, 1, 1), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.MABestaetigt), Date)), If(IsDBNull(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.ChefBestaetigt)), New Date(1900, 1, 1), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.ChefBestaetigt), Date)), Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Kommentar).ToString(), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Status), Deviations.DeviationState), DirectCast(Dr.Item(enGetDeviation_Rep_BetweenDatesCompany.Repeat_Intervall), Integer)))
                         End If
 
                         'Line
