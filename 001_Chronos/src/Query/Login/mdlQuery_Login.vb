@@ -143,7 +143,7 @@ WHERE id=@UserId
             Using dbc As New DBCommand(ClearOldPwdSql, Base_ModDB.Database.Connection)
 
                 dbc.AddParameter("@UserId", DBDataType.String, UserId)
-                Base_DBActions.ExecScalarAsync(dbc, intRes, Reflection.MethodBase.GetCurrentMethod.Name)
+                Base_DBActions.ExecNonQueryAsync(dbc, intRes, Reflection.MethodBase.GetCurrentMethod.Name)
 
             End Using
 
