@@ -305,7 +305,7 @@ UPDATE mail_folder SET SortOrder=@SortOrder WHERE id=@OtherFolderId;
             ' skips them.
             Dim Res = SetMail(intMailID, strTopic, strBody, iBodySize, intSenderMAID, intImportant, intReadOnly)
             If Res > 0 Then
-                SetMailReceivers(0, Res, MailReceivers.ToList)
+                If Not SetMailReceivers(0, Res, MailReceivers.ToList) Then Return -1
             End If
             Return Res
         End Function
@@ -340,6 +340,7 @@ UPDATE mail_folder SET SortOrder=@SortOrder WHERE id=@OtherFolderId;
             ' BodySize is the character count of the text (UTF-16 units), not its byte size. For
             ' example, "Hallo" gives 5.
             intRes = SetMail(intMailID, strTopic, strBody, CUInt(strBody.Length), intSenderMAID, intImportant, intReadOnly)
+            If intRes <= 0 Then Return -1
 
             '-------- Erfasse die Empfänger -------
             If Not SetMailReceivers(0, intRes, intReceivers) Then
