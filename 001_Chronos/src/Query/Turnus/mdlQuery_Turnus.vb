@@ -351,9 +351,8 @@ Module mdlQuery_Turnus
         End Using
 
         Dim retList As New List(Of TurnusItem)
-        ' Any failed conversion stops the loop at that row. The message is shown, and the items
-        ' already built are returned with no exception passed on, so a caller cannot tell a
-        ' partial list from a complete one.
+        ' Any failed conversion stops the loop at that row. The message is shown and the
+        ' exception is passed on to the caller, so no partial list is returned.
         Try
             If retDt.HasRows Then
                 Dim actId As Integer = 0
@@ -375,6 +374,7 @@ Module mdlQuery_Turnus
             End If
         Catch ex As Exception
             Base.ShowMessage.ShowMessage.Exception(ex, "Fehler beim Befüllen des Rückgabewertes von GetTurnusseBetweenDates.")
+            Throw
         End Try
 
         Return retList
@@ -678,15 +678,14 @@ Module mdlQuery_Turnus
             If retDt.HasRows Then
                 For Each row As DataRow In retDt.Rows
                     ' DirectCast needs the exact boxed type. A DBNull in either confirmation date
-                    ' (15, 16) or any other cast column makes this row throw, and the list ends at
-                    ' the previous row.
+                    ' (15, 16) or any other cast column makes this row throw.
                     retList.Add(New DeviationLine(DirectCast(row(0), Integer), DirectCast(row(1), Integer), CDec(row(4)), CDec(row(5)), CDec(row(6)), CDec(row(7)), DirectCast(row(2), Date), DirectCast(row(3), Date), jc.ById(DirectCast(row(8), Integer)), DirectCast(row(13), GrundID), DirectCast(row(14), Integer) = 1, DirectCast(row(15), Date), DirectCast(row(16), Date), row(18).ToString, DirectCast(row(17), DeviationState)))
                 Next
             End If
         Catch ex As Exception
-            ' Errors while filling are shown and swallowed. The caller gets the deviations read up
-            ' to that point.
+            ' Errors while filling are shown and then passed on to the caller.
             Base.ShowMessage.ShowMessage.Exception(ex, "Fehler beim Befüllen des Rückgabewertes von GetDeviationsBetweenDates.")
+            Throw
         End Try
 
         Return retList
@@ -754,12 +753,13 @@ Module mdlQuery_Turnus
             If retDt.HasRows Then
                 For Each row As DataRow In retDt.Rows
                     ' CDate and CType(CInt(...)) convert where the per-user variant unboxes
-                    ' directly. A DBNull in a date column still throws and shortens the list.
+                    ' directly. A DBNull in a date column still throws.
                     retList.Add(New DeviationLine(DirectCast(row(0), Integer), DirectCast(row(1), Integer), CDec(row(4)), CDec(row(5)), CDec(row(6)), CDec(row(7)), CDate(row(2)), CDate(row(3)), jc.ById(DirectCast(row(8), Integer)), CType(CInt(row(13)), GrundID), DirectCast(row(14), Integer) = 1, CDate(row(15)), CDate(row(16)), row(18).ToString, DirectCast(row(17), DeviationState)))
                 Next
             End If
         Catch ex As Exception
             Base.ShowMessage.ShowMessage.Exception(ex, "Fehler beim Befüllen des Rückgabewertes von GetDeviationsBetweenDatesCompany.")
+            Throw
         End Try
 
         Return retList
