@@ -139,7 +139,7 @@ Public Class RightsList
         ' The prefix match returns every descendant, not just the direct children. Only keys with
         ' exactly one more segment are attached here. For example, under "2" the key "2.1" (2
         ' segments) is added, and "2.1.3" (3 segments) is attached when recursing into "2.1".
-        Dim CHILDdsChild As DataTable = DataTable_SelectRows(dtLayout, "[key] LIKE '" & node.Tag.ToString & "%' AND [key] <> '" & node.Tag.ToString & "'")
+        Dim CHILDdsChild As DataTable = DataTable_SelectRows(dtLayout, "[key] LIKE '" & node.Tag.ToString & ".%' AND [key] <> '" & node.Tag.ToString & "'")
 
         If CHILDdsChild.Rows.Count > 0 Then
             For Each child As DataRow In CHILDdsChild.Rows
@@ -245,7 +245,13 @@ Public Class RightsList
         ' This restores the table's last accepted state, and the tree is then rebuilt from it.
         prv_dtData.RejectChanges()
 
-        RebindTreeView()
+        If Me.Enabled = False Then
+            Me.Enabled = True
+            RebindTreeView()
+            Me.Enabled = False
+        Else
+            RebindTreeView()
+        End If
 
         prv_UnsavedChanges = False
         RaiseEvent DataChanged(prv_UnsavedChanges)
