@@ -103,9 +103,12 @@ Public Class RoundedLabel
 
         'Draw background
         g.FillRoundedRectangle(b, 0, 0, Width - 1, Height, Radius)
+        b.Dispose()
 
         'Draw border
-        g.DrawRoundedRectangle(New Pen(ControlPaint.Light(SystemColors.InactiveBorder, 0.0F)), 0, 0, Width - 1, Height, Radius)
+        Using borderPen As New Pen(ControlPaint.Light(SystemColors.InactiveBorder, 0.0F))
+            g.DrawRoundedRectangle(borderPen, 0, 0, Width - 1, Height, Radius)
+        End Using
 
     End Sub
 
