@@ -27,6 +27,7 @@ Module Dormakaba
                         Threading.Thread.Sleep(1500)
                         If Not IO.File.Exists(strImportPath) Then Exit For
                     End If
+                    Dim intBereits As Integer = Buchungen.Count
                     Try
                         Using sr As New IO.StreamReader(strImportPath, Text.Encoding.UTF8)
                             While Not sr.EndOfStream
@@ -49,7 +50,7 @@ Module Dormakaba
                     End Try
                     ' A file without booking lines still reaches the delete below, so it is
                     ' removed.
-                    If Buchungen.Count > 0 Then
+                    If Buchungen.Count > intBereits Then
                         Dim dtFirma As DataTable = Query.Firma.GetFirma(CompanyID)
                         If dtFirma.HasRows Then
                             ' Column 15 of the company row holds the token. Without a token
@@ -60,7 +61,7 @@ Module Dormakaba
                                 Return False
                             Else
                                 Try
-                                    For Each buchung In Buchungen
+                                    For Each buchung In Buchungen.GetRange(intBereits, Buchungen.Count - intBereits)
                                         Query.Terminal.SetExtEchtzeitBuchung(FirmenToken, buchung.ExtUserID, buchung.DateTime, buchung.KoGe, Enums.GrundID.Anwesend)
                                     Next
                                 Catch ex As Exception
@@ -130,7 +131,7 @@ Module Dormakaba
             strOtputString.AppendLine(ExportRowTypes.PruefSatz.GetEnumDescription + "," + Now.ToString("yyyyMMddHHmmss00") + "," + (Counter + 1).ToString)
 
             Try
-                IO.File.WriteAllText(strExportPath, strOtputString.ToString, Text.Encoding.UTF8)
+                IO.File.WriteAllText(strExportPath, strOtputString.ToString, Text.Encoding.GetEncoding(28591))
                 ' Opens the written file for inspection only when a debugger is attached.
                 If Debugger.IsAttached Then Process.Start(strExportPath)
                 ShowMessage.Information(Counter.ToString + " Mitarbeiter erfolgreich exportiert/aktualisiert.")
