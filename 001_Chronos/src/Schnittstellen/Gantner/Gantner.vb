@@ -17,6 +17,7 @@ Public Module Gantner
             Else
                 Dim Buchungen As New List(Of Buchung)
                 For x% = 0 To 1 'Doppelter Vorgang, um zu gewährleisten, dass keine Datei übersehen wurde (passiert sehr selten)
+                    Dim Bereits As Integer = Buchungen.Count
                     If x% = 1 Then
                         Threading.Thread.Sleep(1500)
                         If Not IO.File.Exists(strImportPath) Then Exit For
@@ -39,7 +40,7 @@ Public Module Gantner
                         Return False
                     End Try
 
-                    If Buchungen.Count > 0 Then
+                    If Buchungen.Count > Bereits Then
                         Dim dtFirma As DataTable = Query.Firma.GetFirma(CompanyID)
                         If dtFirma.HasRows Then
                             Dim FirmenToken As String = dtFirma.Rows(0)(15).ToString
@@ -48,7 +49,7 @@ Public Module Gantner
                                 Return False
                             Else
                                 Try
-                                    For Each buchung In Buchungen
+                                    For Each buchung In Buchungen.GetRange(Bereits, Buchungen.Count - Bereits)
                                         ' This file carries no direction code, so every booking
                                         ' gets KoGe unbekannt.
                                         Query.Terminal.SetExtEchtzeitBuchung(FirmenToken, buchung.ExtUserID, buchung.DateTime, Query.Terminal.KoGe.unbekannt, Enums.GrundID.Anwesend)
