@@ -320,8 +320,9 @@ Namespace Settings
 		''' </summary>
 		Default Public Property FunctionFilter(FirmaID As Integer) As String
 			Get
-				TryGetString("Dienstplan\FunctionFilter_" & FirmaID, prv_FunctionFilter)
-				Return prv_FunctionFilter
+				Dim sFilter As String = prv_FunctionFilter
+				TryGetString("Dienstplan\FunctionFilter_" & FirmaID, sFilter)
+				Return sFilter
 			End Get
 			Set(ByVal value As String)
 				' value.ToString throws on Nothing, so callers clear the filter with String.Empty.
@@ -336,8 +337,9 @@ Namespace Settings
 		''' </summary>
 		Public Property DepartmentFilter(FirmaID As Integer) As String
 			Get
-				TryGetString("Dienstplan\DepartmentFilter_" & FirmaID, prv_DepartmentFilter)
-				Return prv_DepartmentFilter
+				Dim sFilter As String = prv_DepartmentFilter
+				TryGetString("Dienstplan\DepartmentFilter_" & FirmaID, sFilter)
+				Return sFilter
 			End Get
 			Set(ByVal value As String)
 				SetValue("Dienstplan\DepartmentFilter_" & FirmaID, value.ToString)
@@ -392,8 +394,9 @@ Namespace Settings
 		''' </summary>
 		Public Property GroupFilter(CompanyID As Integer) As Integer
 			Get
-				TryGetInteger("Dienstplan\GroupFilter_" & CompanyID.ToString, prv_GroupFilter)
-				Return prv_GroupFilter
+				Dim iFilter As Integer = prv_GroupFilter
+				TryGetInteger("Dienstplan\GroupFilter_" & CompanyID.ToString, iFilter)
+				Return iFilter
 			End Get
 			Set(ByVal value As Integer)
 				SetValue("Dienstplan\GroupFilter_" & CompanyID.ToString, value.ToString)
@@ -554,7 +557,7 @@ Namespace Settings
 		Private prv_ShowVacationsOnly As Boolean = True
 		Public Property ShowVacationsOnly As Boolean
 			Get
-				Dim bShowVacationsOnly As Boolean
+				Dim bShowVacationsOnly As Boolean = prv_ShowVacationsOnly
 				TryGetBoolean("Urlaubsplan\ShowVacationsOnly", bShowVacationsOnly)
 
 				Return bShowVacationsOnly
@@ -872,8 +875,9 @@ Namespace Settings
 		''' </summary>
 		Default Public Property FunctionsIgnoredFilter(FirmaID As Integer) As String
 			Get
-				TryGetString("Mitarbeiter\FunctionsIgnoredFilter_" & FirmaID, prv_FunctionsIgnoredFilter)
-				Return prv_FunctionsIgnoredFilter
+				Dim sFilter As String = prv_FunctionsIgnoredFilter
+				TryGetString("Mitarbeiter\FunctionsIgnoredFilter_" & FirmaID, sFilter)
+				Return sFilter
 			End Get
 			Set(ByVal value As String)
 				SetValue("Mitarbeiter\FunctionsIgnoredFilter_" & FirmaID, value.ToString)
@@ -886,8 +890,9 @@ Namespace Settings
 		''' </summary>
 		Public Property DepartmentsIgnoredFilter(FirmaID As Integer) As String
 			Get
-				TryGetString("Mitarbeiter\DepartmentsIgnoredFilter_" & FirmaID, prv_DepartmentsIgnoredFilter)
-				Return prv_DepartmentsIgnoredFilter
+				Dim sFilter As String = prv_DepartmentsIgnoredFilter
+				TryGetString("Mitarbeiter\DepartmentsIgnoredFilter_" & FirmaID, sFilter)
+				Return sFilter
 			End Get
 			Set(ByVal value As String)
 				SetValue("Mitarbeiter\DepartmentsIgnoredFilter_" & FirmaID, value.ToString)
