@@ -1,5 +1,7 @@
 Imports Chronos.Query.DienstplanV3
 Imports Base.Zensavan
+Imports System.Collections.Generic
+Imports System.Linq
 
 Namespace TimePlanner.Data
 
@@ -125,22 +127,27 @@ Public Class Company
     ''' <param name="UID">The UID of the member to get data for</param>
     Public Function GetData(ByVal UID As Integer) As Member
         Dim sw As New StopWatch : sw.Start()
-        ' The member is added to Members before any check, so it stays in the collection even when
-        ' Nothing is returned below.
-        Dim mMember As Member = Me.Members.CreateIfNotExists(UID)
-
         Dim dtTurnus As DataTable = mdlQuery_DienstplanV3.GetTurnusByUID(UID, StartDate, EndDate)
-        ' With no shift pattern rows in the range, nothing is returned and the other tables are
-        ' not queried.
+        ' With no shift pattern rows in the range, nothing is returned, no member is added and the
+        ' other tables are not queried.
         If dtTurnus.Rows.Count = 0 Then Return Nothing
 
-        mMember.IsForeigner = True              'Wird als nicht zum Unternehmen gehöriger gekennzeichnet
+        Dim lTurnus As New List(Of TurnusItem)
         For Each tData As DataRow In dtTurnus.Rows
-            Dim pTurnus As New TurnusItem(tData(0), tData(1), tData(2), tData(3), tData(4), tData(6), tData(7))
-            mMember.Turnus.Add(pTurnus)
+            lTurnus.Add(New TurnusItem(tData(0), tData(1), tData(2), tData(3), tData(4), tData(6), tData(7)))
         Next
 
-        If mMember.Turnus.First.Begin > EndDate Then Return Nothing 'Er ist ab diesem Zeitraum nicht mehr da!
+        If lTurnus(0).Begin > EndDate Then Return Nothing 'Er ist ab diesem Zeitraum nicht mehr da!
+
+        ' The member is only added to Members when it will be returned. A UID that already has
+        ' shift pattern rows is returned as it was loaded.
+        Dim mMember As Member = Me.Members.CreateIfNotExists(UID)
+        If mMember.Turnus.Any() Then Return mMember
+
+        mMember.IsForeigner = True              'Wird als nicht zum Unternehmen gehöriger gekennzeichnet
+        For Each pTurnus As TurnusItem In lTurnus
+            mMember.Turnus.Add(pTurnus)
+        Next
 
         'Abwesenheiten
         Dim dtAbsence As DataTable = mdlQuery_DienstplanV3.GetAbsenceByUID(UID, StartDate, EndDate)
@@ -167,8 +174,7 @@ Public Class Company
             mMember.RepDeviations.Add(pDevRep)
         Next
         sw.Stop()
-        ' If the UID was already loaded, its rows are appended to the lists it already had, so
-        ' calling this twice duplicates entries.
+        ' A UID that was already loaded is returned above without appending its rows again.
         Return mMember
     End Function
 End Class
