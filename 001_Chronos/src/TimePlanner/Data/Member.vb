@@ -65,7 +65,7 @@ Public Class MemberCollection
         If Not item Is Nothing Then
             MyBase.Remove(item)
             If Not prv_Company Is Nothing Then
-                item.Company = prv_Company
+                item.Company = Nothing
             End If
         End If
     End Sub
