@@ -36,9 +36,9 @@ Public Class TurnusItem
 #End Region
 
     Public Sub New(ByVal iUID As Integer, ByVal dDay As Date, ByVal tBeginn As TimeSpan, ByVal tEnd As TimeSpan, ByVal iJobID As Integer, ByVal tDay2412 As TimeSpan, ByVal tDay3112 As TimeSpan)
-        ' Begin and end both use dDay, so an end time earlier than the begin time is not moved to
+        ' Begin and end both use dDay; an end time earlier than the begin time is moved to
         ' the next day.
-        MyBase.New(iUID, New Date(dDay.Year, dDay.Month, dDay.Day, tBeginn.Hours, tBeginn.Minutes, tBeginn.Seconds), New Date(dDay.Year, dDay.Month, dDay.Day, tEnd.Hours, tEnd.Minutes, tEnd.Seconds), iJobID, Enums.GrundID.KeineAbwesenheit)
+        MyBase.New(iUID, New Date(dDay.Year, dDay.Month, dDay.Day, tBeginn.Hours, tBeginn.Minutes, tBeginn.Seconds), New Date(dDay.Year, dDay.Month, dDay.Day, tEnd.Hours, tEnd.Minutes, tEnd.Seconds).AddDays(If(tEnd < tBeginn, 1, 0)), iJobID, Enums.GrundID.KeineAbwesenheit)
         prv_Day2412 = tDay2412
         prv_Day3112 = tDay3112
 
