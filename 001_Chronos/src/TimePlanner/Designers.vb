@@ -176,7 +176,7 @@ Namespace TimePlanner
 			End Get
 			Set(ByVal value As TimePlannerMode)
 				_datesIntervalMode = value
-				' Row bounds and Height are recomputed here and nowhere else; changing a header
+				' Row bounds and Height are recomputed here and in the constructor; changing a header
 				' font afterwards does not resize the header until the mode is set again.
 				AutoResizeHeaderHeight()
 				Invalidate()
@@ -200,14 +200,15 @@ Namespace TimePlanner
 			SetStyle(ControlStyles.Selectable, True)
 			SetStyle(ControlStyles.AllPaintingInWmPaint, True)
 			SetStyle(ControlStyles.UserPaint, True)
+			AutoResizeHeaderHeight()
 		End Sub
 
 		Public Sub AutoResizeHeaderHeight()
 			' Row 0 (dates or week labels) is as tall as the dates font, and row 1 is 1.5 times
 			' the time-units font; the control height is their sum. With font heights 14 and 14
 			' that is 14 + 21 = 35. DrawHeader reads rows 0 and 1, so this must have run before
-			' the first paint. It is only called from the DatesIntervalMode setter, and only Daily
-			' and Weekly add row 1.
+			' the first paint. It is called from the constructor and the DatesIntervalMode setter,
+			' and only Daily and Weekly add row 1.
 			_HeaderRowBounds.Clear()
 			Dim headerTop As Integer
 			Dim headerHeight As Integer
@@ -258,14 +259,14 @@ Namespace TimePlanner
 			Me.FillBackground(graphics, New HeaderRow(0, Me.Height), Me.BackColor)
 			' The first fill gives everything right of the margin BackColor; only row 1 is then
 			' overlaid with HeaderFillColor, so row 0 keeps BackColor.
-			Me.FillBackground(graphics, _HeaderRowBounds(1), _headerFillColor)
+			If _HeaderRowBounds.Count > 1 Then Me.FillBackground(graphics, _HeaderRowBounds(1), _headerFillColor)
 
 			'Horizontale Trennungslinien Zeichnen
 			' aber nur die oberen. Die unteren werden in DrawLeftMargin gezeichnet
 			Using pen As New Pen(BorderColor)
 				' _RowRount is fixed at 2 to match the two rows built in AutoResizeHeaderHeight,
 				' so this draws just the line at the top of row 1.
-				For i As Integer = 1 To _RowRount - 1
+				For i As Integer = 1 To Math.Min(_RowRount, _HeaderRowBounds.Count) - 1
 					graphics.DrawLine(pen, New Point(_leftMargin, _HeaderRowBounds(i).Top), New Point(Me.Width, _HeaderRowBounds(i).Top))
 				Next
 				'unterste linie in der Headerfarbe zeichnen.
@@ -273,10 +274,8 @@ Namespace TimePlanner
 			End Using
 
 			For i As Integer = 0 To _dayCount - 1
-				Using brush As Brush = New SolidBrush(Color.Black)
+				Using brush As Brush = New SolidBrush(Color.Black), strFormT As New StringFormat, strFormUL As New StringFormat
 					Dim dateString As String = String.Empty
-					Dim strFormT As New StringFormat
-					Dim strFormUL As New StringFormat
 					Dim rect As Rectangle = Nothing
 
 					'Textausrichtung
