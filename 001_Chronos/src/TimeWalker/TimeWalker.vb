@@ -337,12 +337,12 @@ Namespace TimeWalker
                                     Dim KR As KVResult = kvi.CheckForLZ(StartIstZeit, EndIstZeit, False, False)
                                     SollSum += KR.SZ
                                     If Not turn.ExcludeLZ Then SollSum += KR.LZ50 + KR.LZ75 + KR.LZ100
-                                    ' Reassigned for every line, so the day's difference is the
-                                    ' surcharge of its last line only. For example, one line with
+                                    ' Added up over every line, so the day's difference is the
+                                    ' surcharge of all its lines. For example, one line with
                                     ' SZ 8.00 and surcharges 1.50 gives SollSum 8.00 (ExcludeLZ
                                     ' drops the surcharges) and DeltaSum 9.50, so +1.50 goes to
                                     ' TurnusSum.
-                                    If Reason = DiffReason.Turnus_ExcludeLZ Then DeltaSum = SollSum + KR.LZ50 + KR.LZ75 + KR.LZ100
+                                    If Reason = DiffReason.Turnus_ExcludeLZ Then DeltaSum += KR.SZ + KR.LZ50 + KR.LZ75 + KR.LZ100
                                 Next
                             End If
                         End If
