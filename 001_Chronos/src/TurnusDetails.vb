@@ -204,7 +204,7 @@ Public Class TurnusDetails
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As System.Windows.Forms.Keys) As Boolean
         ' Return and Tab move to the next cell while the grid or the job combo box has the focus.
-        If (keyData = Keys.Return Or keyData = Keys.Tab) AndAlso (dgTurnusdetails.Focused Or dgTurnusdetails.CurrentCell.IsInEditMode Or cbTaetigkeit.Focused) Then
+        If (keyData = Keys.Return OrElse keyData = Keys.Tab) AndAlso (dgTurnusdetails.Focused OrElse (dgTurnusdetails.CurrentCell IsNot Nothing AndAlso dgTurnusdetails.CurrentCell.IsInEditMode) OrElse cbTaetigkeit.Focused) Then
             dgTurnusdetails.FocusNextCell(7)
 
             ' Rückgabe muss True sein, damit beim Drücken der "Tab" keine Systemsounds erzeugt werden !!!
