@@ -887,17 +887,17 @@ Namespace Vacation
                 Zensavan.WriteLine("*** writing year " & Me.Begin_UJ.Year.ToString, Zensavan.LineTypes.Info)
                 Zensavan.AddTabPrefix()
 
+                ' Future years are not written but still count as success.
+                If Me.Begin_UJ > Now.Date Then
+                    Zensavan.WriteLine($"Das zu speichernde Jahr ({Me.Begin_UJ} - {Me.End_UJ}) ist in der Zukunft und wird nicht gespeichert. ", Zensavan.LineTypes.Info)
+                    Return True
+                End If
+
                 ' Existing bookings in the period are flagged first and the still-flagged ones are
                 ' deleted at the end, so the bookings written in between replace them.
                 If Not SetVacLinesInEditmode(Me.Parent.UID, Me.Begin_UJ, Me.End_UJ) = True Then
                     ShowMessage.Information("Setzen des Editflags bei Urlaubsbuchungen im Zeitraum " & Me.Begin_UJ.ToShortDateString & " - " & Me.End_UJ.ToShortDateString & " fehlgeschlagen.", MessageImage.Error)
                     Return False
-                End If
-
-                ' Future years are not written but still count as success.
-                If Me.Begin_UJ > Now.Date Then
-                    Zensavan.WriteLine($"Das zu speichernde Jahr ({Me.Begin_UJ} - {Me.End_UJ}) ist in der Zukunft und wird nicht gespeichert. ", Zensavan.LineTypes.Info)
-                    Return True
                 End If
 
                 For Each Turnusitem In Me.TurnusItems
