@@ -20,8 +20,8 @@ Public Class Job
 
         item.MinAnzMode = r(5)
         item.MinAnz = r(6)
-        item.MinAnzAdvancedFrom = If(r(7) Is Nothing, Nothing, CType(r(7), TimeSpan))
-        item.MinAnzAdvancedTo = If(r(8) Is Nothing, Nothing, CType(r(8), TimeSpan))
+        item.MinAnzAdvancedFrom = If(IsDBNull(r(7)), Nothing, CType(r(7), TimeSpan))
+        item.MinAnzAdvancedTo = If(IsDBNull(r(8)), Nothing, CType(r(8), TimeSpan))
         item.MinAnzAdvanced = r(9).ToString
 
         ' The colour is read as a 32-bit ARGB integer, the same form Save writes with ToArgb. For
@@ -31,6 +31,7 @@ Public Class Job
         item.Visible = (CInt(r(12)) = 1)
         item.Bereitschaft = (CInt(r(13)) = 1)
         item.Allin = (CInt(r(14)) = 1)
+        item.PayoutLZ = (CInt(r(15)) = 1)
         item.IgnoreOverlap = (CInt(r(16)) = 1)
         item.Turnus1 = (CInt(r(17)) = 1)
         item.ShowKurzInPlaner = (CInt(r(18)) = 1)
