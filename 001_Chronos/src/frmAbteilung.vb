@@ -152,7 +152,7 @@ Public Class frmAbteilung
                             If dr.RowState = DataRowState.Added Then 'Neuer Datensatz
                                 If CInt(dr.Item(3)) = 0 Then
                                     Dim NewColor As Color
-                                    Dim rnd As New System.Random()
+                                    Static rnd As New System.Random()
                                     ' Alpha 255 keeps the value nonzero, e.g. R10 G20 B30 gives
                                     ' &HFF0A141E = -16116706.
                                     NewColor = Color.FromArgb(255, rnd.Next(0, 255), rnd.Next(0, 255), rnd.Next(0, 255))
@@ -222,8 +222,8 @@ Public Class frmAbteilung
 
                     Me.tscmdSave.Enabled = True
 
-                    If dgAbteilung.CurrentRow IsNot Nothing Then
-                        prv_dtData.Rows(dgAbteilung.CurrentRow.Index).EndEdit()
+                    If dgAbteilung.CurrentRow IsNot Nothing AndAlso TypeOf dgAbteilung.CurrentRow.DataBoundItem Is DataRowView Then
+                        DirectCast(dgAbteilung.CurrentRow.DataBoundItem, DataRowView).EndEdit()
                     End If
                 End If
         End Select
