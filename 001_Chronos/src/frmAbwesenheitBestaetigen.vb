@@ -92,6 +92,7 @@ Public Class frmAbwesenheitBestaetigen
 
             'ATFormReloading = True setzen, um gegenseitiges laden von Daten zu unterbinden
             ATFormReloading = True
+            Try
 
             tscmdRefresh.Enabled = False
 
@@ -141,10 +142,12 @@ Public Class frmAbwesenheitBestaetigen
             ' act on.
             If MDIParent.tsmiNewRequestsAbsence.Available Then MDIParent.tsmiNewRequestsAbsence.Value = dgVacBestaetigen.RowCount
 
+            Finally
             tscmdRefresh.Enabled = True
 
             'ATFormReloading setzen, das die Daten nun wieder in jedem Fall, auf Änderung reagiert
             ATFormReloading = False
+            End Try
         End Using
     End Sub
 
@@ -272,6 +275,9 @@ Public Class frmAbwesenheitBestaetigen
                     Else
                         Exit Sub 'Falls der Chef nicht auf Ok geklickt hat
                     End If
+
+                    'neuer Kommentar in dgv übernehmen
+                    dgVacBestaetigen.CurrentRow.Cells(enDG.Kommentar).Value = Kommentar
                 End If
 
                 'Änderungen speichern.
