@@ -38,7 +38,7 @@ Public Class frmAbwesenheitskontenliste
          tscmdRefresh.Enabled = Not value
          ' Printing starts disabled in the designer and becomes available only after the first
          ' reload has finished.
-         tscmdPrint.Enabled = Not value
+         tscmdPrint.Enabled = Not value AndAlso Not prv_PrintDialogOpen
          tsdpMonth.Enabled = Not value
          cmdKWBack.Enabled = Not value
          cmdKWForward.Enabled = Not value
@@ -46,6 +46,7 @@ Public Class frmAbwesenheitskontenliste
       End Set
    End Property
    Private prv_IsBusy As Boolean
+   Private prv_PrintDialogOpen As Boolean
 #End Region
 #Region "Load Früh"
    Private Sub frmAbwesenheitskontenliste_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -72,6 +73,7 @@ Public Class frmAbwesenheitskontenliste
          '
          ' Sperren
          IsBusy = True
+         Try
          '
          ' Scrollposition merken
          Using New RememberDGRow(dgDaten)
@@ -105,14 +107,14 @@ Public Class frmAbwesenheitskontenliste
                   mitarbeitervalues = New Dictionary(Of String, Double)
                   dicKonten.Add(MaID, mitarbeitervalues)
                   '
-                  Dim dtEin As Date? = If(IsDBNull(r(3)), Nothing, CDate(r(3)))
+                  Dim dtEin As Date? = If(IsDBNull(r(3)), CType(Nothing, Date?), CDate(r(3)))
                   ' 1/1/1900 is treated like an empty date. A null date compares as Nothing here,
                   ' so it stays null.
                   If dtEin = #1/1/1900# Then
                      dtEin = Nothing
                   End If
                   '
-                  Dim dtAus As Date? = If(IsDBNull(r(4)), Nothing, CDate(r(4)))
+                  Dim dtAus As Date? = If(IsDBNull(r(4)), CType(Nothing, Date?), CDate(r(4)))
                   If dtAus = #1/1/1900# Then
                      dtAus = Nothing
                   End If
@@ -160,7 +162,9 @@ Public Class frmAbwesenheitskontenliste
             '
          End Using
          '
-         IsBusy = False
+         Finally
+            IsBusy = False
+         End Try
       End Using
    End Sub
    Private Sub tsdpDate_DateChanged(sender As Object, e As EventArgs)
@@ -174,12 +178,14 @@ Public Class frmAbwesenheitskontenliste
       ' The button stays disabled until the dialog closes, so only one print dialog is open at a
       ' time.
       tscmdPrint.Enabled = False
+      prv_PrintDialogOpen = True
       ' Den Drucken - Dialog anzeigen
       PrinterAsync.ShowPrintDialogAsync()
    End Sub
    Private WithEvents PrinterAsync As New PrintDialogAsync(Me)
    Private Sub PrinterAsync_PrintDialogClosed() Handles PrinterAsync.PrintDialogClosed
-      tscmdPrint.Enabled = True
+      prv_PrintDialogOpen = False
+      tscmdPrint.Enabled = Not IsBusy
    End Sub
    Private gpReport As GridPrinter
    Private PrintFont As New Font("Verdana", 8)
