@@ -47,10 +47,11 @@ Public Class frmBezahltePausen
         txtBeginn.Text = Settings.Settings.Companys(CompanyId).BezahltePauseBeginn
         txtEnde.Text = Settings.Settings.Companys(CompanyId).BezahltePauseEnde
 
-        cbTaetigkeit.SelectedValue = Settings.Settings.Companys(CompanyId).BezahltePauseTaetigkeitId
+        Dim savedTaetigkeitId = Settings.Settings.Companys(CompanyId).BezahltePauseTaetigkeitId
         nudMaxMinutes.Value = Settings.Settings.Companys(CompanyId).BezahltePauseMaxMinutes
 
         FillCB.mdlMySQL.Taetigkeit(cbTaetigkeit, CompanyId, False)
+        cbTaetigkeit.SelectedValue = savedTaetigkeitId
         cgbSettings.Collapsed = True
     End Sub
 
@@ -78,6 +79,7 @@ Public Class frmBezahltePausen
             ' While this flag is set, the change handlers ignore events, so setting controls
             ' during a reload cannot start another reload.
             ATFormReloading = True
+            Try
 
             tscmdRefresh.Enabled = False
             tscmdPrint.Enabled = False
@@ -203,6 +205,7 @@ Public Class frmBezahltePausen
                 End If
             End Using
 
+            Finally
             cmdKWBack.Enabled = True
             cmdKWForward.Enabled = True
             tscmdPrint.Enabled = True
@@ -213,6 +216,7 @@ Public Class frmBezahltePausen
             tsdpMonth.Enabled = True
 
             ATFormReloading = False
+            End Try
         End Using
     End Sub
 
@@ -307,7 +311,7 @@ Public Class frmBezahltePausen
         ' Ignored while a reload sets the text.
         If ATFormReloading Then Exit Sub
 
-        If txtBeginn.Text <> txtBeginn.Text.ToTimeShort Then
+        If txtBeginn.Text <> txtBeginn.Text.ToTimeShort OrElse txtBeginn.Text <> Settings.Settings.Companys(CompanyId).BezahltePauseBeginn Then
             txtBeginn.Text = txtBeginn.Text.ToTimeShort
             If Not e.Cancel Then Settings.Settings.Companys(CompanyId).BezahltePauseBeginn = txtBeginn.Text
             ReloadForm()
@@ -321,7 +325,7 @@ Public Class frmBezahltePausen
     Private Sub txtEnde_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtEnde.Validating
         If ATFormReloading Then Exit Sub
 
-        If txtEnde.Text <> txtEnde.Text.ToTimeShort Then
+        If txtEnde.Text <> txtEnde.Text.ToTimeShort OrElse txtEnde.Text <> Settings.Settings.Companys(CompanyId).BezahltePauseEnde Then
             txtEnde.Text = txtEnde.Text.ToTimeShort
             If Not e.Cancel Then Settings.Settings.Companys(CompanyId).BezahltePauseEnde = txtEnde.Text
             ReloadForm()
