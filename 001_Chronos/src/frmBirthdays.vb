@@ -36,6 +36,7 @@ Public Class frmBirthdays
         If Not ATFormReloading Then
             Using New WaitCursor
                 ATFormReloading = True
+                Try
 
                 ' Print and refresh stay disabled until the grid is filled again.
                 tscmdRefresh.Enabled = False
@@ -59,9 +60,11 @@ Public Class frmBirthdays
                     .AutoResizeColumns()
                 End With
 
+                Finally
                 tscmdPrint.Enabled = True
                 tscmdRefresh.Enabled = True
                 ATFormReloading = False
+                End Try
             End Using
         End If
     End Sub
