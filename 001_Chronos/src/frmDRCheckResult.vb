@@ -67,7 +67,7 @@ Public Class frmDRCheckResult
 
         ' Counting happens before the filter check, so the status bar totals include hidden
         ' message types.
-        For Each msg As DRMessage In Messages
+        For Each msg As DRMessage In If(Messages, New List(Of DRMessage))
             Dim img As Image = Nothing
             Select Case msg.Type
                 Case DRMessageType.Information
