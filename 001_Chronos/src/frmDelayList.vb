@@ -30,15 +30,16 @@ Public Class frmDelayList
             tscmdRefresh.Enabled = False
             tscmdPrint.Enabled = False
             tsdpsDate.Enabled = False
-
-            With dgData
-                .DataSource = GetDelayList(Me.CompanyId, tsdpsDate.Selector.Start, tsdpsDate.Selector.End)
-                .AutoResizeColumns()
-            End With
-
-            tscmdPrint.Enabled = True
-            tscmdRefresh.Enabled = True
-            tsdpsDate.Enabled = True
+            Try
+                With dgData
+                    .DataSource = GetDelayList(Me.CompanyId, tsdpsDate.Selector.Start, tsdpsDate.Selector.End)
+                    .AutoResizeColumns()
+                End With
+            Finally
+                tscmdPrint.Enabled = True
+                tscmdRefresh.Enabled = True
+                tsdpsDate.Enabled = True
+            End Try
         End Using
     End Sub
 
