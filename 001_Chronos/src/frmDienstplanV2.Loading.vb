@@ -531,8 +531,6 @@ Partial Public Class frmDienstplanV2
 
                 If PresentationMode Then dgDienstplan.ClearSelection()
 
-                pDienstplan.ResumeDrawing()
-
                 ResizeDienstplanHeight()
             End Using
 
@@ -551,6 +549,8 @@ Partial Public Class frmDienstplanV2
                 cmdDisplayKWBack.Enabled = True
                 cbUnit.Enabled = True
                 tsdpPeriod.Enabled = True
+
+                pDienstplan.ResumeDrawing()
 
                 picAtLoading.Visible = False
                 mipbState.Visible = False
