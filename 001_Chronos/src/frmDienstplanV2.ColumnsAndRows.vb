@@ -188,8 +188,7 @@ Partial Public Class frmDienstplanV2
                         .HeaderCell.Style.BackColor = curColor
                         .HeaderText = iDay.ToString.PadLeft(2, "0"c)
                         For Each x In DayNoon
-                            If iDay = x Then .HeaderCell.Style.ForeColor = Drawing.Color.Red
-                            Exit For
+                            If iDay = x Then .HeaderCell.Style.ForeColor = Drawing.Color.Red : Exit For
                         Next
 
                         'Für Spalten der Zeitleise
@@ -425,7 +424,7 @@ Partial Public Class frmDienstplanV2
                 'NS Zellen ändern
                 If HeaderInfo.Label.BackColor = Drawing.Color.Blue Then
                     HeaderInfo.Label.Image = HeaderInfo.Label.Image.BackgroundGradient(New Drawing.Point(HeaderInfo.Label.Size.Width, HeaderInfo.Label.Size.Height), Drawing.Color.Blue, Drawing.Color.LightBlue)
-                Else
+                ElseIf HeaderInfo.Label.BackColor = Drawing.Color.LightBlue Then
                     HeaderInfo.Label.Image = HeaderInfo.Label.Image.BackgroundGradient(New Drawing.Point(HeaderInfo.Label.Size.Width, HeaderInfo.Label.Size.Height), Drawing.Color.LightBlue, Drawing.Color.White)
                 End If
             End If
