@@ -173,7 +173,7 @@ Partial Public Class frmDienstplanV2
                         If S.MinAnzMode = MinAnzMode.Personaldata Then
                             ' With no sales in the hour, nothing is required.
                             salesCount = GetSalesPerHour(currentDate)
-                            If salesCount > 0 Then
+                            If salesCount > 0 AndAlso minCount <> 0 Then
                                 ' In Personaldata mode the configured minimum is used as sales per
                                 ' person. The required staff is the hourly sales divided by it,
                                 ' rounded up. Example: 25 sales and 10 gives 3.
