@@ -129,6 +129,7 @@ Partial Public Class frmDienstplanV2
                         IsHoliday = (CurrDate.GetFeiertag.Length > 0)
                     End If
                     CurrCS.CellPaintType = CellSettings.CellPaintTypes.Empty
+                    CurrCS.DeviationHourType = CellSettings.DeviationTypes.None
 
                     If Not IsHoliday Then
                         For Each TurnusItem As TurnusItem In uData.Turnus
