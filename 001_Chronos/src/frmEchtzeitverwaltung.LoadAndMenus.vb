@@ -411,15 +411,16 @@ Partial Public Class frmEchtzeitverwaltung
     End Sub
 
     Public Function ZeitterminalEditDialog(UserId As Integer, username As String, CurrentDate As Date) As DialogResult
-        Dim myItem As New frmZeitterminalEdit(UserId, CompanyId) With {
+        Using myItem As New frmZeitterminalEdit(UserId, CompanyId) With {
             .Today = CurrentDate,
             .Username = username
         }
-        ' The modal dialog closes itself after saving, so its result can be evaluated right away.
-        myItem.mickCloseOnSave.Checked = True
+            ' The modal dialog closes itself after saving, so its result can be evaluated right away.
+            myItem.mickCloseOnSave.Checked = True
 
-        ' Modal, unlike OpenTagBearbeiten, which opens a non-modal MDI child.
-        Return myItem.ShowDialog
+            ' Modal, unlike OpenTagBearbeiten, which opens a non-modal MDI child.
+            Return myItem.ShowDialog
+        End Using
     End Function
 
 #Region "Taetigkeit"
