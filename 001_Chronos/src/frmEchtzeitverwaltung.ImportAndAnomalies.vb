@@ -199,6 +199,7 @@ Partial Public Class frmEchtzeitverwaltung
                                 If SetISTZeit_Manually_Dto_AutomPause.Save Then
 
                                 Else
+                                    blnStopOnError = True
                                     Exit For
 
                                 End If
@@ -210,6 +211,7 @@ Partial Public Class frmEchtzeitverwaltung
                             MyImport.DelEchtzeitBuchungen(Status.Import.imp_ok)
                             myList.Add(MyImport)
                         Else
+                            blnStopOnError = True
                             Exit For
 
                         End If
@@ -345,14 +347,17 @@ Partial Public Class frmEchtzeitverwaltung
                 ' editor even when the row index is unchanged.
                 intOldRow_A = -1
                 dgAnomalies.SuspendDrawing()
-                SelectedEchtzeitAnomalie.ForEach(
-                    Sub(singleImport)
-                        ' Each anomaly is deleted in the database before it leaves the list. An
-                        ' exception stops the remaining deletions.
-                        DelEchtzeitBuchung(singleImport.KoID + singleImport.GeID, singleImport.Status)
-                        AnomaliesData.Remove(singleImport)
-                    End Sub)
-                dgAnomalies.ResumeDrawing()
+                Try
+                    SelectedEchtzeitAnomalie.ForEach(
+                        Sub(singleImport)
+                            ' Each anomaly is deleted in the database before it leaves the list. An
+                            ' exception stops the remaining deletions.
+                            DelEchtzeitBuchung(singleImport.KoID + singleImport.GeID, singleImport.Status)
+                            AnomaliesData.Remove(singleImport)
+                        End Sub)
+                Finally
+                    dgAnomalies.ResumeDrawing()
+                End Try
 
                 If dgAnomalies.CurrentCell IsNot Nothing Then
                     Call dgAnomalies_CellClick(dgAnomalies, New DataGridViewCellEventArgs(cNachname_A.Index, dgAnomalies.CurrentCell.RowIndex))
