@@ -61,12 +61,14 @@ Partial Public Class frmEchtzeitverwaltung
                 ' Each booking is deleted and then removed from the bound list. If a delete
                 ' throws, the loop stops: bookings already handled stay deleted and removed, and
                 ' the rest remain in the list.
-                AllocationToDelete.ForEach(Sub(u)
-                                               Call DelEchtzeitBuchung(u.ID, u.Status)
-                                               Call UnallocatedData.Remove(u)
-                                           End Sub)
-
-                dgUnallocated.ResumeDrawing()
+                Try
+                    AllocationToDelete.ForEach(Sub(u)
+                                                   Call DelEchtzeitBuchung(u.ID, u.Status)
+                                                   Call UnallocatedData.Remove(u)
+                                               End Sub)
+                Finally
+                    dgUnallocated.ResumeDrawing()
+                End Try
 
             End If
 
