@@ -40,6 +40,7 @@ Public Class frmFunctions
             Select Case ShowMessage.SaveChanges()
                 Case System.Windows.Forms.DialogResult.Yes
                     tscmdSave_Click(tscmdSave, EventArgs.Empty)
+                    If dtFunctions.GetChanges().HasRows() Then e.Cancel = True
 
                 Case System.Windows.Forms.DialogResult.No
 
@@ -219,8 +220,17 @@ Public Class frmFunctions
                     Using New RememberDGRow(dgFunctions)
                         ' Deletes directly in the database instead of through the table, so this
                         ' does not show up in GetChanges.
+                        Dim drDel As DataRow = CType(dgFunctions.CurrentRow.DataBoundItem, DataRowView).Row
                         mdlQuery_Mitarbeiter.DelFunktion(intFunktion_ID)
-                        ReloadForm()
+                        If dtFunctions.GetChanges().HasRows() Then
+                            ' Other roles have unsaved edits, so only the deleted row is taken out of the table.
+                            ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+                            dgFunctions.CurrentCell = Nothing
+                            drDel.Delete()
+                            If drDel.RowState = DataRowState.Deleted Then drDel.AcceptChanges()
+                        Else
+                            ReloadForm()
+                        End If
                     End Using
                 End If
             End If
@@ -280,7 +290,7 @@ Public Class frmFunctions
                                 ' excludes 255, so each channel is 0 to 254. The value is written
                                 ' to the copy GetChanges returns and reaches the grid only through
                                 ' the reload at the end.
-                                If dr.RowState = DataRowState.Added AndAlso CInt(dr(10)) = 0 Then
+                                If dr.RowState = DataRowState.Added AndAlso (IsDBNull(dr(10)) OrElse CInt(dr(10)) = 0) Then
                                     tRandom = New Random
                                     tColor = Color.FromArgb(255, tRandom.Next(0, 255), tRandom.Next(0, 255), tRandom.Next(0, 255))
                                     dr(10) = tColor.ToArgb
@@ -288,15 +298,15 @@ Public Class frmFunctions
 
                                 ' Columns are read by position, so their order must match what
                                 ' GetFunktionen returns. Flags are stored as 1 for true.
-                                mdlQuery_Mitarbeiter.SetFunktion(CInt(dr(0)),
+                                mdlQuery_Mitarbeiter.SetFunktion(If(IsDBNull(dr(0)), 0, CInt(dr(0))),
                                                                  CompanyId,
                                                                  dr(2).ToString,
                                                                  dr(3).ToString,
                                                                  CInt(dr(4)) = 1,
                                                                  CType(dr(5), TimeWalker.MinAnzMode),
                                                                  CInt(dr(6)),
-                                                                 CType(If(dr(7), New TimeSpan), TimeSpan),
-                                                                 CType(If(dr(8), New TimeSpan), TimeSpan),
+                                                                 CType(If(IsDBNull(dr(7)), New TimeSpan, dr(7)), TimeSpan),
+                                                                 CType(If(IsDBNull(dr(8)), New TimeSpan, dr(8)), TimeSpan),
                                                                  CStr(dr(9)),
                                                                  CInt(dr(10)),
                                                                  CInt(dr(11)) = 1)
@@ -307,19 +317,20 @@ Public Class frmFunctions
                 End If
             Catch ex As Exception
                 ShowMessage.Exception(ex, "Fehler beim Speichern der Funktionen.")
+                Exit Sub
             Finally
                 tscmdSave.Enabled = True
                 tscmdRefresh.Enabled = True
             End Try
         End Using
 
-        ' Replaces the table with fresh data from the database, also after a failed save. The
-        ' early Exit Sub for a missing name skips this and keeps the edits.
+        ' Replaces the table with fresh data from the database after a save. A failed save and the
+        ' early Exit Sub for a missing name skip this and keep the edits.
         ReloadForm()
     End Sub
 
     Private Sub cmdColor_Click(sender As Object, e As EventArgs) Handles cmdColor.Click
-        If System.Windows.Forms.DialogResult.OK = cdColor.ShowDialog(Me) Then
+        If dgFunctions.CurrentRow IsNot Nothing AndAlso System.Windows.Forms.DialogResult.OK = cdColor.ShowDialog(Me) Then
             cmdColor.BackColor = cdColor.Color
             ' ToArgb 0 counts as no colour here, in the grid display and when a new row is saved.
             dgFunctions.CurrentRow.Cells(enDG.intFarbe).Value = cdColor.Color.ToArgb
@@ -349,8 +360,10 @@ Public Class frmFunctions
         Dim timeTo As TimeSpan = Nothing
         If sTime.Length > 0 AndAlso TimeSpan.TryParse(sTime & ":00", timeTo) Then
             Dim intHours As Integer = timeTo.Hours
-            ' Reads the other box directly, so it must already hold a time TimeSpan.Parse accepts.
-            intHours = Math.Min(intHours, TimeSpan.Parse(txtMinAnzAdvancedTo.Text).Hours)
+            ' Reads the other box directly. An end box that TimeSpan.TryParse does not accept
+            ' leaves the start unclamped.
+            Dim timeOther As TimeSpan
+            If TimeSpan.TryParse(txtMinAnzAdvancedTo.Text, timeOther) Then intHours = Math.Min(intHours, timeOther.Hours)
 
             txtMinAnzAdvancedFrom.Text = intHours.ToString.PadLeft(2, "0"c) & ":00"
         Else
@@ -379,7 +392,8 @@ Public Class frmFunctions
         Dim timeTo As TimeSpan = Nothing
         If sTime.Length > 0 AndAlso TimeSpan.TryParse(sTime & ":00", timeTo) Then
             Dim intHours As Integer = timeTo.Hours
-            intHours = Math.Max(intHours, TimeSpan.Parse(txtMinAnzAdvancedFrom.Text).Hours)
+            Dim timeOther As TimeSpan
+            If TimeSpan.TryParse(txtMinAnzAdvancedFrom.Text, timeOther) Then intHours = Math.Max(intHours, timeOther.Hours)
 
             txtMinAnzAdvancedTo.Text = intHours.ToString.PadLeft(2, "0"c) & ":00"
         Else
@@ -400,8 +414,9 @@ Public Class frmFunctions
         If ((dgFunctions.CurrentRow IsNot Nothing)) Then
             Dim dt As DataTable = DirectCast(dgMinAnzAdvanced.DataSource, DataTable)
 
-            Dim tsFrom As TimeSpan = CType(If(CType(dgFunctions.CurrentRow.DataBoundItem, DataRowView)(7), New TimeSpan), TimeSpan)
-            Dim tsTo As TimeSpan = CType(If(CType(dgFunctions.CurrentRow.DataBoundItem, DataRowView)(8), New TimeSpan), TimeSpan)
+            Dim drv As DataRowView = CType(dgFunctions.CurrentRow.DataBoundItem, DataRowView)
+            Dim tsFrom As TimeSpan = CType(If(IsDBNull(drv(7)), New TimeSpan, drv(7)), TimeSpan)
+            Dim tsTo As TimeSpan = CType(If(IsDBNull(drv(8)), New TimeSpan, drv(8)), TimeSpan)
 
             For Each row As DataRow In dt.Rows
                 Dim tsTime As TimeSpan = TimeSpan.Parse(row("Zeit").ToString & ":00")

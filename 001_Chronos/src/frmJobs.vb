@@ -275,9 +275,17 @@ Public Class frmJobs : Inherits ATFormEx
                     Return
                 End If
 
+                Dim drDel As DataRow = DirectCast(dgJobs.CurrentRow.DataBoundItem, DataRowView).Row
                 DelTaetigkeit(id)
-                ' Reloading replaces dtJobs, so unsaved edits to other jobs are dropped.
-                ReloadForm()
+                If dtJobs.GetChanges.HasRows Then
+                    ' Other jobs have unsaved edits, so only the deleted row is taken out of the table.
+                    ' Mono's grid would keep a stale current cell, so no cell is current while the row goes.
+                    dgJobs.CurrentCell = Nothing
+                    drDel.Delete()
+                    drDel.AcceptChanges()
+                Else
+                    ReloadForm()
+                End If
 
             End Using
 
