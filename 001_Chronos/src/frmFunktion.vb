@@ -52,10 +52,11 @@ Public Class frmFunktion
         Else
             'Check for changes
             Dim i As Integer = 0
-            ' Grid rows are paired with snapshot rows by position, so grid row i is compared with
-            ' snapshot row i. Only Name and the colour value are compared here.
+            ' Grid rows are paired with snapshot rows through the position of their bound DataRow
+            ' in dtFunktionen. Only Name and the colour value are compared here.
             For Each row As DataGridViewRow In dgFunktionen.Rows
                 If row.IsNewRow = False Then
+                    i = dtFunktionen.Rows.IndexOf(DirectCast(row.DataBoundItem, DataRowView).Row)
                     If row.Cells(enDG.Name).Value IsNot DBNull.Value Then
                         If row.Cells(enDG.Name).Value.ToString <> dtFunktionen_Clone.Rows(i)(enDG.Name).ToString Then
                             hasChanged = True
@@ -63,7 +64,7 @@ Public Class frmFunktion
                         End If
                     End If
                     If row.Cells(enDG.intFarbe).Value IsNot DBNull.Value Then
-                        If CInt(row.Cells(enDG.intFarbe).Value) <> CInt(dtFunktionen_Clone.Rows(i)(enDG.intFarbe)) Then
+                        If IsDBNull(dtFunktionen_Clone.Rows(i)(enDG.intFarbe)) OrElse CInt(row.Cells(enDG.intFarbe).Value) <> CInt(dtFunktionen_Clone.Rows(i)(enDG.intFarbe)) Then
                             hasChanged = True
                             Exit For
                         End If
@@ -214,6 +215,7 @@ Public Class frmFunktion
         If ATFormReloading Then Exit Sub
         Select Case e.ColumnIndex
             Case 5
+                If e.RowIndex < 0 Then Exit Sub
                 If cdColor.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                     Exit Sub
                 End If
@@ -279,10 +281,11 @@ Public Class frmFunktion
 
             If Not e.FormattedValue Is Nothing AndAlso e.FormattedValue.ToString.Length > 0 Then
 
-                Dim sf As New StringFormat()
-                sf.LineAlignment = StringAlignment.Center
-                sf.Alignment = StringAlignment.Near
-                e.Graphics.DrawString(e.FormattedValue.ToString, e.CellStyle.Font, sbFont, r3, sf)
+                Using sf As New StringFormat()
+                    sf.LineAlignment = StringAlignment.Center
+                    sf.Alignment = StringAlignment.Near
+                    e.Graphics.DrawString(e.FormattedValue.ToString, e.CellStyle.Font, sbFont, r3, sf)
+                End Using
             End If
 
             ' This stops the grid's own painting from drawing over the custom cell.
@@ -385,7 +388,7 @@ Public Class frmFunktion
             ' The delete runs against the database at once, not on Save, and the reload that
             ' follows replaces the grid with database state, so any unsaved edits in other rows
             ' are lost.
-            mdlQuery_Mitarbeiter.DelFunktion(CInt(dgFunktionen.CurrentRow.Cells(enDG.ID).Value))
+            mdlQuery_Mitarbeiter.DelFunktion(inID)
 
             ReloadForm()
         End Using
