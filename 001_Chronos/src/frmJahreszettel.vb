@@ -316,9 +316,9 @@ Public Class frmJahreszettel
             End If
             If Not Me.bwKontoBlock.IsBusy Then
                 tscmdRefresh.Enabled = True
-                ' Printing stays disabled until bwKontoBlock_RunWorkerCompleted has filled the
-                ' account grid.
-                Me.tscmdPrint.Enabled = False
+                ' While an account load is pending, printing stays disabled until
+                ' bwKontoBlock_RunWorkerCompleted has filled the account grid.
+                Me.tscmdPrint.Enabled = Not Me.IsBlockReloading
                 Me.cmdKWForward.Enabled = True
                 Me.cmdKWBack.Enabled = True
                 Me.dsYear.Enabled = True
@@ -408,7 +408,7 @@ Public Class frmJahreszettel
     End Sub
 
     Private Sub bwKontoBlock_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bwKontoBlock.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If Not e.Cancelled AndAlso e.Error Is Nothing Then
 
             Dim dt As DataTable = CType(e.Result, DataTable)
             For Each dr As DataRow In dt.Rows
@@ -473,6 +473,16 @@ Public Class frmJahreszettel
                 Me.cmdKWBack.Enabled = True
                 Me.dsYear.Enabled = True
 
+            End If
+
+            Cursor.Current = Cursors.Default
+        ElseIf e.Error IsNot Nothing Then
+            ShowMessage.ShowMessage.Exception(e.Error, "Fehler beim Laden der Abwesenheitskonten.")
+            If Not Me.ATFormReloading Then
+                Me.tscmdRefresh.Enabled = True
+                Me.cmdKWForward.Enabled = True
+                Me.cmdKWBack.Enabled = True
+                Me.dsYear.Enabled = True
             End If
 
             Cursor.Current = Cursors.Default
@@ -1030,10 +1040,15 @@ Public Class frmJahreszettel
 #End Region
 
 #Region "dgAbwKonten"
+    Private KontoBoldFont As Font
+
     Private Sub dgAbwKonten_CellFormatting(sender As Object, e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgAbwKonten.CellFormatting
         Select Case e.ColumnIndex
             Case enDG_KontoBlock.Konto, enDG_KontoBlock.Saldo
-                e.CellStyle.Font = New Font(Me.dgAbwKonten.RowsDefaultCellStyle.Font, Me.dgAbwKonten.RowsDefaultCellStyle.Font.Style Or FontStyle.Bold)
+                If Me.KontoBoldFont Is Nothing Then
+                    Me.KontoBoldFont = New Font(Me.dgAbwKonten.RowsDefaultCellStyle.Font, Me.dgAbwKonten.RowsDefaultCellStyle.Font.Style Or FontStyle.Bold)
+                End If
+                e.CellStyle.Font = Me.KontoBoldFont
         End Select
     End Sub
 
