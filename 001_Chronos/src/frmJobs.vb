@@ -52,6 +52,7 @@ Public Class frmJobs : Inherits ATFormEx
             Select Case ShowMessage.SaveChanges
                 Case DialogResult.Yes
                     tscmdSave_Click(tscmdSave, EventArgs.Empty)
+                    If dtJobs.GetChanges.HasRows Then e.Cancel = True
                 Case DialogResult.No
                 Case DialogResult.Cancel
                     e.Cancel = True
@@ -333,11 +334,11 @@ Public Class frmJobs : Inherits ATFormEx
                     ' Deleted rows are skipped because deletion goes straight to DelTaetigkeit.
                     ' GetChanges returns a copy, so the random colour reaches the database but
                     ' only shows after the reload.
+                    Dim rand = New Random()
                     For Each dr As DataRow In dtJobs.GetChanges.Rows
                         Select Case dr.RowState
                             Case DataRowState.Added, DataRowState.Modified
                                 If dr.RowState = DataRowState.Added AndAlso CType(dr(10), Integer) = 0 Then
-                                    Dim rand = New Random()
                                     ' Next's upper bound is exclusive, so each channel is 0–254
                                     ' and alpha is always 255, which gives a non-zero value.
                                     Dim newColor As Color = Color.FromArgb(255, rand.Next(0, 255), rand.Next(0, 255), rand.Next(0, 255))
@@ -369,6 +370,7 @@ Public Class frmJobs : Inherits ATFormEx
                 End If
             Catch ex As Exception
                 ShowMessage.Exception(ex, "Fehler beim Speichern der Tätigkeiten.")
+                Return
             Finally
                 tscmdSave.Enabled = True
                 tscmdRefresh.Enabled = True
@@ -376,7 +378,7 @@ Public Class frmJobs : Inherits ATFormEx
 
         End Using
 
-        ' Runs after a failed save as well, which replaces dtJobs and drops the unsaved edits.
+        ' Runs only after a successful save, because a failed save returns above.
         ReloadForm()
     End Sub
 
