@@ -104,8 +104,8 @@ Public Class frmKontenlisteV2
             tsdpDate.Enabled = Not value
             tsckShowArchive.Enabled = Not value
 
-            ' While this is set, the option menu handlers neither change columns nor save
-            ' settings.
+            ' Until the worker is started, the option menu handlers neither change columns nor
+            ' save settings.
             ATFormReloading = value
         End Set
     End Property
@@ -164,6 +164,7 @@ Public Class frmKontenlisteV2
         Using New Base.WaitCursor
             IsBusy = True
 
+            Try
             Using New RememberDGRow(dgKontenliste)
                 With dgKontenliste
                     dt = GetKontenlisteV2(CompanyId, tsdpDate.Selector.SelectedDate, tsckShowArchive.Checked)
@@ -247,11 +248,14 @@ Public Class frmKontenlisteV2
             pbBW.Visible = True
             ' Date and company are captured here so the worker never reads form controls.
             bwSums.RunWorkerAsync(New bwRunEventArgs(dt, tsdpDate.Selector.SelectedDate, CompanyId))
+            ATFormReloading = False
             tscmdBWStop.Visible = True
 
+            Finally
             If Not bwSums.IsBusy Then
                 IsBusy = False
             End If
+            End Try
         End Using
     End Sub
 #End Region
@@ -389,6 +393,7 @@ Public Class frmKontenlisteV2
             ' A row whose values cannot be written shows empty cells here instead of a number.
             dt.Rows(currentValue - 1)(6) = DBNull.Value 'URL
             dt.Rows(currentValue - 1)(7) = DBNull.Value 'URL_Planned
+            dt.Rows(currentValue - 1)(8) = DBNull.Value 'URL_Total
             dt.Rows(currentValue - 1)(9) = DBNull.Value 'URL_Aliq
             dt.Rows(currentValue - 1)(10) = DBNull.Value 'Zeitausgleich
         End Try
@@ -409,6 +414,10 @@ Public Class frmKontenlisteV2
         pbBW.Visible = False
         tscmdBWStop.Visible = False
         IsBusy = False
+
+        If e.Error IsNot Nothing Then
+            Base.ShowMessage.ShowMessage.Exception(e.Error, "Fehler beim Berechnen der Summen.")
+        End If
     End Sub
 #End Region
 
