@@ -32,6 +32,7 @@ Public Class frmKrankliste
             cmdKWBack.Enabled = False
             cmdKWForward.Enabled = False
 
+            Try
             Using RestoreRows As New RememberDGRow(dgDaten)
 
                 With dgDaten
@@ -79,13 +80,15 @@ Public Class frmKrankliste
                 End With
             End Using
 
-            ' The controls are only re-enabled here. If the load throws, they stay disabled.
+            Finally
+            ' The controls are re-enabled here, also when the load throws.
             cmdKWBack.Enabled = True
             cmdKWForward.Enabled = True
-            tscmdPrint.Enabled = True
+            tscmdPrint.Enabled = Not PrintDialogOpen
             tscmdRefresh.Enabled = True
             tsdpMonth.Enabled = True
             Me.ATFormReloading = False
+            End Try
         End Using
     End Sub
 
@@ -138,6 +141,7 @@ Public Class frmKrankliste
     Private Sub tscmdPrint_Click(sender As Object, e As EventArgs) Handles tscmdPrint.Click
         ' The button stays disabled until PrintDialogClosed, so only one print dialog can be open.
         tscmdPrint.Enabled = False
+        PrintDialogOpen = True
         PrinterAsync.ShowPrintDialogAsync()
     End Sub
 
@@ -148,8 +152,10 @@ Public Class frmKrankliste
     Private pCellPadding As New SizeF(8, 4)
     Private PageNumber As Int32
     Private IsPrintCalced As Boolean = False
+    Private PrintDialogOpen As Boolean = False
 
     Private Sub PrinterAsync_PrintDialogClosed() Handles PrinterAsync.PrintDialogClosed
+        PrintDialogOpen = False
         tscmdPrint.Enabled = True
     End Sub
 
