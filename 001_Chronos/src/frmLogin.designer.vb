@@ -96,7 +96,7 @@ Partial Class frmLogin
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(118, 41)
         Me.cmdCancel.TabIndex = 20
-        Me.cmdCancel.Text = "&A&bbrechen"
+        Me.cmdCancel.Text = "A&bbrechen"
         Me.cmdCancel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         Me.cmdCancel.UseVisualStyleBackColor = True
         '
