@@ -224,12 +224,13 @@ Public Class frmMail
 
     Private Sub frmMail_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Select Case prv_DisplayMode
-            Case Mails.MailDisplayMode.Neu, Mails.MailDisplayMode.Antworten, Mails.MailDisplayMode.Weiterleiten
+            Case Mails.MailDisplayMode.Neu, Mails.MailDisplayMode.Antworten, Mails.MailDisplayMode.AllenAntworten, Mails.MailDisplayMode.Weiterleiten
                 If (txtBetreff.Text.Length <> 0) Or (txtEmpfaenger.Text.Length <> 0) Or (rtxtBody.Text.Length <> 0) Then
                     If Not bSaveingSuccessfull Then
                         Select Case ShowMessage.Question("Nachricht wurde nicht gesendet.", "Möchten Sie nun senden?", MessageButtons.YesNoCancel, MessageDefaultButton.Button1)
                             Case Windows.Forms.DialogResult.Yes
                                 tscmdMailSend_Click(sender, EventArgs.Empty)
+                                e.Cancel = Not bSaveingSuccessfull
                             Case Windows.Forms.DialogResult.Cancel
                                 e.Cancel = True
                         End Select
@@ -255,6 +256,11 @@ Public Class frmMail
     Public Sub New(ByVal strBetreff As String, Optional strBody As String = "")
         ' This call is required by the designer.
         InitializeComponent()
+
+        txtAbsender.BackColor = ColorTable.Background.Label_Normal
+        txtEmpfaenger.BackColor = ColorTable.Background.Label_Normal
+        rtxtBody.AllowDrop = True
+        ControlExtension.AddCopyPasteContextMenu(rtxtBody)
         DisplayMode = Mails.MailDisplayMode.Neu
 
         txtBetreff.Text = strBetreff.Cut(txtBetreff.MaxLength)
@@ -307,7 +313,7 @@ Public Class frmMail
             Using New WaitCursor
                 tsMail.Enabled = False
                 ATFormReloading = True
-                If txtAbsender.Font Is Me.Font Then txtAbsender.Font = Me.Font
+                If txtAbsender.Font IsNot Me.Font Then txtAbsender.Font = Me.Font
 
                 Select Case prv_DisplayMode
                     Case Mails.MailDisplayMode.Lesen
@@ -391,10 +397,11 @@ Public Class frmMail
 
 #Region "Buttons"
     Private Sub cmdEmpfaengerHinzufuegen_Click(sender As Object, e As EventArgs) Handles cmdEmpfaengerHinzufuegen.Click
-        Dim frmEmpf As New frmEmpfaengerAuswahl() With {._FirmaID = CurrentUser.CompanyID, ._dtEmpfaenger = prv_dtEmpfaenger}
-        If frmEmpf.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            _dtEmpfaenger = frmEmpf.GetEmpfaengerListe
-        End If
+        Using frmEmpf As New frmEmpfaengerAuswahl() With {._FirmaID = CurrentUser.CompanyID, ._dtEmpfaenger = prv_dtEmpfaenger}
+            If frmEmpf.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                _dtEmpfaenger = frmEmpf.GetEmpfaengerListe
+            End If
+        End Using
     End Sub
 
     Private Sub cmdBestaetigt_Click(sender As Object, e As EventArgs) Handles cmdBestaetigt.Click
@@ -502,8 +509,9 @@ Public Class frmMail
             rtb.SelectedText = "Betreff:" & vbTab & txtBetreff.Text & vbCrLf & vbCrLf & vbCrLf
 
             Dim rtbdoc As New Rtf.RichTextBoxDocument(rtb)
-            If Me.Text.IndexOf("[") > -1 Then
-                rtbdoc.Header = "Dalvifen Network" & vbCrLf & "ApoTimer" & vbTab & "Interne Nachricht" & vbCrLf & Me.Text.Substring(0, Me.Text.IndexOf("[") - 1).Replace(" vom", vbCrLf & "vom")
+            Dim iKlammer As Integer = Me.Text.IndexOf("[", Me.Text.LastIndexOf(" vom ") + 1)
+            If iKlammer > 0 Then
+                rtbdoc.Header = "Dalvifen Network" & vbCrLf & "ApoTimer" & vbTab & "Interne Nachricht" & vbCrLf & Me.Text.Substring(0, iKlammer - 1).Replace(" vom", vbCrLf & "vom")
             Else
                 rtbdoc.Header = "Dalvifen Network" & vbCrLf & "ApoTimer" & vbTab & "Interne Nachricht" & vbCrLf & Me.Text
 
@@ -588,10 +596,12 @@ Public Class frmMail
     Private Sub RefreshFormatToolbar()
         RefreshFormat = True
         Try
-            miFormatBold.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Bold)
-            miFormatItalic.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Italic)
-            miFormatUnderline.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Underline)
-            miFormatStroke.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Strikeout)
+            If rtxtBody.SelectionFont IsNot Nothing Then
+                miFormatBold.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Bold)
+                miFormatItalic.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Italic)
+                miFormatUnderline.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Underline)
+                miFormatStroke.Checked = rtxtBody.SelectionFont.Style.HasFlag(FontStyle.Strikeout)
+            End If
 
             miAlignLeft.Checked = (rtxtBody.SelectionAlignment = HorizontalAlignment.Left)
             miAlignCenter.Checked = (rtxtBody.SelectionAlignment = HorizontalAlignment.Center)
@@ -622,21 +632,25 @@ Public Class frmMail
     End Sub
 
     Private Sub miFormatBold_Click(sender As Object, e As EventArgs) Handles miFormatBold.Click
+        If rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont, (rtxtBody.SelectionFont.Style Xor FontStyle.Bold))
         RefreshFormatToolbar()
     End Sub
 
     Private Sub miFormatItalic_Click(sender As Object, e As EventArgs) Handles miFormatItalic.Click
+        If rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont, (rtxtBody.SelectionFont.Style Xor FontStyle.Italic))
         RefreshFormatToolbar()
     End Sub
 
     Private Sub miFormatUnderline_Click(sender As Object, e As EventArgs) Handles miFormatUnderline.Click
+        If rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont, (rtxtBody.SelectionFont.Style Xor FontStyle.Underline))
         RefreshFormatToolbar()
     End Sub
 
     Private Sub miFormatStroke_Click(sender As Object, e As EventArgs) Handles miFormatStroke.Click
+        If rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont, (rtxtBody.SelectionFont.Style Xor FontStyle.Strikeout))
         RefreshFormatToolbar()
     End Sub
@@ -647,7 +661,7 @@ Public Class frmMail
 
     Private Sub tscbFormatFont_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tscbFormatFont.SelectedIndexChanged
         Try
-            If RefreshFormat Then Exit Sub
+            If RefreshFormat OrElse rtxtBody.SelectionFont Is Nothing Then Exit Sub
             rtxtBody.SelectionFont = New Font(tscbFormatFont.SelectedItem.ToString, rtxtBody.SelectionFont.Size, rtxtBody.SelectionFont.Style)
         Catch ex As Exception
             ShowMessage.Exception(ex, "Schriftart wurde nicht gefunden.")
@@ -656,7 +670,7 @@ Public Class frmMail
 
     Private Sub tscbFormatFont_DropDownClosed(sender As Object, e As EventArgs) Handles tscbFormatFont.DropDownClosed
         Try
-            If RefreshFormat Then Exit Sub
+            If RefreshFormat OrElse rtxtBody.SelectionFont Is Nothing Then Exit Sub
             rtxtBody.SelectionFont = New Font(tscbFormatFont.SelectedItem.ToString, rtxtBody.SelectionFont.Size, rtxtBody.SelectionFont.Style)
         Catch ex As Exception
             ShowMessage.Exception(ex, "Schriftart wurde nicht gefunden.")
@@ -669,12 +683,12 @@ Public Class frmMail
     End Sub
 
     Private Sub tscbFormatFontsize_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tscbFormatFontsize.SelectedIndexChanged
-        If RefreshFormat Then Exit Sub
+        If RefreshFormat OrElse rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont.Name, CSng(tscbFormatFontsize.SelectedItem), rtxtBody.SelectionFont.Style)
     End Sub
 
     Private Sub tscbFormatFontsize_DropDownClosed(sender As Object, e As EventArgs) Handles tscbFormatFontsize.DropDownClosed
-        If RefreshFormat Then Exit Sub
+        If RefreshFormat OrElse rtxtBody.SelectionFont Is Nothing Then Exit Sub
         rtxtBody.SelectionFont = New Font(rtxtBody.SelectionFont.Name, CSng(tscbFormatFontsize.SelectedItem), rtxtBody.SelectionFont.Style)
     End Sub
 
