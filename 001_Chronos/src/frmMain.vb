@@ -53,7 +53,7 @@ Partial Public Class frmMain
                     tslblEncryption.ToolTipText = UNENCRYPTED_MSG
                 End If
             Case Base.DriverTypes.MySql
-                If Base.Database.ConnStr.ConnStr.SSLMode > 0 AndAlso Not tslblEncryption.ToolTipText = UNENCRYPTED_MSG Then
+                If Base.Database.ConnStr.ConnStr.SSLMode > 0 AndAlso Not tslblEncryption.ToolTipText = ENCRYPTED_MSG Then
                     tslblEncryption.Image = My.Resources.change_password_ok
                     tslblEncryption.ToolTipText = ENCRYPTED_MSG
                 ElseIf Base.Database.ConnStr.ConnStr.SSLMode = Base.Database.ConnStr.ConnStr.SSLModes.None AndAlso tslblEncryption.ToolTipText = ENCRYPTED_MSG Then
@@ -465,8 +465,8 @@ Partial Public Class frmMain
 
         For Each f As Form In Me.MdiChildren
             Dim l As frmLogin
-            l = DirectCast(f, frmLogin)
-            l.CompanyId = Base.Database.Database.CompanyID()
+            l = TryCast(f, frmLogin)
+            If l IsNot Nothing Then l.CompanyId = Base.Database.Database.CompanyID()
         Next
 
         ' Neue Edition prüfen
