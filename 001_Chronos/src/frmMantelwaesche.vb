@@ -130,7 +130,10 @@ Public Class frmMantelwaesche
 
             ' Pages that return here carry the amount line but no hint; only the last page gets
             ' the hint.
-            If e.HasMorePages Then Return
+            If e.HasMorePages Then
+                HintFont.Dispose()
+                Return
+            End If
         End If
 
         pPoint.Y += 3
@@ -148,7 +151,7 @@ Public Class frmMantelwaesche
         ' Months spanned, counting both ends: January to March gives DateDiff 2, plus 1, so the
         ' period moves by 3 months.
         Dim countMonth As Integer = DateDiff(DateInterval.Month, tsdpDate.Selector.Start, tsdpDate.Selector.End) + 1
-        tsdpDate.Selector.End = tsdpDate.Selector.End.ToStartOfMonth.AddMonths(countMonth)
+        tsdpDate.Selector.End = tsdpDate.Selector.End.AddMonths(countMonth)
         tsdpDate.Selector.Start = tsdpDate.Selector.Start.AddMonths(countMonth)
 
 
