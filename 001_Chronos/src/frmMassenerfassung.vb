@@ -158,7 +158,7 @@ Public Class frmMassenerfassung
             dtpEnde.Enabled = False
             cmdOK.Enabled = False
             radAbwesend.Enabled = False
-            radAbwesend.Enabled = False
+            radAnwesend.Enabled = False
             cbGrund.Enabled = False
             radDelete.Enabled = False
 
@@ -242,6 +242,7 @@ Public Class frmMassenerfassung
 
         Else
             'Wenn bereits Zeiten vorhanden sind, dann fragen, ob löschen und NEU eintragen
+            e.Result = DialogResult.Yes
 
             If dt.HasRows Then
                 ' Yes means keep the existing times and fill the gaps, No means delete them and
@@ -327,6 +328,11 @@ Public Class frmMassenerfassung
     Private Sub bwWork_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwWork.RunWorkerCompleted
         UnlockControls()
 
+        If e.Error IsNot Nothing Then
+            ShowMessage.Exception(e.Error, "Massenerfassung konnte nicht ausgeführt werden.")
+            Exit Sub
+        End If
+
         ' Reading e.Result after a cancellation throws, so a cancelled run is mapped to Yes to
         ' reach the partial-count message.
         Dim iResult As DialogResult = If(e.Cancelled, DialogResult.Yes, CType(e.Result, DialogResult))
@@ -349,7 +355,7 @@ Public Class frmMassenerfassung
         cmdOK.Enabled = True
         cmdCancel.Enabled = True
         radAbwesend.Enabled = True
-        radAbwesend.Enabled = True
+        radAnwesend.Enabled = True
         ' The reason list is enabled only while Abwesend is selected.
         cbGrund.Enabled = radAbwesend.Checked
         radDelete.Enabled = True
