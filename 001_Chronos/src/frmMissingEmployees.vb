@@ -230,7 +230,7 @@ Public Class frmMissingEmployees
         If Not IsPrintCalced Then
             IsPrintCalced = True
             gpReport = New GridPrinter(dgDaten, e.Graphics, PrintFont) With {
-                        .HeaderTextCenter = Text & System.Environment.NewLine & tsdpDate.Selector.SelectedDate.ToString("MMMM, yyyy"),
+                        .HeaderTextCenter = Text & System.Environment.NewLine & tsdpDate.Selector.SelectedDate.ToLongDateString,
                         .HeaderTextRight = "BetriebsNr: " & CompanyId
                         }
         End If
