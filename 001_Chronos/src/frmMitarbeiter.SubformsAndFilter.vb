@@ -163,6 +163,7 @@ Partial Public Class frmMitarbeiter
         ' Opened as a modal dialog owned by this form, unlike the other subforms, which are MDI
         ' children.
         frmMey.ShowDialog(Me)
+        frmMey.Dispose()
     End Sub
 
     Private Sub tscmdAnwesenheit_Click(sender As Object, e As EventArgs) Handles tscmdAnwesenheit.Click
@@ -322,8 +323,8 @@ Partial Public Class frmMitarbeiter
                                                      emp.FunktionName.ContainsInsensitive(s) OrElse
                                                      emp.ExterneId.ContainsInsensitive(s) OrElse
                                                      emp.Email.ContainsInsensitive(s) OrElse
-                                                     (CompanyId = 7 AndAlso (s.ContainsInsensitive(emp.Eintritt.ToChronosDateString) OrElse
-                                                     s.ContainsInsensitive(emp.Austritt.ToChronosDateString))) OrElse
+                                                     (CompanyId = 7 AndAlso (emp.Eintritt.ToChronosDateString.ContainsInsensitive(s) OrElse
+                                                     emp.Austritt.ToChronosDateString.ContainsInsensitive(s))) OrElse
                                                      Val(emp.ExterneId) <> 0 AndAlso emp.ExterneId.Contains(s)))
             Else
                 qEmployees = Employees.AsEnumerable
