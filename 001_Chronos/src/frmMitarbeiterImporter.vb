@@ -105,8 +105,8 @@ Public Class frmMitarbeiterImporter
         If e.ColumnIndex = cSwitchNames.Index Then
             ' CellClick has already made the clicked row current, so CurrentRow is the clicked
             ' row.
-            Dim swap As String = dgMitarbeiter.CurrentRow.Cells(cNachname.Index).Value.ToString()
-            dgMitarbeiter.CurrentRow.Cells(cNachname.Index).Value = dgMitarbeiter.CurrentRow.Cells(cVorname.Index).Value.ToString()
+            Dim swap As String = dgMitarbeiter.CurrentRow.Cells(cNachname.Index).Value?.ToString()
+            dgMitarbeiter.CurrentRow.Cells(cNachname.Index).Value = dgMitarbeiter.CurrentRow.Cells(cVorname.Index).Value?.ToString()
             dgMitarbeiter.CurrentRow.Cells(cVorname.Index).Value = swap
         End If
     End Sub
