@@ -47,6 +47,9 @@ Partial Public Class frmMonatszettel
 			prv_EditRights = value
 			If value Then
 				dgZeittafel.ContextMenuStrip = cmDatagrid
+				For Each mi As ToolStripItem In cmDatagrid.Items
+					mi.Available = True
+				Next
 			Else
 				dgZeittafel.ContextMenuStrip = Nothing
 				' Without edit rights every context menu item is hidden as well, so a menu
