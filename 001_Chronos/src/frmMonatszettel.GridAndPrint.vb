@@ -16,7 +16,11 @@ Partial Public Class frmMonatszettel
 
 
     Private Sub bwKontoBlock_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwKontoBlock.RunWorkerCompleted
-        If Not e.Cancelled Then
+        If e.Error IsNot Nothing Then
+            ' Refresh stays usable, so the accounts can be loaded again.
+            ShowMessage.Exception(e.Error, "Die Konten konnten nicht geladen werden.")
+            If Not ATFormReloading Then tscmdRefresh.Enabled = True
+        ElseIf Not e.Cancelled Then
 
             Dim ABWKonten As DataTable = CType(e.Result, DataTable)
 
@@ -578,7 +582,9 @@ Partial Public Class frmMonatszettel
                         rectND = New Rectangle(location.X, location.Y, iWNDD + pCellPadding.Width, defrowheight + dZ)
 
                         'mit Background color gefüllt. 
-                        e.Graphics.FillRectangle(New SolidBrush(gpND.HeaderBackgroundColor), rectND)
+                        Using brHeader As New SolidBrush(gpND.HeaderBackgroundColor)
+                            e.Graphics.FillRectangle(brHeader, rectND)
+                        End Using
                         e.Graphics.DrawRectangle(pB, rectND)
 
                         str.Alignment = StringAlignment.Center
@@ -793,12 +799,11 @@ Partial Public Class frmMonatszettel
 
     End Sub
     Private Sub mickComment_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mickComment.CheckedChanged
+        ' Column visibility is applied even while reloading, so restored settings take effect.
+        cComment.Visible = mickComment.Checked
         If ATFormReloading Then Return
 
         CurrentUser.Settings.Monatszettel.ShowComments = mickComment.Checked
-        ' This returns during a reload before the column visibility is set, so a reload leaves
-        ' cComment as it is.
-        cComment.Visible = mickComment.Checked
     End Sub
 
     Private Sub mickShowOverflowRow_Click(sender As Object, e As EventArgs) Handles mickShowOverflowRow.Click
