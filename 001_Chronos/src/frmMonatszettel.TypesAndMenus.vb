@@ -262,9 +262,9 @@ Partial Public Class frmMonatszettel
     Private Sub OpenFeesDialog()
         If Edition.Check(SoftwareEdition.Professional, "") Then
 
-            ' With no current row, fees default to today.
+            ' With no current day row, fees default to today.
             Dim feeDate As Date = Now.Date
-            If dgZeittafel.CurrentRow IsNot Nothing Then
+            If dgZeittafel.CurrentRow IsNot Nothing AndAlso CurrentRowIsDayRow() Then
                 feeDate = CDate(dgZeittafel.CurrentRow.Cells(enDG.Datum).Value)
             End If
 
