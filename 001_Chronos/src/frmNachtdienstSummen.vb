@@ -12,13 +12,14 @@ Public Class frmNachtdienstSummen
             ' while busy.
             ATFormReloading = value
             tscmdRefresh.Enabled = Not value
-            tscmdPrint.Enabled = Not value
+            tscmdPrint.Enabled = Not value AndAlso Not prv_IsPrintDialogOpen
             tsdpMonth.Enabled = Not value
             cmdKWBack.Enabled = Not value
             cmdKWForward.Enabled = Not value
         End Set
     End Property
     Private prv_IsBusy As Boolean
+    Private prv_IsPrintDialogOpen As Boolean
     Private dt As DataTable
     Private dtNoData As DataTable
     Private Sub frmNachtdienstSummen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -40,6 +41,7 @@ Public Class frmNachtdienstSummen
     Private Sub ReloadForm()
         Using New WaitCursor
             Me.IsBusy = True
+            Try
             With Me.dgDaten
                 Me.dt = Chronos.Query.Auswertungen.mdlQuery_Auswertungen.GetNachtdienstBetweenDates(Me.CompanyId, tsdpMonth.Selector.SelectedDate.ToStartOfMonth, tsdpMonth.Selector.SelectedDate.ToEndOfMonth)
                 If Me.dt.HasRows Then
@@ -68,7 +70,9 @@ Public Class frmNachtdienstSummen
                     column.SortMode = DataGridViewColumnSortMode.NotSortable
                 Next
             End With
-            Me.IsBusy = False
+            Finally
+                Me.IsBusy = False
+            End Try
         End Using
     End Sub
     Private Sub SetNulls()
@@ -109,10 +113,12 @@ Public Class frmNachtdienstSummen
     Private WithEvents PrinterAsync As New PrintDialogAsync(Me)
     Private Sub tscmdPrint_Click(sender As Object, e As EventArgs) Handles tscmdPrint.Click
         ' The button stays disabled until PrintDialogClosed fires, so only one dialog can be open.
+        prv_IsPrintDialogOpen = True
         tscmdPrint.Enabled = False
         PrinterAsync.ShowPrintDialogAsync()
     End Sub
     Private Sub PrinterAsync_PrintDialogClosed() Handles PrinterAsync.PrintDialogClosed
+        prv_IsPrintDialogOpen = False
         tscmdPrint.Enabled = True
     End Sub
     Private gpReport As GridPrinter
