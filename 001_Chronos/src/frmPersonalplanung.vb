@@ -114,7 +114,7 @@ Public Class frmPersonalplanung
                                                     End If
                                                     Continue While
 
-                                                ElseIf col_Date > Now.Date Then
+                                                ElseIf col_Date > Now Then
                                                     If Not isWarned_Future Then
                                                         row = dgReporting.Rows(dgReporting.Rows.Add)
                                                         row.Cells(0).Value = My.Resources.ApoM_Icons.dialog_warning
@@ -190,7 +190,10 @@ Public Class frmPersonalplanung
             dgReporting.SelectLastRow
             dgReporting.ClearSelection()
 
-            UploadData(Me.Token, Items.ToArray)
+            If Not UploadData(Me.Token, Items.ToArray) Then
+                Me.tscmdImport.Enabled = True
+                Exit Sub
+            End If
 
             row = dgReporting.Rows(dgReporting.Rows.Add)
             row.Cells(1).Value = "Importieren"
@@ -199,8 +202,8 @@ Public Class frmPersonalplanung
             row.Cells(0).Value = My.Resources.ApoM_Icons.dialog_apply
             dgReporting.SelectLastRow
             dgReporting.ClearSelection()
-            ' UploadData catches its own errors, so this also clears the items after a failed
-            ' upload.
+            ' UploadData returns False after a failed upload, so the items are cleared only
+            ' after a successful upload.
             Items.Clear()
 
             Me.tscmdImport.Enabled = True
@@ -210,8 +213,8 @@ Public Class frmPersonalplanung
 
 #End Region
 
-    Private Sub UploadData(ByVal token As String,
-                           ByVal items As SalesPerHourItem())
+    Private Function UploadData(ByVal token As String,
+                                ByVal items As SalesPerHourItem()) As Boolean
         Dim idxDeclaration As Integer = 0
         Dim idxData As Integer = 0
         Dim sw As Stopwatch = Stopwatch.StartNew
@@ -226,7 +229,7 @@ Public Class frmPersonalplanung
                 Dim sql As String = GenerateUploadStatement(items, idxData)
                 Using cmd As New Database.DBCommand(sql, Database.Database.Connection)
                     cmd.AddParameter("T", Database.DBDataType.String, token)
-                    DBActions.ExecNonQueryAsync(cmd, idxDeclaration, System.Reflection.MethodBase.GetCurrentMethod.Name)
+                    If Not DBActions.ExecNonQueryAsync(cmd, idxDeclaration, System.Reflection.MethodBase.GetCurrentMethod.Name) Then Return False
                 End Using
                 ' idxData never exceeds items.Count, so it stays within Maximum.
                 Me.pbProgress.Value = idxData
@@ -244,18 +247,20 @@ Public Class frmPersonalplanung
             ' Runs once, after every batch has been sent.
             Using cmd As New Database.DBCommand("CALL sp_SalesPerHourValidation(@T);", Database.Database.Connection)
                 cmd.AddParameter("T", Database.DBDataType.String, token)
-                DBActions.ExecNonQueryAsync(cmd, idxDeclaration, System.Reflection.MethodBase.GetCurrentMethod.Name)
+                If Not DBActions.ExecNonQueryAsync(cmd, idxDeclaration, System.Reflection.MethodBase.GetCurrentMethod.Name) Then Return False
             End Using
             sw.Stop()
             Zensavan.WriteLine("PersonalPlanning.UploadItems validation finished. (duration: " & (sw.ElapsedMilliseconds / 1000) & " sec)", Zensavan.LineTypes.Warning)
 #End Region
         Catch ex As Exception
             ShowMessage.ShowMessage.Exception(ex, "Fehler beim Importieren.")
+            Return False
         Finally
             Me.pbProgress.Visible = False
         End Try
 
-    End Sub
+        Return True
+    End Function
 
     Private Function GenerateUploadStatement(ByVal items As SalesPerHourItem(),
                                              ByRef currentIndex As Integer) As String
