@@ -125,7 +125,7 @@ Public Class frmPrintmanagerReports
             For Each UID In Args.UIDs
                 ' UIDs and Usernames are parallel lists. IndexOf returns the first occurrence, so
                 ' a duplicate UID gets the first name.
-                Dim F As New frmMonatszettel(UID) With {.Username = Args.Usernames(Args.UIDs.IndexOf(UID))}
+                Using F As New frmMonatszettel(UID) With {.Username = Args.Usernames(Args.UIDs.IndexOf(UID))}
                 ' Counted from 1 so the progress shows "1 von n" for the first employee.
                 iUser += 1
 
@@ -163,6 +163,7 @@ Public Class frmPrintmanagerReports
                         Exit Sub
                     End If
                 Next
+                End Using
             Next
 
             ' The result carries PrintToFile so the completion handler knows whether to offer to
@@ -171,7 +172,7 @@ Public Class frmPrintmanagerReports
                 .PrintToFile = pDlg.PrinterSettings.PrintToFile
             }
         Catch ex As Exception
-            ShowMessage.Exception(ex, "Fehler beim Drucken.")
+            Throw
         End Try
     End Sub
 
@@ -217,7 +218,9 @@ Public Class frmPrintmanagerReports
         mlUsers.Enabled = True
         PrintCancelled = False
 
-        If e.Cancelled = True Then
+        If e.Error IsNot Nothing Then
+            ShowMessage.Exception(e.Error, "Fehler beim Drucken.")
+        ElseIf e.Cancelled = True Then
             ShowMessage.Information("Druck von Benutzer abgebrochen.")
         Else
             If e.Result IsNot Nothing AndAlso (DirectCast(e.Result, WorkerCompleted)).PrintToFile = True Then
@@ -365,11 +368,15 @@ Public Class frmPrintmanagerReports
 
                     If MailFound = True AndAlso MailAddress.IsEmail() = True Then
                         'Mail versenden
-                        SendMail(MailAddress, Attachment)
-                        SuccessSend += 1
-                        ' After the loop, only unassigned files remain in the list, and the
-                        ' summary message lists them.
-                        lstAttachements.RemoveAt(iEnumerator)
+                        Try
+                            SendMail(MailAddress, Attachment)
+                            SuccessSend += 1
+                            ' After the loop, only unassigned files remain in the list, and the
+                            ' summary message lists them.
+                            lstAttachements.RemoveAt(iEnumerator)
+                        Catch ex As Exception
+                            ShowMessage.Exception(ex, String.Format("Mail an '{0}' konnte nicht gesendet werden.", MailAddress))
+                        End Try
                     End If
                 Next
 
@@ -387,7 +394,7 @@ Public Class frmPrintmanagerReports
                     ShowMessage.Information(msg)
                 End If
             Catch ex As Exception
-                ShowMessage.Exception(ex, "Mail an '{0}' konnte nicht gesendet werden.")
+                ShowMessage.Exception(ex, "Fehler beim Versenden der Emails.")
             End Try
         End Using
 
