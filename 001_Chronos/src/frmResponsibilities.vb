@@ -108,29 +108,33 @@ Public Class frmResponsibilities
         If dgResponsibilities.IsCurrentCellInEditMode Then Me.ValidateChildren()
         Using New Base.WaitCursor
             SetFormReloading(True)
+            Dim bAllSaved As Boolean = True
             Try
-                For Each row As DataRow In prv_dtData.GetChanges.TryRows
+                For Each row As DataRow In prv_dtData.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent Or DataViewRowState.Deleted)
                     Select Case row.RowState
                         Case DataRowState.Added, DataRowState.Modified
                             Dim resp_id As Integer = SetResponsibility(row(enGetResponsibilities.ID), row(enGetResponsibilities.CompanyID), row(enGetResponsibilities.Name).ToString)
                             ' A non-positive ID means the row was not stored. Its employee list is
                             ' skipped and the loop goes on with the next row.
                             If resp_id > 0 Then
+                                If Not resp_id.Equals(row(enGetResponsibilities.ID)) Then row(enGetResponsibilities.ID) = resp_id
                                 UpdResponsibilityMa(resp_id, row(enGetResponsibilities.arrUserID).ToString.ToListOfInt)
+                                row.AcceptChanges()
                             Else
+                                bAllSaved = False
                                 ShowMessage.Information("Fehler beim Speichern der Zuständigkeit " & row(enGetResponsibilities.Name).ToString & ". Bitte erneut versuchen. ", Base.MessageImage.Information)
                             End If
                         Case DataRowState.Deleted
                             ' Current values of a deleted row cannot be read, so the ID comes from
                             ' the original version.
                             DelResponsibility(row(enGetResponsibilities.ID, DataRowVersion.Original))
+                            row.AcceptChanges()
                     End Select
                 Next
-                ReloadForm()
+                If bAllSaved Then ReloadForm()
             Catch ex As Exception
                 ShowMessage.Exception(ex, "Fehler beim Speichern der Zuständigkeiten.")
-                ' Discards every pending edit in the table, not just the failing row.
-                prv_dtData.RejectChanges()
+                ' Rows stored before the error are already accepted; the remaining edits stay pending.
             End Try
             SetFormReloading(False)
         End Using
