@@ -57,6 +57,7 @@ Public Class frmResponsibilityList
             MyBase.ATFormReloading = True
             Me.tscmdRefresh.Enabled = False
             Me.tscmdPrint.Enabled = False
+            Try
 
             'Daten laden
             With Me.dgData
@@ -74,10 +75,12 @@ Public Class frmResponsibilityList
                 .AutoResizeColumns()
             End With
 
+            Finally
             'Die Flags zurücksetzen
             Me.tscmdPrint.Enabled = True
             Me.tscmdRefresh.Enabled = True
             MyBase.ATFormReloading = False
+            End Try
         End Using
     End Sub
 
