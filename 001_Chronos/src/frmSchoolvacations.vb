@@ -38,6 +38,7 @@ Public Class frmSchoolvacations
     Private Sub frmSchoolvacations_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Refresh()
 
+        ATFormReloading = True
         FillCB.mdlMySQL.Taetigkeit(cbVacJob, CompanyId, True)
         ' First throws on an empty list.
         If cbVacJob.Items.Count > 0 Then
@@ -48,6 +49,7 @@ Public Class frmSchoolvacations
             cbVacJob.SelectedValue = 0
             cbVacJob.SelectedValue = Settings.Companys(CompanyId).VacJob
         End If
+        ATFormReloading = False
 
         ReloadForm()
     End Sub
@@ -97,14 +99,16 @@ Public Class frmSchoolvacations
 
     Private Sub tscmdEdit_Click(sender As Object, e As EventArgs) Handles tscmdEdit.Click
         If dgData.CurrentRow IsNot Nothing Then
-            Dim dlg As New frmSchoolvacationEdit(CInt(dgData.CurrentRow.Cells(0).Value), CompanyId)
-            If dlg.ShowDialog(Me) = DialogResult.OK Then ReloadForm()
+            Using dlg As New frmSchoolvacationEdit(CInt(dgData.CurrentRow.Cells(0).Value), CompanyId)
+                If dlg.ShowDialog(Me) = DialogResult.OK Then ReloadForm()
+            End Using
         End If
     End Sub
 
     Private Sub tscmdNew_Click(sender As Object, e As EventArgs) Handles tscmdNew.Click
-        Dim dlg As New frmSchoolvacationEdit(0, CompanyId)
-        If dlg.ShowDialog(Me) = DialogResult.OK Then ReloadForm()
+        Using dlg As New frmSchoolvacationEdit(0, CompanyId)
+            If dlg.ShowDialog(Me) = DialogResult.OK Then ReloadForm()
+        End Using
     End Sub
 
     Private Sub cbVacJob_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbVacJob.SelectedIndexChanged
