@@ -70,6 +70,7 @@ Public Class frmSollBetweenDates
                 cmdKWBack.Enabled = False
                 cmdKWForward.Enabled = False
 
+                Try
                 Using RememberDGRow As New RememberDGRow(dgDaten)
                     With dgDaten
                         dt = GetSollBetweenDates(CompanyId, tsdpMonth.Selector.SelectedDate.ToStartOfMonth, tsdpMonth.Selector.SelectedDate.ToEndOfMonth)
@@ -95,12 +96,14 @@ Public Class frmSollBetweenDates
                     End With
                 End Using
 
+                Finally
                 cmdKWBack.Enabled = True
                 cmdKWForward.Enabled = True
                 tscmdPrint.Enabled = True
                 tscmdRefresh.Enabled = True
                 tsdpMonth.Enabled = True
                 ATFormReloading = False
+                End Try
             End Using
         End If
     End Sub
