@@ -10,6 +10,7 @@ Friend Class frmSollOhneTurnus
     '''</summary>
     Dim dtSollOhneTurnusList As System.Data.DataTable
     Dim dtDeviation_Rep As DataTable
+    Private UnderlineFont As Font
 
 
     Private prv_IsBusy As Boolean
@@ -182,7 +183,8 @@ Friend Class frmSollOhneTurnus
                 ' reason.
                 If (CurrentDate.Month = 12 AndAlso (CurrentDate.Day = 24 OrElse CurrentDate.Day = 31)) Then
                     e.Value = "?"
-                    e.CellStyle.Font = New Font(e.CellStyle.Font, FontStyle.Underline)
+                    If UnderlineFont Is Nothing Then UnderlineFont = New Font(e.CellStyle.Font, FontStyle.Underline)
+                    e.CellStyle.Font = UnderlineFont
                     e.CellStyle.ForeColor = Base.ColorTable.Foreground.Textbox_Link
                 Else
                     Dim isOK As Decimal = CDec(e.Value)
