@@ -319,8 +319,8 @@ Partial Class frmTerminkalender
         CalendarHighlightRange5.EndTime = System.TimeSpan.Parse("18:00:00")
         CalendarHighlightRange5.StartTime = System.TimeSpan.Parse("08:00:00")
         CalendarHighlightRange6.DayOfWeek = System.DayOfWeek.Saturday
-        CalendarHighlightRange6.EndTime = System.TimeSpan.Parse("00:12:00")
-        CalendarHighlightRange6.StartTime = System.TimeSpan.Parse("00:08:00")
+        CalendarHighlightRange6.EndTime = System.TimeSpan.Parse("12:00:00")
+        CalendarHighlightRange6.StartTime = System.TimeSpan.Parse("08:00:00")
         Me.Cal.HighlightRanges = New System.Windows.Forms.Calendar.CalendarHighlightRange() {CalendarHighlightRange1, CalendarHighlightRange2, CalendarHighlightRange3, CalendarHighlightRange4, CalendarHighlightRange5, CalendarHighlightRange6}
         Me.Cal.ItemsTimeFormat = "HH:mm tt"
         Me.Cal.Location = New System.Drawing.Point(222, 94)
