@@ -111,7 +111,8 @@ Public Class frmUrlaubsliste
             Me.tsdpDate.Enabled = False
             Me.tscmdShowConsumtionAfterStichtag.Enabled = False
 
-            ' While True, the trunk combobox and signature menu handlers do nothing. This keeps a
+            ' While True, the trunk combobox handler does nothing, and the signature menu handler
+            ' does nothing until the worker starts. This keeps a
             ' reload from starting itself again. It is reset in bwSums_RunWorkerCompleted once the
             ' worker ends.
             ATFormReloading = True
@@ -433,8 +434,8 @@ Public Class frmUrlaubsliste
     Private Sub miShowSignatureCol_Click(sender As Object, e As EventArgs) Handles miShowSignatureCol.Click
     End Sub
     Private Sub miShowSignatureCol_CheckedChanged(sender As Object, e As EventArgs) Handles miShowSignatureCol.CheckedChanged
-        ' During a reload, ReloadForm itself sets column visibility and row heights.
-        If ATFormReloading Then Exit Sub
+        ' During a reload, before the worker starts, ReloadForm itself sets column visibility and row heights.
+        If ATFormReloading AndAlso Not Me.bwSums.IsBusy Then Exit Sub
 
         dgUrlaubsliste.Columns(10).Visible = Me.miShowSignatureCol.Checked
         'Einstellungen abspeichern
