@@ -503,7 +503,7 @@ Public Class frmUrlaubsplan
 
                                 Select Case rasr.State
                                     Case Chronos.Deviations.DeviationState.Neu, Chronos.Deviations.DeviationState.Erstellt
-                                        SetCellTextAndColor(c, FadeTypes.SemiTransparent, "ZYKLISCHE TURNUSABWEICHUNG", x, CurrentLine.AbsenceID, rasr.Start, rasr.End, rasr.UserConfirmed, userColor)
+                                        SetCellTextAndColor(c, FadeTypes.SemiTransparent, "ZYKLISCHE TURNUSABWEICHUNG", x, CurrentLine.AbsenceID, OriginalDeviationStart + CurrentLine.Begin, OriginalDeviationStart + CurrentLine.End, rasr.UserConfirmed, userColor)
                                     Case Chronos.Deviations.DeviationState.ChefBestaetigt, Chronos.Deviations.DeviationState.UserDelRequest, Chronos.Deviations.DeviationState.Gebucht
                                         SetCellTextAndColor(c, FadeTypes.Full, "ZYKLISCHE TURNUSABWEICHUNG", x, CurrentLine.AbsenceID, OriginalDeviationStart + CurrentLine.Begin, OriginalDeviationStart + CurrentLine.End, rasr.UserConfirmed, userColor)
                                 End Select
@@ -599,8 +599,10 @@ Public Class frmUrlaubsplan
             Val = Math.Round(TS.TotalHours, 2)
         ElseIf TS.TotalDays = 1 Then
             GrundText = "Tag"
+            Val = Math.Round(TS.TotalDays, 2)
         Else
             GrundText = "Tage"
+            Val = Math.Round(TS.TotalDays, 2)
         End If
 
         sb.AppendLine("Dauer:    " & Val & " " & GrundText)
