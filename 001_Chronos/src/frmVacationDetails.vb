@@ -308,6 +308,9 @@ Public Class frmVacationDetails
             lblRest.Text = ""
             lblVacYearState.Text = ""
             lblVacYearVacWeeks.Text = ""
+            lblGesamt.Text = ""
+            lblTrunkEndValueDesc.Visible = False
+            lblTrunkEndValue.Visible = False
         End If
         cSaldo.DefaultCellStyle.Font = New Font(dgDetails.Font, FontStyle.Bold)
         cDA.DefaultCellStyle.Font = New Font(dgDetails.Font, FontStyle.Italic)
@@ -327,7 +330,7 @@ Public Class frmVacationDetails
 
         Dim _Von As Date = CurrentYear.Begin_UJ
         Dim _Bis As Date = CurrentYear.End_UJ
-        If tscmdShowConsumtionAfterStichtag.Checked Then _Bis = tsdtpStart.Selector.SelectedDate
+        If Not tscmdShowConsumtionAfterStichtag.Checked AndAlso tsdtpEnd.Selector.SelectedDate < _Bis Then _Bis = tsdtpEnd.Selector.SelectedDate
 
         Dim md As New Member(UserID)
         Dim abs, devo, devr As DataTable
@@ -836,7 +839,7 @@ Public Class frmVacationDetails
                 Dim rowHeights As New List(Of Integer) From {
                         gpHeader.RowHeights(0) * 2
                         }
-                gpHeader.SetRowHeights(rowHeights)
+                If PageNumber = 1 Then gpHeader.SetRowHeights(rowHeights)
                 gpHeader.WidthScaleFactor = gpReport.WidthScaleFactor
                 ' The info block above is drawn on every page. The report grid prints only until
                 ' it is finished. If it needs more pages, the method leaves here and the next call
