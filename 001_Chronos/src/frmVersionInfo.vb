@@ -113,6 +113,9 @@ Public Class frmVersionInfo
         tscmdInstallUpdate.Visible = Not Startup
         tscmdSkipUpdate.Text = "&Weiter (Anmelden nicht möglich)"
         tscmdSkipUpdate.Image = My.Resources.ApoM_Icons.go_next
+        lblMessage.Text = "Dies ist eine Entwicklerversion. "
+        ColorLabel(lblMessage, ColorStyle.Information)
+
       Case UpdateState.NoUpdate
         tscmdInstallUpdate.Text = "&Neu Installieren"
         lblMessage.Text = "ApoTimer ist auf dem neuesten Stand. "
