@@ -442,6 +442,7 @@ Public Class frmZeitterminalEdit
     Private Sub RefreshForm()
         If IsFormRefreshing Then Exit Sub
         IsFormRefreshing = True
+        Try
 
         'DataGridView leeren und neu mit Daten zu füllen
         dgEditTerminal.Rows.Clear()
@@ -623,7 +624,9 @@ Public Class frmZeitterminalEdit
 
         dgEditTerminal.ClearSelection()
         CheckIfUpdateable()
-        IsFormRefreshing = False
+        Finally
+            IsFormRefreshing = False
+        End Try
     End Sub
 
     ''' <summary>
@@ -800,6 +803,7 @@ Public Class frmZeitterminalEdit
         Dim datenBisTag As String() = rCurrentDay(2).ToString.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
 
         For i3 = 0 To datenBisTag.GetUpperBound(0)
+            If datenBisTag(i3).Trim.Length = 0 Then Continue For
             Dim datenBisStunde As String() = Split(datenBisTag(i3), "-")
             Dim fromTime As TimeSpan = Convert.ToDateTime(datenBisStunde(0) & ":00").TimeOfDay
             Dim toTime As TimeSpan = Convert.ToDateTime(datenBisStunde(1) & ":00").TimeOfDay
@@ -1019,6 +1023,7 @@ Public Class frmZeitterminalEdit
     End Sub
 
     Private Sub dgEditTerminal_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgEditTerminal.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         Select Case e.ColumnIndex
             Case enDG.Delete : DeleteCurrentRow()
         End Select
@@ -1059,8 +1064,9 @@ Public Class frmZeitterminalEdit
     End Sub
 
     Private Sub tsdtpDate_DateChanged(sender As Object, e As EventArgs) Handles tsdtpDate.DateChanged
-        ' Cancel keeps the current day; the changes stay in the grid.
-        If CheckIfEdited() Then If ShowMessage.Question("Änderungen wurden nicht gespeichert. ", "Trotzdem Tag wechseln?", MessageButtons.OKCancel, MessageDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        ' Cancel keeps the current day; the changes stay in the grid. Setting SelectedDate raises
+        ' no DateChanged.
+        If CheckIfEdited() Then If ShowMessage.Question("Änderungen wurden nicht gespeichert. ", "Trotzdem Tag wechseln?", MessageButtons.OKCancel, MessageDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then tsdtpDate.Selector.SelectedDate = prv_Today : Exit Sub
 
         tsdtpDate.HideDropDown()
         ' Tells the Today setter not to write back into the selector.
@@ -1084,6 +1090,7 @@ Public Class frmZeitterminalEdit
     Private Sub tscmdSave_Click(sender As Object, e As EventArgs) Handles tscmdSave.Click
         'Tag löschen und neu anlegen
         Query.Terminal.mdlQuery_Terminal.DelISTZeitenBetweenDates(UserID, prv_Today, prv_Today, "frmZeitterminalEdit - Speichern")
+        Dim saveFailed As Boolean = False
 
         For Each rTagesArbeitszeit As DataGridViewRow In dgEditTerminal.Rows
             Select Case CType(rTagesArbeitszeit.Cells(14).Value, Updated)
@@ -1098,8 +1105,8 @@ Public Class frmZeitterminalEdit
                     Dim dateTimeGeht As Date = #1/1/1900#
                     If rTagesArbeitszeit.Cells(7).Value.ToString <> String.Empty AndAlso rTagesArbeitszeit.Cells(7).Value.ToString <> "00:00" Then dateTimeGeht = Convert.ToDateTime(CStr(Today.Date) & " " & rTagesArbeitszeit.Cells(7).Value.ToString & ":00")
 
-                    ' Saving stops at the first row for which SetISTZeit_Manually returns -1; rows
-                    ' after it are not written.
+                    ' A row for which SetISTZeit_Manually returns -1 keeps its state; the rows
+                    ' after it are still written.
                     If -1 = Query.Terminal.mdlQuery_Terminal.SetISTZeit_Manually(CInt(rTagesArbeitszeit.Cells(0).Value), UserID,
                                                                                  CDbl(rTagesArbeitszeit.Cells(3).Value),
                                                                                  CDbl(rTagesArbeitszeit.Cells(4).Value),
@@ -1110,13 +1117,17 @@ Public Class frmZeitterminalEdit
                                                                                  CInt(rTagesArbeitszeit.Cells(10).Value),
                                                                                  CType(rTagesArbeitszeit.Cells(12).Value, Enums.GrundID),
                                                                                  Status.ISTZeitStatus.editOK_User,
-                                                                                 dateTimeKommt, dateTimeGeht) Then Exit For
+                                                                                 dateTimeKommt, dateTimeGeht) Then saveFailed = True : Continue For
                     rTagesArbeitszeit.Cells(14).Value = Updated.Ok
             End Select
         Next
         ' Runs after all rows are written, on the stored state of the day.
         If Settings.Settings.Companys(CompanyId).NightshiftBreakIsZa Then
             Query.Abwesenheit.mdlQuery_Abwesenheit.RefreshNdBreakOnDate(CompanyId, UserID, prv_Today)
+        End If
+        If saveFailed Then
+            ShowError("Speichern fehlgeschlagen!",, 5000)
+            Exit Sub
         End If
         ' Save stays disabled until the next change.
         IsNotEditedYet = True
@@ -1165,11 +1176,12 @@ Public Class frmZeitterminalEdit
     End Sub
 
     Private Sub mickCompGrpTasks_CheckedChanged(sender As Object, e As EventArgs) Handles mickCompGrpTasks.CheckedChanged
-        ' Ignored during a reload and outside the Enterprise edition; the setting is only stored
-        ' when allowed.
-        If IsBusy OrElse Edition.Check(SoftwareEdition.Enterprise, "") = False Then Exit Sub
+        ' Outside the Enterprise edition nothing happens. During a reload only RefreshForm's own
+        ' switch reloads the jobs, and the setting is not stored.
+        If (IsBusy AndAlso Not IsFormRefreshing) OrElse Edition.Check(SoftwareEdition.Enterprise, "") = False Then Exit Sub
 
         LoadTaetigkeiten()
+        If IsBusy Then Exit Sub
         CurrentUser.Settings.TerminalEdit.LoadComGrpTasks = mickCompGrpTasks.Checked
     End Sub
 
