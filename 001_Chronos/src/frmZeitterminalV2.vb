@@ -50,6 +50,9 @@ Public Class frmZeitterminalV2
     ' Bspw zum Setzen von Cell-Image als auch als (einzigstes) Feld in SpalteImage, das nicht angezeigt wird
     Private Shared ReadOnly EMPTY_BITMAP As Image = New Bitmap(1, 1)
 
+    ' Gemeinsame Schrift für alle Turnus-Kopfzeilen
+    Private Shared ReadOnly HEADER_FONT As Font = New Font("Verdana", 9, FontStyle.Bold)
+
     ' Form Rechte, und gleichzeitig Berechtigung für "Alle Mitarbeiter" anzeigen
     Public Property _EditRights() As Boolean
         Get
@@ -339,11 +342,12 @@ Public Class frmZeitterminalV2
 
                     ' Markierung entfernen
                     dgTerminal.ClearSelection()
+                    pZuBuchendeZeiten.Visible = True
                 End If
                 strStep = "FärbeDatum"
             Catch ex As Exception
                 ShowMessage.Exception(ex, $"Unbehandelte Ausnahme beim Laden des Formulars bei Step '{strStep}' {Name}. Bitte erneut öffnen oder aktualisieren. (ReloadForm)")
-                ' Only the Shown handler makes this panel visible.
+                ' The next successful grid load makes this panel visible again.
                 pZuBuchendeZeiten.Visible = False
             Finally
                 IsBusy = False
@@ -370,7 +374,7 @@ Public Class frmZeitterminalV2
         ' Gelbe Hintergrundfarbe für Kopfzeilen
         For Each cell As DataGridViewCell In newDGRow.Cells
             cell.Style.BackColor = Color.LightGoldenrodYellow
-            cell.Style.Font = New Font("Verdana", 9, FontStyle.Bold)
+            cell.Style.Font = HEADER_FONT
         Next
     End Sub
 
@@ -418,6 +422,7 @@ Public Class frmZeitterminalV2
         If e.ColumnIndex < 0 Then Exit Sub
 
         TerminalClicked = True
+        Try
 
         ' Only button cells act, so headers, confirmed days and absence days ignore clicks on
         ' converted cells.
@@ -460,7 +465,9 @@ Public Class frmZeitterminalV2
                     End If
             End Select
         End If
-        TerminalClicked = False
+        Finally
+            TerminalClicked = False
+        End Try
     End Sub
 
     ''' <summary>
