@@ -8,9 +8,12 @@ Module mdlPubFunc
     Public Function MakeScreenshot(f As System.Windows.Forms.Form, Optional Zoomfactor As Double = 1) As Bitmap
         Try
             Dim screen = New Bitmap(f.Size.Width, f.Size.Height)
-            Dim gr = Graphics.FromImage(screen)
-            gr.CopyFromScreen(f.Location, New Point(0, 0), f.Size, CopyPixelOperation.SourceCopy)
-            screen = screen.ResizeImage(New Size(screen.Size.Width * Zoomfactor, screen.Height * Zoomfactor), True)
+            Using gr = Graphics.FromImage(screen)
+                gr.CopyFromScreen(f.Location, New Point(0, 0), f.Size, CopyPixelOperation.SourceCopy)
+            End Using
+            Dim resized = screen.ResizeImage(New Size(screen.Size.Width * Zoomfactor, screen.Height * Zoomfactor), True)
+            If resized IsNot screen Then screen.Dispose()
+            screen = resized
             Windows.Forms.Clipboard.SetImage(screen) 'Screenshot in Zwischenablage übertragen
             Return screen
         Catch ex As Exception
