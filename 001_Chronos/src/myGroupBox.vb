@@ -25,17 +25,21 @@ Public Class myGroupBox
     ''' </summary>
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         Dim tSize As Size = System.Windows.Forms.TextRenderer.MeasureText(Me.Text, Me.Font)
-        Dim borderRect As Rectangle = e.ClipRectangle
+        Dim borderRect As Rectangle = Me.ClientRectangle
         borderRect.Y = borderRect.Y + tSize.Height \ 2
         borderRect.Height = borderRect.Height - tSize.Height \ 2
         ControlPaint.DrawBorder(e.Graphics, borderRect, Me.prv_borderColor, ButtonBorderStyle.Solid)
-        Dim textRect As Rectangle = e.ClipRectangle
+        Dim textRect As Rectangle = Me.ClientRectangle
         ' The caption is drawn 6 pixels in from the left, over a BackColor fill that blanks the
         ' border behind it.
         textRect.X = textRect.X + 6
         textRect.Width = tSize.Width
         textRect.Height = tSize.Height
-        e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), textRect)
-        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Me.ForeColor), textRect)
+        Using backBrush As New SolidBrush(Me.BackColor)
+            e.Graphics.FillRectangle(backBrush, textRect)
+        End Using
+        Using foreBrush As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(Me.Text, Me.Font, foreBrush, textRect)
+        End Using
     End Sub
 End Class
