@@ -566,7 +566,7 @@ Public Class DBActions
         Dim result As Boolean
         Dim tmp As Object = ""
         result = ExecScalarAsync(cmd, tmp, MethodeName)
-        If tmp Is Nothing OrElse IsDBNull(tmp) Then
+        If Not result OrElse tmp Is Nothing OrElse IsDBNull(tmp) Then
             dReturn = New Date(1900, 1, 1)
         Else
             dReturn = CDate(tmp)
@@ -713,6 +713,8 @@ Public Class DBActions
                                 End If
                             End If
                             ReturnValue = -1
+                        Catch ex As MySqlException When ex.Number = 1644
+                            Throw New MySqlSignalException(ex.Message, ex.Number.ToString(), ex)
                         Catch ex As Exception
                             If Not ErrorReportIgnoredReports.Contains(MethodeName) AndAlso i = 1 Then
                                 ShowMessage.ShowMessage.Exception(ex, "Systemfehler bei Methode '" & MethodeName & "'. ")
@@ -796,7 +798,7 @@ Public Class DBActions
         Dim result As Boolean
         Dim tmp As Object = ""
         result = ExecScalarAsync(cmd, tmp, MethodeName)
-        If tmp Is Nothing OrElse IsDBNull(tmp) Then
+        If Not result OrElse tmp Is Nothing OrElse IsDBNull(tmp) Then
             dReturn = New Date(1900, 1, 1)
         Else
             dReturn = CDate(tmp)
@@ -976,6 +978,8 @@ Public Class DBActions
                     ShowMessage.ShowMessage.Exception(ex, "MySqlNET-Fehler bei Methode '" & MethodeName & "'. ")
                 End If
                 iReturn = -1
+            Catch ex As MySqlException When ex.Number = 1644
+                Throw New MySqlSignalException(ex.Message, ex.Number.ToString(), ex)
             Catch ex As Exception
                 If Not ErrorReportIgnoredReports.Contains(MethodeName) Then
                     ShowMessage.ShowMessage.Exception(ex, "Systemfehler bei Methode '" & MethodeName & "'. ")
@@ -1030,6 +1034,8 @@ Public Class DBActions
                                 End If
                             End If
                             iReturn = -1
+                        Catch ex As MySqlException When ex.Number = 1644
+                            Throw New MySqlSignalException(ex.Message, ex.Number.ToString(), ex)
                         Catch ex As Exception
                             If Not ErrorReportIgnoredReports.Contains(MethodeName) AndAlso i = 1 Then
                                 ShowMessage.ShowMessage.Exception(ex, "Systemfehler bei Methode '" & MethodeName & "'. ")
@@ -1068,14 +1074,16 @@ Public Class DBActions
     Private Delegate Function ExecReaderDelegateODBC(cmd As Odbc.OdbcCommand, ByRef dt As DataTable) As Boolean
 
     ''' <summary>
-    ''' Precondition: dt arrives empty, with at least FieldCount columns in result order. Values are
-    ''' copied by position, and countrow starts at 0 to index the rows added here. Rows go straight
-    ''' into the caller's table object, so dt fills even before EndInvoke hands the reference back.
+    ''' Precondition: dt has at least FieldCount columns in result order. Rows left from an earlier
+    ''' attempt are cleared first, values are copied by position, and countrow indexes the rows
+    ''' added here. Rows go straight into the caller's table object, so dt fills even before
+    ''' EndInvoke hands the reference back.
     ''' </summary>
     Private Shared Function ExecReader(cmd As Odbc.OdbcCommand, ByRef dt As DataTable) As Boolean
         Zensavan.Write("(AsyncThreadID:" & Threading.Thread.CurrentThread.ManagedThreadId.ToString().PadLeft(3) & ") ")
         SyncLock cmd.Connection
             Using dr As Odbc.OdbcDataReader = cmd.ExecuteReader
+                dt.Rows.Clear()
                 If dr.HasRows Then
                     Dim countrow As Integer = 0
                     While dr.Read
@@ -1187,6 +1195,7 @@ Public Class DBActions
         Else
             SyncLock cmd.Connection
                 Using dr As MySqlDataReader = cmd.ExecuteReader
+                    dt.Rows.Clear()
                     If dr.HasRows Then
                         Dim countrow As Integer = 0
                         While dr.Read
