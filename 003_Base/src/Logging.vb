@@ -17,12 +17,14 @@ Public NotInheritable Class Logging : Implements IDisposable
 
 	Public Shared ReadOnly Property Log(fileName As String) As Logging
 		Get
-			If Logs.ContainsKey(fileName) Then
-				Return CType(Logs(fileName), Logging)
-			Else
-				' The constructor adds the new instance to Logs.
-				Return New Logging(fileName)
-			End If
+			SyncLock Logs.SyncRoot
+				If Logs.ContainsKey(fileName) Then
+					Return CType(Logs(fileName), Logging)
+				Else
+					' The constructor adds the new instance to Logs.
+					Return New Logging(fileName)
+				End If
+			End SyncLock
 		End Get
 	End Property
 
@@ -88,7 +90,7 @@ Public NotInheritable Class Logging : Implements IDisposable
             ' symbols are available.
             Dim st As New StackTrace(exception, True)
             Dim sf As StackFrame
-            For Each sf In st.GetFrames
+            For Each sf In If(st.GetFrames, New StackFrame() {})
               ' A line number of 0 means the frame has no file information, so only frames that
               ' map to source lines are written.
               If sf.GetFileLineNumber > 0 Then
@@ -100,12 +102,12 @@ Public NotInheritable Class Logging : Implements IDisposable
             If errorLineNumber > 0 Then
               sw.WriteLine("Err.Erl:          {0}", errorLineNumber.ToString)
             End If
-            sw.WriteLine("TargetSite:       {0}", exception.TargetSite.ToString)
+            sw.WriteLine("TargetSite:       {0}", exception.TargetSite)
             sw.WriteLine("Message:          {0}", exception.Message)
             sw.WriteLine("StackTrace:       {0}", Environment.NewLine & exception.StackTrace)
             If exception.InnerException IsNot Nothing Then
               sw.WriteLine("Inner Source:     {0}", exception.InnerException.Source)
-              sw.WriteLine("Inner TargetSite: {0}", exception.InnerException.TargetSite.ToString)
+              sw.WriteLine("Inner TargetSite: {0}", exception.InnerException.TargetSite)
               sw.WriteLine("Inner Message:    {0}", exception.InnerException.Message)
               sw.WriteLine("Inner StackTrace: {0}", Environment.NewLine & exception.InnerException.StackTrace)
             End If
