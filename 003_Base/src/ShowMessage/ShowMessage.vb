@@ -93,7 +93,9 @@ Namespace ShowMessage
 
             ' ShowDialog runs first in the initializer, so Result is read only after the dialog
             ' has closed.
-            Return New InputBoxResult With {.DialogResult = frm.ShowDialog(), .Result = frm.Result}
+            Dim ret As New InputBoxResult With {.DialogResult = frm.ShowDialog(), .Result = frm.Result}
+            frm.Dispose()
+            Return ret
         End Function
 
         Public Function Information(ByVal Text As String) As DialogResult
@@ -224,7 +226,9 @@ Namespace ShowMessage
             frm.SizeForm()
 
             frm.StartPosition = FormStartPosition.CenterScreen
-            Return frm.ShowDialog
+            Dim dr As DialogResult = frm.ShowDialog
+            frm.Dispose()
+            Return dr
         End Function
 
         Private Sub OnExFormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
@@ -384,7 +388,9 @@ Namespace ShowMessage
             frm.SizeForm()
 
             frm.StartPosition = FormStartPosition.CenterScreen
-            Return frm.ShowDialog
+            Dim dr As DialogResult = frm.ShowDialog
+            frm.Dispose()
+            Return dr
         End Function
 
         ''' <summary>
@@ -434,7 +440,7 @@ Namespace ShowMessage
 
             ' Frames of the thrown exception with file info, independent of the caller frame
             ' above.
-            Dim frames() As StackFrame = (New StackTrace(ex, True)).GetFrames()
+            Dim frames() As StackFrame = If((New StackTrace(ex, True)).GetFrames(), New StackFrame() {})
 
             For Each x As StackFrame In frames
                 ' Frames without line information, typically those without debug symbols, are left
@@ -485,7 +491,7 @@ Namespace ShowMessage
                     Dim de_as As System.Collections.DictionaryEntry = DE.Current
 
                     strFull.AppendLine()
-                    strFull.AppendFormat("    {0} : {1}", de_as.Key.ToString, de_as.Value.ToString)
+                    strFull.AppendFormat("    {0} : {1}", de_as.Key.ToString, Convert.ToString(de_as.Value))
 
                 Loop
             End If
