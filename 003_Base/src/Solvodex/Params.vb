@@ -94,10 +94,8 @@ Public Class Params
             End If
             Return False
         Else
-            ' CType throws when the stored text is not an integer, unlike the global Integer
-            ' overload, which returns False.
-            value = CType(Val, Integer)
-            Return True
+            ' Like the global Integer overload, text that is not an integer returns False.
+            Return Integer.TryParse(Val, value)
         End If
 
     End Function
