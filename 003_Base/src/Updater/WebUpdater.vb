@@ -124,7 +124,7 @@ Public Class WebUpdater
 		Public ReadOnly Property MinVersion As Version
 			Get
 				'If UseShortVersion then returns only Major.Minor.Build. Revsion will be ignored.
-				If Updater.UseShortVersion Then
+				If Updater.UseShortVersion AndAlso prv_MinVersion IsNot Nothing Then
 					Return New Version(prv_MinVersion.Major, prv_MinVersion.Minor, prv_MinVersion.Build)
 				Else
 					Return prv_MinVersion
@@ -356,7 +356,7 @@ Public Class WebUpdater
 				Else
 					Dim VersionToOld As Boolean = (Updater.CurrentVersion() < MinVersion)
 					Dim UpdateVersionToOld As Boolean = (UpdateVersion < MinVersion)
-					If Updater.CurrentVersion() <> UpdateVersion Then
+					If Updater.CurrentVersion() < UpdateVersion Then
 						If VersionToOld Then
 							If UpdateVersionToOld Then
 								prv_UpdateStatus = UpdateState.VersionToOld
@@ -476,10 +476,11 @@ Public Class WebUpdater
 				If Host.StartsWith("http", StringComparison.CurrentCultureIgnoreCase) Then
 					If Directory.Exists(Path.GetDirectoryName(InstallerPath)) = False Then Directory.CreateDirectory(Path.GetDirectoryName(InstallerPath))
 					If File.Exists(InstallerPath) Then Return DownloadResult.FileExistsRetry
-					Dim WebClient = New System.Net.WebClient
+					Using WebClient = New System.Net.WebClient
 					Dim RemoteURL As String = Extensions.StringExtensions.CombineURL(Host, {ApplicationName.ToLower, Path.GetFileName(InstallerPath)})
 					AnimationControls.SetText(Anima, "Update " & UpdateVersion.ToString & " wird heruntergeladen...")
 					WebClient.DownloadFile(RemoteURL, InstallerPath)
+					End Using
 				Else
 					Dim FtpClient As New FTP(FtpUser, FtpPassword, Host)
 					FtpClient.DownloadFile(Path.GetFileName(InstallerPath), InstallerPath)
