@@ -5,7 +5,7 @@ Public Class Zensavan
 	Public Shared Event LineWritten(e As LineWrittenEventArgs)
 	Private Const PREFIX_STRING As String = "    "
 	Private Shared LineBuffer As String
-	Private Shared Prefix As String
+	Private Shared Prefix As String = String.Empty
 
 	Public Enum LineTypes
 		SQL
