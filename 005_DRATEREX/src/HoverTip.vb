@@ -151,7 +151,7 @@ Public Class HoverTip : Implements IDisposable
             Dim location As Point = New Point(0, 0)
 
             ' Determine whether tooltip will fit on the right of the cursor
-            If pos.X + sizeCursor.Width + Me.prv_window.Width > bounds.Width Then
+            If pos.X + sizeCursor.Width + Me.prv_window.Width > bounds.Right Then
 
                 location.X = pos.X - Me.prv_window.Width
             Else
@@ -159,7 +159,7 @@ Public Class HoverTip : Implements IDisposable
             End If
 
             ' Determine whether tooltip will fit under the cursor
-            If pos.Y + sizeCursor.Height + Me.prv_window.Height > bounds.Height Then
+            If pos.Y + sizeCursor.Height + Me.prv_window.Height > bounds.Bottom Then
 
                 ' Above the cursor, the cursor height is subtracted as well as the window height.
                 location.Y = pos.Y - Me.prv_window.Height - sizeCursor.Height
@@ -174,7 +174,10 @@ Public Class HoverTip : Implements IDisposable
 
     ' =========================================== Event Handlers
     Private Sub Handler_Disposed(sender As Object, e As EventArgs)
-        ' Parent disposal disposes this tip, but its dictionary entry remains.
+        ' Parent disposal disposes this tip and removes its dictionary entry.
+        If _instances.ContainsKey(Me.prv_parent) AndAlso _instances(Me.prv_parent) Is Me Then
+            _instances.Remove(Me.prv_parent)
+        End If
         Dispose()
     End Sub
 
