@@ -42,7 +42,7 @@ Namespace Base
                             ' "--timeout=5000" has "=" at index 9, so the name is Substring(2, 7)
                             ' = "timeout" and the value is "5000". Any later "=" stays in the
                             ' value.
-                            results.Add(New Argument(arg.Substring(wordParameter.Length, arg.IndexOf(wordValueSeparator) - 2), arg.Substring(arg.IndexOf(wordValueSeparator) + 1)))
+                            results.Add(New Argument(arg.Substring(wordParameter.Length, arg.IndexOf(wordValueSeparator) - wordParameter.Length), arg.Substring(arg.IndexOf(wordValueSeparator) + 1)))
                         Else 'no wordValueSeparator, assume that "simplified" parameter is enabled
                             ' A word option without "=" gets the value "True".
                             results.Add(New Argument(arg.Substring(wordParameter.Length), True.ToString()))
