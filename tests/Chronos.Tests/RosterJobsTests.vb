@@ -67,6 +67,17 @@ Public Class RosterJobsTests
                End Sub)
     End Sub
 
+    ''' <summary>Pausentrennlinien at 12 and 15 Uhr: the hour headers of both hours are red, not just the first one's.</summary>
+    <Fact>
+    Public Sub EveryNoonHourHeaderIsRed()
+        Roster(Sub(f)
+                   f.DayNoon = New List(Of Integer) From {12, 15}
+                   f.tscmdRefresh.PerformClick()
+                   Dim noon = f.dgDienstplan.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Index >= frmDienstplanV2.enDG.AutoTablesBeginn AndAlso CDate(c.Tag) = Monday AndAlso {"12", "15"}.Contains(c.HeaderText))
+                   Assert.Equal({Color.Red, Color.Red}, noon.Select(Function(c) c.HeaderCell.Style.ForeColor))
+               End Sub)
+    End Sub
+
     ''' <summary>
     ''' Arbeitszeit prüfen: Rita's Monday of 12 hours under a working-time agreement allowing 10
     ''' opens her check result with that warning.
