@@ -15,6 +15,34 @@ Public Class AbsenceAccountTests
         ChronosTestDb.Exec("INSERT INTO mitarbeiter (ID, FirmaID, Nachname, Vorname, TaetigkeitID, EintrittsDatum) VALUES (@p0, 1, 'T23 Conrad', 'Carla', 1, '2020-01-01')", Carla)
     End Sub
 
+    ''' <summary>An Übertrag entry that is no number saves nothing, and the next Übertrag dialog still offers the stored carry-over.</summary>
+    <Fact>
+    Public Sub CarryOverDialogKeepsTheStoredValueAfterAnEntryThatIsNoNumber()
+        ChronosTestDb.Exec("INSERT INTO abwkonten (MitarbeiterID, GrundID, Tagesdatum, Wert, AbwKommentarID) VALUES (@p0, 6, '1900-01-01', 5, 1)", Carla)
+        Dim offered As New List(Of String)
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miMember").PerformClick()
+                       WaitFor(Function() main.MdiChildren.OfType(Of frmMitarbeiter).Any(Function(f) f.dgMembersList.RowCount > 2))
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Employee).Id = Carla).Cells(1)
+                       list.tscmdKonten.PerformClick()
+                       main.MdiChildren.OfType(Of frmAbwKonto).Single.tscmdRefresh.PerformClick()
+                       Dim konto = main.MdiChildren.OfType(Of frmAbwKonto).Single.AbwK
+                       For Each entry In {"fünf", "6"}
+                           Answer(Of Form)(Sub() konto.tscmdUebertrag.PerformClick(),
+                                           Sub(d)
+                                               If d.GetType.Name <> "frmInputForm" Then Return
+                                               Dim txt = d.Controls.Find("txtInput", True).Single
+                                               offered.Add(txt.Text)
+                                               txt.Text = entry
+                                               d.Controls.Find("cmd2", True).OfType(Of Button).Single.PerformClick()
+                                           End Sub)
+                       Next
+                   End Sub)
+        Assert.Equal({"5", "5"}, offered)
+    End Sub
+
     <Fact>
     Public Sub CarryOverAndManualCorrectionAreSavedAndPrinted()
         Dim ps = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
