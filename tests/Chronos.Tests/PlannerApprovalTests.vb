@@ -93,6 +93,32 @@ Public Class PlannerApprovalTests
                    End Sub)
     End Sub
 
+    ''' <summary>The comment the administrator edits while refusing goes into the notification mail to Paula.</summary>
+    <Fact>
+    Public Sub AbwesenheitenBestaetigenMailsTheEditedCommentOfARefusal()
+        Dim wanted = Absence(Today.AddDays(30), 5, Enums.GrundID.Urlaub, Absences.AbsenceState.Erstellt)
+        ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True')", "Mail\NotifyRequestChanges")
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           Item(main, "miAbwBestaetigung").PerformClick()
+                           Dim f = main.MdiChildren.OfType(Of frmAbwesenheitBestaetigen).Single
+                           WaitFor(Function() f.dgVacBestaetigen.RowCount > 0)
+                           f.mickCommentOnCancel.Checked = True
+                           Pick(f.dgVacBestaetigen, frmAbwesenheitBestaetigen.enDG.ID, wanted)
+                           Answer(Of Form)(Sub() f.tscmdDeny.PerformClick(),
+                                           Sub(d)
+                                               If d.GetType.Name <> "frmInputForm" Then Return
+                                               d.Controls.Find("txtInput", True).Single.Text = "Schlüssel abgeben"
+                                               d.Controls.Find("cmd2", True).OfType(Of Button).Single.PerformClick()
+                                           End Sub)
+                       End Sub)
+            Assert.EndsWith("Kommentar:" & vbTab & "Schlüssel abgeben", CStr(ChronosTestDb.Exec("SELECT mn.Body FROM mail_nachricht mn JOIN mail_empfaenger me ON me.Mail_NachrichtID=mn.ID WHERE me.MitarbeiterID=@p0", Uid)))
+        Finally
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value='False' WHERE FirmaID=1 AND `Key`=@p0", "Mail\NotifyRequestChanges")
+        End Try
+    End Sub
+
     ''' <summary>Paula works 08:00-16:00 every day; her confirmed sick leave of yesterday is booked into her time sheet.</summary>
     <Fact>
     Public Sub AbwesenheitNachbuchenBooksTheConfirmedAbsenceIntoTheTimeSheet()
