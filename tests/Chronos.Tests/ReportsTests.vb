@@ -56,6 +56,16 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub AbwesenheitskontenLeavesTheExitDateEmptyWhileTheEmployeeStays()
+        Report(Of frmAbwesenheitskontenliste)("miAbwesenheitskontenliste",
+            Sub(f)
+                f.tsdpMonth.Selector.SelectedDate = #1/1/2023#
+                f.tscmdRefresh.PerformClick()
+                Assert.Equal({"Zander 01.04.2022 ", "Zeller 01.04.2022 "}, Shown(f.dgDaten, 1, 3, 4))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DienstausmassShowsEachRotaOfTheYearWithItsDays()
         Report(Of frmWeeklyhourOverview)("miWeeklyHourOverview",
             Sub(f)
