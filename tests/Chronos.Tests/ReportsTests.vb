@@ -66,6 +66,18 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub AbwesenheitskontenShowsTheAccountsOfAnArchivedEmployee()
+        ChronosTestDb.Exec("UPDATE mitarbeiter SET Geloschen=1 WHERE ID=@p0; INSERT INTO abwkonten (MitarbeiterID, GrundID, Tagesdatum, Wert, AbwKommentarID) VALUES (@p0, 2, '2023-05-10', 8, 100)", Bernd)
+        Report(Of frmAbwesenheitskontenliste)("miAbwesenheitskontenliste",
+            Sub(f)
+                f.tsdpMonth.Selector.SelectedDate = #1/1/2023#
+                f.tsckShowArchive.Checked = True
+                f.tscmdRefresh.PerformClick()
+                Assert.Contains("Zeller (archiviert) Bernd 8,00", Shown(f.dgDaten, 1, 2, "K"))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DienstausmassShowsEachRotaOfTheYearWithItsDays()
         Report(Of frmWeeklyhourOverview)("miWeeklyHourOverview",
             Sub(f)
