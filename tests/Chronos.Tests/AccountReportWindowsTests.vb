@@ -55,6 +55,15 @@ Public Class AccountReportWindowsTests
     End Sub
 
     <Fact>
+    Public Sub MonthFiguresKeepStandbyHoursAndFeeGroupsInAMonthWithoutNightDuty()
+        SetFeeGroup(0, CompanyId, "NZ", "Nachtzuschlag")
+        Dim job = ChronosTestDb.Exec("INSERT INTO taetigkeit (FirmaID, Name, Bereitschaft, AllIn) VALUES (@p0, 'Rufbereitschaft', 1, 1); SELECT LAST_INSERT_ID();", CompanyId)
+        ChronosTestDb.Exec("INSERT INTO istzeiten (MitarbeiterID, IstZeit, Beginn, Ende, TaetigkeitID) VALUES (@p0, 3, '2024-07-02 20:00', '2024-07-02 23:00', @p1)", Uid, job)
+        Assert.Equal(3.0, CDbl(GetNdBdInMonth(CompanyId, Uid, #7/1/2024#).Rows(0)(enGetNdBdInMonth.Bereitschaftsdienst)))
+        Assert.Equal(1, GetFeeValuesInMonth(CompanyId, Uid, #7/1/2024#).Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub TurnusTemplateReturnsTheChosenRotaOfTheChosenEmployee()
         Using f As New frmTurnusTemplate With {._FirmaID = CompanyId}
             f.Show()
