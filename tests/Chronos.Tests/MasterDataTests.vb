@@ -129,6 +129,26 @@ Public Class MasterDataTests
         Assert.Equal("9:12,10:7", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(Hour, ':', Amount) ORDER BY Hour) FROM salesperhour WHERE FirmaID=1 AND Date=@p0", day))
     End Sub
 
+    ''' <summary>Hours of today that have already begun are no future data and are imported.</summary>
+    <Fact>
+    Public Sub SalesCsvImportsTheHoursOfTodayThatHaveBegun()
+        Dim hour = Now.Hour
+        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "verkauf-heute-t24.csv")
+        IO.File.WriteAllLines(csv, {$"{Today:dd.MM.yyyy} {hour}:00;5"})
+        Window(Of frmPersonalplanung)("miImpSalesPerHour",
+            Sub(f)
+                Answer(Of Form)(Sub() f.tscmdLoad.PerformClick(),
+                                Sub(d)
+                                    If d.GetType().Namespace <> "System.Windows.Forms" Then Return
+                                    Descendants(d).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
+                                    Descendants(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                End Sub)
+                Assert.Empty(Messages(Sub() f.tscmdImport.PerformClick()))
+            End Sub)
+        IO.File.Delete(csv)
+        Assert.Equal($"{hour}:5", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(Hour, ':', Amount)) FROM salesperhour WHERE FirmaID=1 AND Date=@p0", Today))
+    End Sub
+
 #Region "Helpers"
 
     ''' <summary>Logs in as the administrator, opens the window of the Verwaltung item and runs test once it has loaded.</summary>
