@@ -166,6 +166,23 @@ Public Class AccountReportWindowsTests
     End Sub
 
     ''' <summary>
+    ''' One-month periods counted from the entry date 01.01.2020: 01.07.2024 begins the July period,
+    ''' with Bernd's five Mondays of 8 hours.
+    ''' </summary>
+    <Fact>
+    Public Sub DurchrechnungsperiodenStartsAMonthlyPeriodOnItsFirstDay()
+        ChronosTestDb.Exec("DELETE FROM kvitems WHERE FirmaID=@p0 AND Bezeichnung='Monatsdurchrechnung'", CompanyId)
+        Dim kv = ChronosTestDb.Exec("INSERT INTO kvitems (FirmaID, Bezeichnung, DrUnit, DrInMonths) VALUES (@p0, 'Monatsdurchrechnung', 2, 1); SELECT LAST_INSERT_ID();", CompanyId)
+        ChronosTestDb.Exec("UPDATE turnus SET KVitem=@p0 WHERE ID=@p1", kv, RotaId)
+        Using f As New frmDurchrechnungsperioden With {.CompanyId = CompanyId}
+            f.Show()
+            f.tsdpDate.Selector.SelectedDate = #7/1/2024#
+            f.tscmdRefresh.PerformClick()
+            Assert.Equal("Berg Bernd 01.07.2024-31.07.2024 40", f.dgDaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) $"{r.Cells(1).Value} {r.Cells(3).Value:dd.MM.yyyy}-{r.Cells(4).Value:dd.MM.yyyy} {CDec(r.Cells(5).Value):0.##}").Last())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A confirmed deviation with a deletion request still counts until it is deleted: a one-time one
     ''' of 2 hours on Monday 08.07.2024 and a cyclic one of 4 hours on Monday 01.07.2024 replace Bernd's 8.
     ''' </summary>
