@@ -51,6 +51,13 @@ Public Class RosterDataTests
     End Sub
 
     <Fact>
+    Public Sub NightShiftEndsTheNextMorning()
+        AddRota("2024-01-22", 1, {(1, 1, "22:00", "06:00")})
+        Dim m = New TimePlanner.Data.Company(CompanyId, #1/22/2024#, #1/28/2024#, False).Members.Get(Uid)
+        Assert.Equal({"22.01. 22:00-23.01. 06:00"}, m.Turnus.Select(Function(t) $"{t.Begin:dd.MM. HH:mm}-{t.End:dd.MM. HH:mm}"))
+    End Sub
+
+    <Fact>
     Public Sub SecondRotaFromTheSameDayReplacesTheFirst()
         AddRota("2024-01-18", 1, {(1, 1, "11:00", "19:00")})
         Dim von = #1/22/2024#, bis = #1/28/2024#
