@@ -75,6 +75,23 @@ Public Class TimeRecordingAdminTests
     End Sub
 
     <Fact>
+    Public Sub GantnerImportBooksAFileThatArrivesDuringTheImportOnce()
+        Dim file = IO.Path.Combine(Folder, "buchungen.csv")
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, @p2) ON DUPLICATE KEY UPDATE Value=VALUES(Value)", "Interfaces\GatActive", "Interfaces\GatImportPath", file)
+        InWindow(Of frmEchtzeitverwaltung)("miTimeimport", Sub(main, f)
+                                                              IO.File.WriteAllLines(file, {$"1;1;{Day:yyyyMMdd}080000;0;0;0;8303;0"})
+                                                              ' The terminal writes its next file right after the first one is deleted.
+                                                              Dim terminal = Task.Run(Sub()
+                                                                                          Do While IO.File.Exists(file) : Threading.Thread.Sleep(10) : Loop
+                                                                                          IO.File.WriteAllLines(file, {$"1;1;{Day:yyyyMMdd}163000;0;0;0;8303;0"})
+                                                                                      End Sub)
+                                                              Assert.Equal({"Datei(en) verarbeitet: Es wurden 2 Buchungen importiert. "}, Messages(Sub() f.miImportGat.PerformClick()))
+                                                              terminal.Wait()
+                                                          End Sub)
+        Assert.Equal(2, CInt(ChronosTestDb.Exec("SELECT COUNT(*) FROM istzeiten_imp WHERE MitarbeiterID=@p0", Dora)))
+    End Sub
+
+    <Fact>
     Public Sub BuchungshistorieRestoresTheArchivedBookingsOfTheChosenDays()
         ChronosTestDb.Exec("INSERT INTO admin_global (MitarbeiterID) VALUES (1)")
         ChronosTestDb.Exec("INSERT INTO istzeiten_imp_log (ID, MitarbeiterID, FirmaToken, Zeitstempel, KoGe) SELECT 8300301, @p0, Token, @p1, 1 FROM firma WHERE ID=1", Dora, Day.AddHours(8))
