@@ -111,6 +111,12 @@ Public Class TimeRecordingAdminTests
     End Sub
 
     <Fact>
+    Public Sub BezahltePausenOpensWithTheSavedActivity()
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, '3') ON DUPLICATE KEY UPDATE Value=VALUES(Value)", "BezahltePause\Aktiv", "BezahltePause\TaetigkeitId")
+        InWindow(Of frmBezahltePausen)("miBezahltePausen", Sub(main, f) Assert.Equal(3, CInt(f.cbTaetigkeit.SelectedValue)))
+    End Sub
+
+    <Fact>
     Public Sub BezahltePausenBooksTheTickedGapAsPaidBreak()
         ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True') ON DUPLICATE KEY UPDATE Value='True'", "BezahltePause\Aktiv")
         ' Today 08:00-10:00 and 10:10-12:00: a gap of ten minutes in the morning.
