@@ -118,6 +118,17 @@ Public Class EmployeeListJobsTests
     End Sub
 
     <Fact>
+    Public Sub DormakabaExportWritesTheNamesInTheCodePageOfItsHeader()
+        ChronosTestDb.Exec("UPDATE mitarbeiter SET Vorname='Änne' WHERE ID=@p0", Anna)
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, @p2) ON DUPLICATE KEY UPDATE Value=VALUES(Value)", "Interfaces\DorActive", "Interfaces\DorExportPath", IO.Path.Combine(Folder, "DorExportPath"))
+        AtEmployee(Anna, Sub(main, list)
+                             Assert.Matches("^\d+ Mitarbeiter erfolgreich exportiert/aktualisiert.$", Messages(Sub() list.miExportDor.PerformClick()).Single)
+                             ' The header names ISO8859-1, the terminal reads the names in it.
+                             Assert.Contains(",""Änne T23 Acker"",", System.Text.Encoding.GetEncoding(28591).GetString(IO.File.ReadAllBytes(IO.Path.Combine(Folder, "DorExportPath"))))
+                         End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UrlaubsJahresuebersichtSavesTheEntitlementOfTheShownYear()
         Dim entitlement = Function() ChronosTestDb.Exec("SELECT CONCAT(Tagesdatum, ' ', Wert) FROM abwkonten WHERE MitarbeiterID=@p0 AND GrundID=6 AND AbwKommentarID=2 AND Geloschen=0", Anna)
         AtEmployee(Anna, Sub(main, list)
