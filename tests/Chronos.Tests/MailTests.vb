@@ -10,6 +10,23 @@ Imports Xunit
 <Collection("chronos_test")>
 Public Class MailTests
 
+    ''' <summary>A reply to all that is closed unsent asks to send it; Ja sends it to the sender.</summary>
+    <Fact>
+    Public Sub ClosingAnUnsentReplyToAllAsksToSendIt()
+        RunProgram(Sub(main)
+                       Login(main, "benutzer", "Benutzer2025")
+                       ChronosTestDb.Exec("DELETE me, mn FROM mail_nachricht mn LEFT JOIN mail_empfaenger me ON me.Mail_NachrichtID=mn.ID WHERE mn.Sender_MitarbeiterID IN (1, 2)")
+                       Dim id = Query.Mail.mdlQuery_Mail.SaveMail(0, "Dienstbesprechung", "Morgen um 9 Uhr.", 1, 0, 0, New List(Of Integer) From {2})
+                       Dim opened = mdlMail.ShowMail(id, True, 2, MailTypes.Undeleted)
+                       Application.DoEvents()
+                       opened.tscmdMailReplyAll.PerformClick()
+                       opened.rtxtBody.SelectedText = "Ich komme."
+                       Assert.Equal("Nachricht wurde nicht gesendet.", Assert.Single(Messages(Sub() opened.Close())))
+                       Assert.True(opened.IsDisposed)
+                       Assert.Equal("AW: Dienstbesprechung", Assert.Single(MailPreview.GetList(MailBoxTypes.Inbox, 1, MailTypes.Undeleted, 0)).Subject)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub MessageReachesTheOtherUserUnreadAndComesBackAsReadReceipt()
         RunProgram(Sub(main)
