@@ -70,6 +70,28 @@ Public Class CalendarMailTests
                    End Sub)
     End Sub
 
+    ''' <summary>A folder holding a message that the search hides still warns, before it is deleted, that it is not empty.</summary>
+    <Fact>
+    Public Sub DeletingAFolderWarnsOfMessagesTheSearchHides()
+        ChronosTestDb.Exec("DELETE me, mn FROM mail_nachricht mn JOIN mail_empfaenger me ON me.Mail_NachrichtID=mn.ID WHERE mn.Betreff LIKE 'Ordnertest %'; DELETE FROM mail_folder WHERE UserId=1;
+            INSERT INTO mail_folder (UserId, Name, IsPosteingang) VALUES (1, 'Projekt', 1);
+            INSERT INTO mail_nachricht (Sender_MitarbeiterID, Betreff, Body, DateCreate) VALUES (2, 'Ordnertest 3', 'Text', NOW());
+            INSERT INTO mail_empfaenger (Mail_NachrichtID, MitarbeiterID, DateCreate, FolderId) SELECT LAST_INSERT_ID(), 1, NOW(), ID FROM mail_folder WHERE UserId=1")
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miMailbox").PerformClick()
+                       Dim mv = main.MdiChildren.OfType(Of frmMailbox).Single.mvPosteingang
+                       mv.tvFolders.SelectedNode = mv.tvFolders.Nodes.Find("FolderId" & ChronosTestDb.Exec("SELECT ID FROM mail_folder WHERE UserId=1"), True).Single
+                       WaitFor(Function() mv.dgMail.RowCount = 1)
+                       mv.SearchbarVisible = True
+                       mv.tstxtSearch.Text = "Urlaub"
+                       WaitFor(Function() mv.dgMail.RowCount = 0)
+                       Dim texts = Messages(Sub() mv.cmFolderDelete.PerformClick())
+                       Assert.Equal(2, texts.Count)
+                       Assert.Contains("NICHT leer", texts(1))
+                   End Sub)
+    End Sub
+
     ''' <summary>Two messages from Max Muster in the administrator's inbox; a folder is made and deleted, one message archived, the other deleted.</summary>
     <Fact>
     Public Sub NachrichtenFoldersArchiveAndDelete()
