@@ -52,6 +52,24 @@ Public Class MasterDataTests
             End Sub)
     End Sub
 
+    ''' <summary>Deleting a function keeps the new function not yet saved in the same window; the next save writes it.</summary>
+    <Fact>
+    Public Sub DeletingAFunktionKeepsTheUnsavedNewOne()
+        ChronosTestDb.Exec("INSERT INTO funktion (FirmaID, Name) VALUES (1, 'T24 Alt')")
+        Window(Of frmFunctions)("miFunktionen",
+            Sub(f)
+                Dim id = ChronosTestDb.Exec("SELECT ID FROM funktion WHERE FirmaID=1 AND Name='T24 Alt'")
+                f.tscmdAdd.PerformClick()
+                f.txtName.Text = "T24 Neu"
+                Messages(Sub()
+                             Pick(f.dgFunctions, id)
+                             f.tscmdLoeschen.PerformClick()
+                         End Sub)
+                Assert.Empty(Messages(Sub() f.tscmdSave.PerformClick()))
+                Assert.Equal(1L, ChronosTestDb.Exec("SELECT COUNT(*) FROM funktion WHERE FirmaID=1 AND Name='T24 Neu' AND Geloschen=0"))
+            End Sub)
+    End Sub
+
     ''' <summary>A new activity is saved; deleting it is refused while a rota line has it, and asked for once none has.</summary>
     <Fact>
     Public Sub TaetigkeitIsSavedAndDeletedOnlyWhenNoRotaHasIt()
