@@ -92,6 +92,19 @@ Public Class MasterDataTests
             End Sub)
     End Sub
 
+    ''' <summary>Closing with a new activity without a name and answering Ja: the save is refused and the window stays open.</summary>
+    <Fact>
+    Public Sub TaetigkeitWithoutNameKeepsTheWindowOpenOnClose()
+        Window(Of frmJobs)("miTaetigkeiten",
+            Sub(f)
+                f.tscmdAdd.PerformClick()
+                Assert.Contains(Messages(Sub() f.Close()), Function(t) t.Contains("hat keinen Namen"))
+                Assert.False(f.IsDisposed)
+                f.txtName.Text = "T24 Spät"
+                Assert.Empty(Messages(Sub() f.tscmdSave.PerformClick()))
+            End Sub)
+    End Sub
+
     ''' <summary>A new responsibility with employee 84001 picked in the employee list is saved with him.</summary>
     <Fact>
     Public Sub NewResponsibilityIsSavedWithItsEmployee()
