@@ -52,6 +52,36 @@ Public Class BulkPrintImportTests
         Assert.Equal("03.06.,04.06.,05.06.", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.') ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=@p1", Zora, CInt(Enums.GrundID.Urlaub)))
     End Sub
 
+    ''' <summary>Massenerfassung, absent sick on Tuesday 04.06.2030, a day without times: the booked day is reported and the dialog returns OK.</summary>
+    <Fact>
+    Public Sub MassenerfassungReportsTheBookedDaysAndReturnsOK()
+        Dim texts As New List(Of String), result As DialogResult
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Messages(Sub()
+                                    Item(main, "miMember").PerformClick()
+                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                End Sub)
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                       Dim book = Sub(f As frmMassenerfassung)
+                                      f.dtpEnde.Value = #6/4/2030#
+                                      f.dtpBeginn.Value = #6/4/2030#
+                                      f.radAbwesend.Checked = True
+                                      f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Krank")
+                                      texts = Messages(Sub()
+                                                           f.cmdOK.PerformClick()
+                                                           WaitFor(Function() f.cmdOK.Enabled)
+                                                       End Sub)
+                                      result = f.DialogResult
+                                      f.Close()
+                                  End Sub
+                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
+                   End Sub)
+        Assert.Contains("1 Tage wurden aktualisiert. ", texts)
+        Assert.Equal(DialogResult.OK, result)
+    End Sub
+
     ''' <summary>Massenerfassung, present on 04.06. and 05.06.2030 within Zora's confirmed vacation of 03.06.–07.06.: the vacation is booked, as on its first and last day.</summary>
     <Fact>
     Public Sub MassenerfassungPresentBooksTheVacationThatEnclosesTheDays()
