@@ -86,8 +86,9 @@ Public Class DataGridZoomHelper
 
         Public Sub New(ByVal column As DataGridViewColumn)
             Me.Column = column
-            Me.DefaultHeaderFont = column.HeaderCell.InheritedStyle.Font
-            Me.DefaultFont = column.InheritedStyle.Font
+            ' Mono's inherited style carries no font for a column without its own; the grid's font is used then.
+            Me.DefaultHeaderFont = If(column.HeaderCell.InheritedStyle.Font, column.DataGridView.Font)
+            Me.DefaultFont = If(column.InheritedStyle.Font, column.DataGridView.Font)
 
             Me.DefaultWidth = column.Width
         End Sub

@@ -78,6 +78,17 @@ Public Class RosterJobsTests
                End Sub)
     End Sub
 
+    ''' <summary>The zoom slider at 150 % widens Monday's 08 Uhr column by half and shows no error box.</summary>
+    <Fact>
+    Public Sub ZoomSliderWidensTheColumns()
+        Roster(Sub(f)
+                   Dim col = Slot(f, Monday, 8).OwningColumn
+                   Dim width = col.Width
+                   Assert.Empty(Messages(Sub() f.ZoomControl.Value = 150))
+                   Assert.Equal(CInt(width * 1.5F), col.Width)
+               End Sub)
+    End Sub
+
     ''' <summary>
     ''' Arbeitszeit prüfen: Rita's Monday of 12 hours under a working-time agreement allowing 10
     ''' opens her check result with that warning.
