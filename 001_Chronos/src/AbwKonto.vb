@@ -411,7 +411,7 @@ Public Class AbwKonto
                 prv_GrundID = value
                 If cbKontoname.ComboBox.DataSource IsNot Nothing Then
                     SetGrundInternal = True
-                    cbKontoname.ComboBox.SelectedValue = value
+                    cbKontoname.ComboBox.SelectedValue = CInt(value)
                     SetGrundInternal = False
                 End If
             End If

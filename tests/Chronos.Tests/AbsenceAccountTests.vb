@@ -27,7 +27,6 @@ Public Class AbsenceAccountTests
                        Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
                        list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Employee).Id = Carla).Cells(1)
                        list.tscmdKonten.PerformClick()
-                       main.MdiChildren.OfType(Of frmAbwKonto).Single.tscmdRefresh.PerformClick()
                        Dim konto = main.MdiChildren.OfType(Of frmAbwKonto).Single.AbwK
                        For Each entry In {"fünf", "6"}
                            Answer(Of Form)(Sub() konto.tscmdUebertrag.PerformClick(),
