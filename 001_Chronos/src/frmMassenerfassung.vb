@@ -133,7 +133,8 @@ Public Class frmMassenerfassung
         If Not cmdOK.Enabled Then Exit Sub
         cmdOK.Enabled = False
 
-        If dtpBeginn.Value > dtpEnde.Value Then
+        ' Only the days count: a picker keeps the time of day it was made at.
+        If dtpBeginn.Value.Date > dtpEnde.Value.Date Then
             ShowMessage.Information("Das Beginndatum liegt vor dem Endedatum. Vorgang abgebrochen.")
             cmdOK.Enabled = True
             Exit Sub

@@ -65,8 +65,9 @@ Public Class BulkPrintImportTests
                        Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
                        list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
                        Dim book = Sub(f As frmMassenerfassung)
-                                      f.dtpEnde.Value = #6/4/2030#
-                                      f.dtpBeginn.Value = #6/4/2030#
+                                      ' A picked day keeps the time of day of the picker, and the begin picker is made after the end picker.
+                                      f.dtpEnde.Value = #6/4/2030 8:00#
+                                      f.dtpBeginn.Value = #6/4/2030 8:01#
                                       f.radAbwesend.Checked = True
                                       f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Krank")
                                       texts = Messages(Sub()
