@@ -18,6 +18,17 @@ Public Class DBActionsTests
         Assert.Equal(42, value)
     End Sub
 
+    ' A date query that fails shows its error and returns False with the no-value date, not a cast error.
+    <Fact>
+    Public Sub FailedDateScalarReturnsFalseAndTheNoValueDate()
+        Dim value As Date
+        Using cmd As New DBCommand("SELECT Datum FROM tabelle_gibt_es_nicht", Database.Database.Connection)
+            Assert.False(TestSetup.Answer(Of frmMsgForm, Boolean)(Function() DBActions.ExecScalarAsync(cmd, value, "Test"),
+                                                                 Sub(frm) TestSetup.ButtonWithText(frm, "Weiter").PerformClick()))
+        End Using
+        Assert.Equal(#1/1/1900#, value)
+    End Sub
+
     <Fact>
     Public Sub ExecReaderAsyncFillsTheCallersColumns()
         Dim dt As New DataTable
