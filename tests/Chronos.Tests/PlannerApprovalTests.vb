@@ -52,6 +52,23 @@ Public Class PlannerApprovalTests
                    End Sub)
     End Sub
 
+    ' Without a saved choice "Nur Urlaube anzeigen" is ticked, so a confirmed sick day stays out of the plan.
+    <Fact>
+    Public Sub UrlaubsplanShowsOnlyVacationsByDefault()
+        ChronosTestDb.Exec("DELETE FROM usr_settings WHERE MitarbeiterID=1 AND `Key`='Urlaubsplan\\ShowVacationsOnly'")
+        Absence(Today, 1, Enums.GrundID.Krank, Absences.AbsenceState.ChefBestaetigt)
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miUrlaubsplan").PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of frmUrlaubsplan).Single
+                       f.cbUnit.SelectedIndex = 0
+                       Dim g = f.dgUrlaubsplan
+                       WaitFor(Function() g.RowCount > 0)
+                       Dim day = g.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderCell.ToolTipText = Today.ToString("dd.MM.yyyy")).Index
+                       Assert.Equal("", g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells(day).ToolTipText)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub ResponsibilityListShowsWhatEachEmployeeLooksAfter()
         ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'); DELETE FROM responsibility WHERE FirmaID=1 AND Name='Kühlschrankkontrolle'", "General\ActivateResponsibilities")
