@@ -31,14 +31,14 @@ Public Class DataTextbox
     Set(value As Boolean)
       prv_Unsaved_Internal = value
       If Me.Font.Style = If(value, FontStyle.Italic, FontStyle.Regular) Then Return
-      Dim prv_OldFont As Font = prv_Font
+      Dim oldFont As Font = prv_Font
       If value Then
         prv_Font = New Font(Me.Font, FontStyle.Italic)
       Else
         prv_Font = New Font(Me.Font, FontStyle.Regular)
       End If
       Me.Font = prv_Font
-      If prv_OldFont IsNot Nothing Then prv_OldFont.Dispose()
+      If oldFont IsNot Nothing Then oldFont.Dispose()
 
     End Set
   End Property
