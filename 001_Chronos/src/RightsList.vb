@@ -242,19 +242,10 @@ Public Class RightsList
     End Sub
 
     Public Sub RejectChanges()
-        ' This restores the table's last accepted state, and the tree is then rebuilt from it.
+        ' This restores the table's last accepted state, and the tree is then rebuilt from it as from
+        ' a fresh source, also while the list is disabled.
         prv_dtData.RejectChanges()
-
-        If Me.Enabled = False Then
-            Me.Enabled = True
-            RebindTreeView()
-            Me.Enabled = False
-        Else
-            RebindTreeView()
-        End If
-
-        prv_UnsavedChanges = False
-        RaiseEvent DataChanged(prv_UnsavedChanges)
+        DataSource = prv_dtData
     End Sub
 
     ''' <summary>
