@@ -25,29 +25,18 @@ Public Class BulkPrintImportTests
 
     <Fact>
     Public Sub MassenerfassungBooksVacationOnTheDaysOfThePattern()
-        RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Messages(Sub()
-                                    Item(main, "miMember").PerformClick()
-                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
-                                End Sub)
-                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
-                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-                       ' Zeitterminal › Massenerfassung: absent for vacation from Monday 03.06.2030 to Wednesday.
-                       ' Mono shows the dialog before its Load has run, so the input waits for Shown.
-                       Dim book = Sub(f As frmMassenerfassung)
-                                      f.dtpEnde.Value = #6/5/2030#
-                                      f.dtpBeginn.Value = #6/3/2030#
-                                      f.radAbwesend.Checked = True
-                                      f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Urlaub")
-                                      Messages(Sub()
-                                                   f.cmdOK.PerformClick()
-                                                   While f.bwWork.IsBusy : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
-                                               End Sub)
-                                      f.Close()
-                                  End Sub
-                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
-                   End Sub)
+        ' Zeitterminal › Massenerfassung: absent for vacation from Monday 03.06.2030 to Wednesday.
+        Massenerfassung(Sub(f)
+                            f.dtpEnde.Value = #6/5/2030#
+                            f.dtpBeginn.Value = #6/3/2030#
+                            f.radAbwesend.Checked = True
+                            f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Urlaub")
+                            Messages(Sub()
+                                         f.cmdOK.PerformClick()
+                                         While f.bwWork.IsBusy : Application.DoEvents() : Threading.Thread.Sleep(20) : End While
+                                     End Sub)
+                            f.Close()
+                        End Sub)
         ChronosTestDb.Use()
         Assert.Equal("03.06.,04.06.,05.06.", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.') ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=@p1", Zora, CInt(Enums.GrundID.Urlaub)))
     End Sub
@@ -56,29 +45,19 @@ Public Class BulkPrintImportTests
     <Fact>
     Public Sub MassenerfassungReportsTheBookedDaysAndReturnsOK()
         Dim texts As New List(Of String), result As DialogResult
-        RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Messages(Sub()
-                                    Item(main, "miMember").PerformClick()
-                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
-                                End Sub)
-                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
-                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-                       Dim book = Sub(f As frmMassenerfassung)
-                                      ' A picked day keeps the time of day of the picker, and the begin picker is made after the end picker.
-                                      f.dtpEnde.Value = #6/4/2030 8:00#
-                                      f.dtpBeginn.Value = #6/4/2030 8:01#
-                                      f.radAbwesend.Checked = True
-                                      f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Krank")
-                                      texts = Messages(Sub()
-                                                           f.cmdOK.PerformClick()
-                                                           WaitFor(Function() f.cmdOK.Enabled)
-                                                       End Sub)
-                                      result = f.DialogResult
-                                      f.Close()
-                                  End Sub
-                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
-                   End Sub)
+        Massenerfassung(Sub(f)
+                            ' A picked day keeps the time of day of the picker, and the begin picker is made after the end picker.
+                            f.dtpEnde.Value = #6/4/2030 8:00#
+                            f.dtpBeginn.Value = #6/4/2030 8:01#
+                            f.radAbwesend.Checked = True
+                            f.cbGrund.SelectedIndex = f.cbGrund.FindStringExact("Krank")
+                            texts = Messages(Sub()
+                                                 f.cmdOK.PerformClick()
+                                                 WaitFor(Function() f.cmdOK.Enabled)
+                                             End Sub)
+                            result = f.DialogResult
+                            f.Close()
+                        End Sub)
         Assert.Contains("1 Tage wurden aktualisiert. ", texts)
         Assert.Equal(DialogResult.OK, result)
     End Sub
@@ -87,26 +66,16 @@ Public Class BulkPrintImportTests
     <Fact>
     Public Sub MassenerfassungPresentBooksTheVacationThatEnclosesTheDays()
         ChronosTestDb.Exec("INSERT INTO sollzeiten_abwesend (MitarbeiterID, Beginn, Ende, GrundID, Status) VALUES (@p0, '2030-06-03', '2030-06-07', @p1, 2)", Zora, CInt(Enums.GrundID.Urlaub))
-        RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Messages(Sub()
-                                    Item(main, "miMember").PerformClick()
-                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
-                                End Sub)
-                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
-                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
-                       Dim book = Sub(f As frmMassenerfassung)
-                                      f.dtpEnde.Value = #6/5/2030#
-                                      f.dtpBeginn.Value = #6/4/2030#
-                                      f.radAnwesend.Checked = True
-                                      Messages(Sub()
-                                                   f.cmdOK.PerformClick()
-                                                   WaitFor(Function() f.cmdOK.Enabled)
-                                               End Sub)
-                                      f.Close()
-                                  End Sub
-                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
-                   End Sub)
+        Massenerfassung(Sub(f)
+                            f.dtpEnde.Value = #6/5/2030#
+                            f.dtpBeginn.Value = #6/4/2030#
+                            f.radAnwesend.Checked = True
+                            Messages(Sub()
+                                         f.cmdOK.PerformClick()
+                                         WaitFor(Function() f.cmdOK.Enabled)
+                                     End Sub)
+                            f.Close()
+                        End Sub)
         ChronosTestDb.Use()
         Assert.Equal("04.06. 6,05.06. 6", ChronosTestDb.Exec("SELECT GROUP_CONCAT(DATE_FORMAT(Beginn, '%d.%m.'), ' ', GrundID ORDER BY Beginn) FROM istzeiten WHERE MitarbeiterID=@p0", Zora))
     End Sub
@@ -164,5 +133,24 @@ Public Class BulkPrintImportTests
         End Try
         Assert.Equal($"{day:yyyy-MM-dd} 08:00:00-16:30:00 1", ChronosTestDb.Exec("SELECT CONCAT(Beginn, '-', TIME(Ende), ' ', TaetigkeitID) FROM istzeiten WHERE MitarbeiterID=@p0 AND GrundID=1", Yannick))
     End Sub
+
+#Region "Helpers"
+
+    ''' <summary>Logs in as the administrator, picks Zora in the employee list and runs book in Zeitterminal › Massenerfassung once it is shown.</summary>
+    Private Shared Sub Massenerfassung(book As Action(Of frmMassenerfassung))
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Messages(Sub()
+                                    Item(main, "miMember").PerformClick()
+                                    For i = 1 To 40 : Application.DoEvents() : Threading.Thread.Sleep(50) : Next
+                                End Sub)
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Zora).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                       ' Mono shows the dialog before its Load has run, so the input waits for Shown.
+                       Answer(Of frmMassenerfassung)(Sub() list.tscmdMassenerfassung.PerformClick(), Sub(f) AddHandler f.Shown, Sub() book(f))
+                   End Sub)
+    End Sub
+
+#End Region
 
 End Class

@@ -140,12 +140,12 @@ Public Class MasterDataTests
         Assert.Equal("2030-07-06 2030-08-18", ChronosTestDb.Exec("SELECT CONCAT(Beginn, ' ', Ende) FROM schoolvacation WHERE FirmaID=1 AND Geloschen=0"))
     End Sub
 
-    ''' <summary>Öffnen reads a CSV of hourly sales picked in the file dialog, Importieren stores them for the company.</summary>
+    ''' <summary>Öffnen reads a CSV of hourly sales picked in the file dialog, Importieren stores them for the company, today's hours that have begun included.</summary>
     <Fact>
     Public Sub SalesCsvIsImported()
         Dim day = Today.AddDays(-1)
         Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "verkauf-t24.csv")
-        IO.File.WriteAllLines(csv, {$"{day:dd.MM.yyyy} 09:00;12", $"{day:dd.MM.yyyy} 10:00;7", "Summe;19"})
+        IO.File.WriteAllLines(csv, {$"{day:dd.MM.yyyy} 09:00;12", $"{day:dd.MM.yyyy} 10:00;7", $"{Today:dd.MM.yyyy} {Now.Hour}:00;5", "Summe;24"})
         Window(Of frmPersonalplanung)("miImpSalesPerHour",
             Sub(f)
                 Answer(Of Form)(Sub() f.tscmdLoad.PerformClick(),
@@ -158,26 +158,7 @@ Public Class MasterDataTests
             End Sub)
         IO.File.Delete(csv)
         Assert.Equal("9:12,10:7", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(Hour, ':', Amount) ORDER BY Hour) FROM salesperhour WHERE FirmaID=1 AND Date=@p0", day))
-    End Sub
-
-    ''' <summary>Hours of today that have already begun are no future data and are imported.</summary>
-    <Fact>
-    Public Sub SalesCsvImportsTheHoursOfTodayThatHaveBegun()
-        Dim hour = Now.Hour
-        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "verkauf-heute-t24.csv")
-        IO.File.WriteAllLines(csv, {$"{Today:dd.MM.yyyy} {hour}:00;5"})
-        Window(Of frmPersonalplanung)("miImpSalesPerHour",
-            Sub(f)
-                Answer(Of Form)(Sub() f.tscmdLoad.PerformClick(),
-                                Sub(d)
-                                    If d.GetType().Namespace <> "System.Windows.Forms" Then Return
-                                    Descendants(d).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
-                                    Descendants(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                End Sub)
-                Assert.Empty(Messages(Sub() f.tscmdImport.PerformClick()))
-            End Sub)
-        IO.File.Delete(csv)
-        Assert.Equal($"{hour}:5", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(Hour, ':', Amount)) FROM salesperhour WHERE FirmaID=1 AND Date=@p0", Today))
+        Assert.Equal($"{Now.Hour}:5", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(Hour, ':', Amount)) FROM salesperhour WHERE FirmaID=1 AND Date=@p0", Today))
     End Sub
 
 #Region "Helpers"

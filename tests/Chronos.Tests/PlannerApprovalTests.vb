@@ -34,9 +34,8 @@ Public Class PlannerApprovalTests
         grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells(column).Value) = value).Cells(column)
     End Sub
 
-    <Fact>
-    Public Sub UrlaubsplanShowsTheConfirmedVacationOnItsDay()
-        Absence(Today, 1, Enums.GrundID.Urlaub, Absences.AbsenceState.ChefBestaetigt)
+    ''' <summary>Opens Urlaubsplan as the administrator and runs test on the cells of Paula's row and the column of today once the plan has loaded.</summary>
+    Private Shared Sub PaulasRow(test As Action(Of DataGridViewCellCollection, Integer))
         RunProgram(Sub(main)
                        Login(main, "admin", "Chronos2025")
                        Item(main, "miUrlaubsplan").PerformClick()
@@ -45,11 +44,18 @@ Public Class PlannerApprovalTests
                        Dim g = f.dgUrlaubsplan
                        WaitFor(Function() g.RowCount > 0)
                        Dim day = g.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderCell.ToolTipText = Today.ToString("dd.MM.yyyy")).Index
-                       Dim cells = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells
-                       Assert.Equal(-10496, cells(day).Style.BackColor.ToArgb)
-                       Assert.Contains("ABWESENHEIT", cells(day).ToolTipText)
-                       Assert.Equal("", cells(day + 1).ToolTipText)
+                       test(g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells, day)
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UrlaubsplanShowsTheConfirmedVacationOnItsDay()
+        Absence(Today, 1, Enums.GrundID.Urlaub, Absences.AbsenceState.ChefBestaetigt)
+        PaulasRow(Sub(cells, day)
+                      Assert.Equal(-10496, cells(day).Style.BackColor.ToArgb)
+                      Assert.Contains("ABWESENHEIT", cells(day).ToolTipText)
+                      Assert.Equal("", cells(day + 1).ToolTipText)
+                  End Sub)
     End Sub
 
     ' Without a saved choice "Nur Urlaube anzeigen" is ticked, so a confirmed sick day stays out of the plan.
@@ -57,16 +63,7 @@ Public Class PlannerApprovalTests
     Public Sub UrlaubsplanShowsOnlyVacationsByDefault()
         ChronosTestDb.Exec("DELETE FROM usr_settings WHERE MitarbeiterID=1 AND `Key`='Urlaubsplan\\ShowVacationsOnly'")
         Absence(Today, 1, Enums.GrundID.Krank, Absences.AbsenceState.ChefBestaetigt)
-        RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Item(main, "miUrlaubsplan").PerformClick()
-                       Dim f = main.MdiChildren.OfType(Of frmUrlaubsplan).Single
-                       f.cbUnit.SelectedIndex = 0
-                       Dim g = f.dgUrlaubsplan
-                       WaitFor(Function() g.RowCount > 0)
-                       Dim day = g.Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.HeaderCell.ToolTipText = Today.ToString("dd.MM.yyyy")).Index
-                       Assert.Equal("", g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells(day).ToolTipText)
-                   End Sub)
+        PaulasRow(Sub(cells, day) Assert.Equal("", cells(day).ToolTipText))
     End Sub
 
     <Fact>

@@ -52,15 +52,7 @@ Public Class ReportsTests
                 f.tsdpMonth.Selector.SelectedDate = #1/1/2023#
                 f.tscmdRefresh.PerformClick()
                 Assert.Equal({"Zander Anna 12,00 -2,00", "Zeller Bernd 0,00 0,00"}, Shown(f.dgDaten, 1, 2, "K", "A"))
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub AbwesenheitskontenLeavesTheExitDateEmptyWhileTheEmployeeStays()
-        Report(Of frmAbwesenheitskontenliste)("miAbwesenheitskontenliste",
-            Sub(f)
-                f.tsdpMonth.Selector.SelectedDate = #1/1/2023#
-                f.tscmdRefresh.PerformClick()
+                ' No exit date: the column stays empty.
                 Assert.Equal({"Zander 01.04.2022 ", "Zeller 01.04.2022 "}, Shown(f.dgDaten, 1, 3, 4))
             End Sub)
     End Sub
