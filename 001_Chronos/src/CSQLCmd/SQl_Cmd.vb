@@ -350,7 +350,7 @@ WHERE f2.ID=@FirmaID
 			AND m.Benutzername=@Benutzername 
 			AND LENGTH(m.Benutzername)>0 
 			AND LENGTH(m.Passwort)>0 
-			AND m.geloschen<=1
+			AND m.geloschen=0
 		)
 		OR
 		#Tokenbenutzer darf archiviert sein
