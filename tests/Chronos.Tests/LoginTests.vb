@@ -86,6 +86,14 @@ Public Class LoginTests
                        Assert.Equal({"Kein Benutzername angegeben."}, Login(main, "  ", "egal"))
                        Assert.Equal({"Benutzername nicht vorhanden oder Passwort falsch."}, Login(main, "benutzer", "falsch"))
                        Assert.Equal({"Benutzername nicht vorhanden oder Passwort falsch."}, Login(main, "niemand", "Benutzer2025"))
+                       ' An archived employee keeps name and password but is refused as unknown: his password is not checked, so no failure is counted.
+                       ChronosTestDb.Exec("UPDATE mitarbeiter SET geloschen=1, FailedPasswordAttemptCount=0 WHERE ID=2")
+                       Try
+                           Assert.Equal({"Benutzername nicht vorhanden oder Passwort falsch."}, Login(main, "benutzer", "Benutzer2025"))
+                           Assert.Equal(0, CInt(ChronosTestDb.Exec("SELECT FailedPasswordAttemptCount FROM mitarbeiter WHERE ID=2")))
+                       Finally
+                           ChronosTestDb.Exec("UPDATE mitarbeiter SET geloschen=0 WHERE ID=2")
+                       End Try
                        Assert.False(CurrentUser.IsLoggedOn)
                        Assert.Contains(main.MdiChildren, Function(f) TypeOf f Is frmLogin)
                    End Sub)
