@@ -396,7 +396,7 @@ WHERE s.id=@AbwID;
     ''' </summary>
     Public Function Delete(sender As String) As Boolean
         Dim ret As Boolean = Chronos.Query.Abwesenheit.mdlQuery_Abwesenheit.DelAbwesenheit(Id, sender) = 1
-        SendNotification("Abwesenheit wurde erstellt/aktualisiert.")
+        SendNotification("Abwesenheit wurde gelöscht.")
         Return ret
     End Function
     Public Function Save() As Boolean
