@@ -133,6 +133,25 @@ Public Class PlannerApprovalTests
         End Try
     End Sub
 
+    ''' <summary>The administrator deletes Paula's requested vacation from her list of absences; with planner notifications on, Paula is told it was deleted.</summary>
+    <Fact>
+    Public Sub DeletingAnAbsenceMailsTheOwnerThatItWasDeleted()
+        Absence(Today.AddDays(30), 5, Enums.GrundID.Urlaub, Absences.AbsenceState.Erstellt)
+        ChronosTestDb.Exec("REPLACE INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True')", "Mail\NotifyPlannerChanges")
+        Try
+            RunProgram(Sub(main)
+                           Login(main, "admin", "Chronos2025")
+                           Dim f As New frmAbwesenheit With {.UserID = Uid, .Username = "Paula Planer", .CompanyId = 1}
+                           main.OpenMDIChild(f)
+                           WaitFor(Function() f.dgAbwesenheit.RowCount > 0)
+                           Assert.Equal({"Um mit dem Löschen fortzufahren, bestätigen Sie bitte mit 'Ja'."}, Messages(Sub() f.tscmdLoeschen.PerformClick()))
+                       End Sub)
+            Assert.StartsWith("Abwesenheit wurde gelöscht.", CStr(ChronosTestDb.Exec("SELECT mn.Body FROM mail_nachricht mn JOIN mail_empfaenger me ON me.Mail_NachrichtID=mn.ID WHERE me.MitarbeiterID=@p0", Uid)))
+        Finally
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value='False' WHERE FirmaID=1 AND `Key`=@p0", "Mail\NotifyPlannerChanges")
+        End Try
+    End Sub
+
     ''' <summary>Paula works 08:00-16:00 every day; her confirmed sick leave of yesterday is booked into her time sheet.</summary>
     <Fact>
     Public Sub AbwesenheitNachbuchenBooksTheConfirmedAbsenceIntoTheTimeSheet()
