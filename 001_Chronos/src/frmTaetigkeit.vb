@@ -39,7 +39,7 @@ Public Class frmTaetigkeit
             For Each dgRow As DataGridViewRow In dgTaetigkeiten.Rows
                 If Not dgRow.IsNewRow Then
                     ' Only the name, the hidden color value and Visible are compared, each against
-                    ' snapshot columns 2, 6 and 8; a DBNull cell counts as unchanged.
+                    ' snapshot columns 2, 10 and 12; a DBNull cell counts as unchanged.
                     If dgRow.Cells(2).Value IsNot DBNull.Value Then
                         If dgRow.Cells(2).Value.ToString <> dtTaetigkeiten_Clone.Rows(iCount).Item(2).ToString Then
                             Changed = True
@@ -47,13 +47,13 @@ Public Class frmTaetigkeit
                         End If
                     End If
                     If dgRow.Cells(3).Value IsNot DBNull.Value Then
-                        If CInt(dgRow.Cells(3).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(6)) Then
+                        If CInt(dgRow.Cells(3).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(10)) Then
                             Changed = True
                             Exit For
                         End If
                     End If
                     If dgRow.Cells(9).Value IsNot DBNull.Value Then
-                        If CInt(dgRow.Cells(9).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(8)) Then
+                        If CInt(dgRow.Cells(9).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(12)) Then
                             Changed = True
                             Exit For
                         End If
