@@ -105,6 +105,25 @@ Public Class MasterDataTests
             End Sub)
     End Sub
 
+    ''' <summary>frmTaetigkeit (no menu opens it) closes untouched without asking; once a job loaded without a color gets one, closing asks to save and Ja saves it.</summary>
+    <Fact>
+    Public Sub TaetigkeitColorsAskToSaveOnCloseOnlyAfterAChange()
+        ChronosTestDb.Exec("INSERT INTO taetigkeit (FirmaID, Name) VALUES (1, 'T24 Ohne Farbe')")
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Dim open = Function()
+                                      Dim f = CType(main.OpenMDIChild_Once(New frmTaetigkeit), frmTaetigkeit)
+                                      For i = 1 To 3 : Application.DoEvents() : Next
+                                      Return f
+                                  End Function
+                       Assert.Empty(Messages(Sub() open().Close()))
+                       Dim t = open()
+                       t.dgTaetigkeiten.Rows.Cast(Of DataGridViewRow).Single(Function(r) "T24 Ohne Farbe".Equals(r.Cells(2).Value)).Cells(3).Value = Color.Red.ToArgb
+                       Assert.Equal({"Änderungen wurden nicht gespeichert."}, Messages(Sub() t.Close()))
+                   End Sub)
+        Assert.Equal(Color.Red.ToArgb, ChronosTestDb.Exec("SELECT Farbe FROM taetigkeit WHERE FirmaID=1 AND Name='T24 Ohne Farbe'"))
+    End Sub
+
     ''' <summary>A new responsibility with employee 84001 picked in the employee list is saved with him.</summary>
     <Fact>
     Public Sub NewResponsibilityIsSavedWithItsEmployee()
