@@ -477,7 +477,8 @@ Public Class frmTurnusV3
     Private Sub CreateNewTurnus(ByVal eType As EditType)
         SetTurnusDateTimeMinValue()
 
-        intTurnusID_preMAKopie = 0
+        ' An employee copy keeps the turnus that tscmdNewCopyMA_Click remembered for undo.
+        If eType <> EditType.Kopie_MA Then intTurnusID_preMAKopie = 0
 
         ' Removes a previous " - ..." suffix so that repeated calls do not stack titles.
         If InStr(Text, "-") > 0 Then
