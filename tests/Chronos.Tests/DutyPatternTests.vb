@@ -37,13 +37,20 @@ Public Class DutyPatternTests
                        t.tscmdNewCopyThis.PerformClick()
                        t.dtpTurnusStart.Value = #2/4/2030#
                        Assert.Empty(Messages(Sub() t.tscmdSave.PerformClick()))
-                       ' Neu › Kopie von anderem Mitarbeiter: Emil's pattern, from 04.03.2030.
-                       Answer(Of frmTurnusTemplate)(Sub() t.tscmdNewCopyMA.PerformClick(),
-                                                    Sub(d) AddHandler d.Shown, Sub()
-                                                                                   d.cbMitarbeiter.SelectedValue = Emil
-                                                                                   d.dgTurnusse.CurrentCell = d.dgTurnusse.Rows(0).Cells(0)
-                                                                                   d.cmdOK.PerformClick()
-                                                                               End Sub)
+                       ' Neu › Kopie von anderem Mitarbeiter: Emil's pattern.
+                       Dim copyEmil = Sub() Answer(Of frmTurnusTemplate)(Sub() t.tscmdNewCopyMA.PerformClick(),
+                                                                         Sub(d) AddHandler d.Shown, Sub()
+                                                                                                        d.cbMitarbeiter.SelectedValue = Emil
+                                                                                                        d.dgTurnusse.CurrentCell = d.dgTurnusse.Rows(0).Cells(0)
+                                                                                                        d.cmdOK.PerformClick()
+                                                                                                    End Sub)
+                       ' Rückgängig brings back Dora's shown copy, not Emil's pattern with his ID.
+                       Dim own = t._TurnusID
+                       copyEmil()
+                       t.tscmdRefresh.PerformClick()
+                       Assert.Equal(own, t._TurnusID)
+                       ' Copied again and saved from 04.03.2030.
+                       copyEmil()
                        t.dtpTurnusStart.Value = #3/4/2030#
                        Assert.Empty(Messages(Sub() t.tscmdSave.PerformClick()))
                        Assert.Equal("07.01. 1-08,2-08,3-08,4-08,5-08 | 04.02. 1-08,2-08,3-08,4-08,5-08 | 04.03. 1-06", saved())
