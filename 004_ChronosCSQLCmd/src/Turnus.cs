@@ -832,8 +832,8 @@ ORDER BY DATE(Beginn) DESC;
 
 
                 /// <summary>
-                /// Pause is computed from all rows of the day, including those marked deleted,
-                /// while the outer rows exclude them.
+                /// Pause is the day total minus the summed SollArbeitszeit of the day's rows that
+                /// are not marked deleted, the same rows the query returns.
                 /// </summary>
                 public static readonly string GetSollOhneTurnus_OnDate =
 
@@ -854,7 +854,7 @@ SELECT
     LZ75,
     LZ100,
     SollArbeitszeit_SumTag,
-    SollArbeitszeit_SumTag - (SELECT SUM(SollArbeitszeit) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@MitarbeiterID AND DATE(Beginn)=@CurrentDate LIMIT 1) AS Pause,
+    SollArbeitszeit_SumTag - (SELECT SUM(SollArbeitszeit) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@MitarbeiterID AND DATE(Beginn)=@CurrentDate AND Geloschen=0 LIMIT 1) AS Pause,
     IFNULL(TaetigkeitID,0) as TaetigkeitID,
     IFNULL(t.Name,'') as Taetigkeit,
     IFNULL(GrundID,0) as GrundID,

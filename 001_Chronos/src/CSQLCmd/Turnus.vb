@@ -827,7 +827,7 @@ ORDER BY d.Tagesdatum DESC;
 
     ''' <summary>
     ''' Nulls in job and reason are returned as 0 or an empty string. Pause is the day total minus
-    ''' the summed SollArbeitszeit of that date.
+    ''' the summed SollArbeitszeit of that date's rows that are not marked deleted.
     ''' </summary>
     Public Shared ReadOnly GetSollOhneTurnus_OnDate As String =
         "
@@ -847,7 +847,7 @@ SELECT
     LZ75,
     LZ100,
     SollArbeitszeit_SumTag,
-    SollArbeitszeit_SumTag - (SELECT SUM(SollArbeitszeit) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@MitarbeiterID AND DATE(Beginn)=@CurrentDate LIMIT 1) AS Pause,
+    SollArbeitszeit_SumTag - (SELECT SUM(SollArbeitszeit) FROM sollzeiten_ohneturnus WHERE MitarbeiterID=@MitarbeiterID AND DATE(Beginn)=@CurrentDate AND Geloschen=0 LIMIT 1) AS Pause,
     IFNULL(TaetigkeitID,0) as TaetigkeitID,
     IFNULL(t.Name,'') as Taetigkeit,
     IFNULL(GrundID,0) as GrundID,
