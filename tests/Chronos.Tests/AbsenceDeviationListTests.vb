@@ -93,6 +93,14 @@ Public Class AbsenceDeviationListTests
     End Sub
 
     <Fact>
+    Public Sub PauseOfADayLeavesItsDeletedRowOut()
+        ' On 07.05. the row 08:00-12:00 was deleted and replaced by 08:00-13:00; the day holds 5 hours, all of them planned.
+        ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID, Status, Geloschen) VALUES (@p0, 4, 4, '2031-05-07 08:00', '2031-05-07 12:00', 1, 2, 2), (@p0, 5, 5, '2031-05-07 08:00', '2031-05-07 13:00', 1, 2, 0)", Uid)
+        Dim day = Query.Turnus.mdlQuery_Turnus.GetSollOhneTurnus_OnDate(Uid, #5/7/2031#)
+        Assert.Equal(0.0, CDbl(day.Rows.Cast(Of DataRow).Single()(Query.Turnus.mdlQuery_Turnus.enGetSollOhneTurnus_OnDate.Pause)))
+    End Sub
+
+    <Fact>
     Public Sub RequestedDeviationIsDeletedAndAConfirmedOneGetsADeletionRequest()
         RunProgram(Sub(main)
                        Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
