@@ -171,14 +171,19 @@ Partial Public Class frmEchtzeitverwaltung
                             ' The split point depends on the end time minus six hours. Ende 20:00
                             ' gives 14:00, hour 14 > 12, so the first part ends at 14:00 and the
                             ' second starts at 14:00 plus AutomPauseDuration. Ende 17:00 gives
-                            ' 11:00, so the split is at 12:00. Ends shortly after midnight also
-                            ' wrap to a late hour and take the 14:00 branch.
+                            ' 11:00, so the split is at 12:00. Both lie on the day of Beginn.
                             If (SetISTZeit_Manually_Dto.Ende.AddHours(-6).Hour > 12) Then
-                                SetISTZeit_Manually_Dto.Ende = SetISTZeit_Manually_Dto.Ende.Date + TimeSpan.FromHours(14)
+                                SetISTZeit_Manually_Dto.Ende = SetISTZeit_Manually_Dto.Beginn.Date + TimeSpan.FromHours(14)
                                 SetISTZeit_Manually_Dto_AutomPause.Beginn = SetISTZeit_Manually_Dto_AutomPause.Beginn.Date + TimeSpan.FromHours(14) + MyImport.AutomPauseDuration
                             Else
-                                SetISTZeit_Manually_Dto.Ende = SetISTZeit_Manually_Dto.Ende.Date + TimeSpan.FromHours(12)
+                                SetISTZeit_Manually_Dto.Ende = SetISTZeit_Manually_Dto.Beginn.Date + TimeSpan.FromHours(12)
                                 SetISTZeit_Manually_Dto_AutomPause.Beginn = SetISTZeit_Manually_Dto_AutomPause.Beginn.Date + TimeSpan.FromHours(12) + MyImport.AutomPauseDuration
+                            End If
+                            ' A split point outside the booking (a late or night shift, or an end
+                            ' before 12:00) gives way to the middle of the booking.
+                            If SetISTZeit_Manually_Dto.Ende <= SetISTZeit_Manually_Dto.Beginn OrElse SetISTZeit_Manually_Dto.Ende >= SetISTZeit_Manually_Dto_AutomPause.Ende Then
+                                SetISTZeit_Manually_Dto.Ende = SetISTZeit_Manually_Dto.Beginn.AddTicks((SetISTZeit_Manually_Dto_AutomPause.Ende - SetISTZeit_Manually_Dto.Beginn).Ticks \ 2)
+                                SetISTZeit_Manually_Dto_AutomPause.Beginn = SetISTZeit_Manually_Dto.Ende + MyImport.AutomPauseDuration
                             End If
 
                             ' If the break pushes the second start past the original end, only the
