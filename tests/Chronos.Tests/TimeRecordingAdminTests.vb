@@ -60,6 +60,22 @@ Public Class TimeRecordingAdminTests
     End Sub
 
     <Fact>
+    Public Sub ImportSplitsALateShiftAroundItsAutomaticPause()
+        ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, '1') ON DUPLICATE KEY UPDATE Value='1'", "Echtzeit\AutoCalcPause30")
+        ChronosTestDb.Exec("INSERT INTO istzeiten_imp (MitarbeiterID, Zeitstempel, KoGe) VALUES (@p0, @p1, 1); INSERT INTO istzeiten_imp (MitarbeiterID, Zeitstempel, KoGe) VALUES (@p0, @p2, 2)", Dora, Day.AddHours(15), Day.AddHours(23))
+        Try
+            InWindow(Of frmEchtzeitverwaltung)("miTimeimport", Sub(main, f)
+                                                                  Imported(f).Single.Selected = True
+                                                                  Assert.Equal({"Ausgewählten Elemente: 1", "Import abgeschlossen."}, Messages(Sub() f.tscmdImport.PerformClick()))
+                                                              End Sub)
+        Finally
+            ChronosTestDb.Exec("UPDATE firma_settings SET Value='0' WHERE FirmaID=1 AND `Key`=@p0", "Echtzeit\AutoCalcPause30")
+        End Try
+        ' 15:00-23:00 is eight hours: the 30 minutes' pause lies in its middle.
+        Assert.Equal("15:00-19:00|19:30-23:00", ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(TIME_FORMAT(Beginn, '%H:%i'), '-', TIME_FORMAT(Ende, '%H:%i')) ORDER BY Beginn SEPARATOR '|') FROM istzeiten WHERE MitarbeiterID=@p0", Dora))
+    End Sub
+
+    <Fact>
     Public Sub GantnerImportListsTheBookingsOfTheTerminalFile()
         Dim file = IO.Path.Combine(Folder, "buchungen.csv")
         ChronosTestDb.Exec("INSERT INTO firma_settings (FirmaID, `Key`, Value) VALUES (1, @p0, 'True'), (1, @p1, @p2) ON DUPLICATE KEY UPDATE Value=VALUES(Value)", "Interfaces\GatActive", "Interfaces\GatImportPath", file)
