@@ -172,9 +172,9 @@ Public Class VacUserInfo
     Public ReadOnly Property NeuerAnspruch(Year As Integer) As Date
         Get
             ' Limits the year to the range the calculation works with before a date is built from
-            ' it.
+            ' it. AddYears gives 28 February for a 29 February in a year that is no leap year.
             If Year < 1900 OrElse Year > 2999 Then Throw New ArgumentOutOfRangeException("Year", "out of range (1900-2999): " & Year)
-            Dim result As New Date(Year, prv_NeuerAnspruch.Month, prv_NeuerAnspruch.Day)
+            Dim result As Date = prv_NeuerAnspruch.AddYears(Year - prv_NeuerAnspruch.Year)
             Return result
         End Get
     End Property
@@ -436,11 +436,11 @@ Public Class VacUserInfo
                 NeuerAnspruchNachMonaten_Start = Convert.ToDateTime(row.Item(13)).Date
             End If
             If NeuerAnspruchNachMonaten Then
-                ' Only month and day are used later, through NeuerAnspruch(Year), so the current
-                ' year here only serves to build a valid date.
-                prv_NeuerAnspruch = New Date(Now.Year, NeuerAnspruchNachMonaten_Start.Month, NeuerAnspruchNachMonaten_Start.Day)
+                ' Only month and day are used later, through NeuerAnspruch(Year), so the date
+                ' is kept with its own year; a 29 February stays valid that way.
+                prv_NeuerAnspruch = NeuerAnspruchNachMonaten_Start
             Else
-                prv_NeuerAnspruch = New Date(Now.Year, prv_Eintritt.Month, prv_Eintritt.Day)
+                prv_NeuerAnspruch = prv_Eintritt
             End If
 
             prv_MonthsAliquot = DirectCast(row.Item(14), Integer)
