@@ -30,6 +30,14 @@ Public Class VacationQueryTests
     End Sub
 
     <Fact>
+    Public Sub EntryOnTheLeapDayIsCalculatedInYearsWithoutOne()
+        ChronosTestDb.Exec("UPDATE mitarbeiter SET EintrittsDatum='2024-02-29' WHERE ID=@p0; DELETE FROM turnus WHERE MitarbeiterID=@p0 AND Ende IS NOT NULL; UPDATE turnus SET Beginn='2024-02-29' WHERE MitarbeiterID=@p0", Uid)
+        Dim info As New Vacation.VacUserInfo(Uid)
+        Assert.Equal(#2/28/2026#, info.NeuerAnspruch(2026))
+        Assert.Equal(#2/29/2028#, info.NeuerAnspruch(2028))
+    End Sub
+
+    <Fact>
     Public Sub AccountRowsUpToAndIncludingTheEndDay()
         ChronosTestDb.Exec("INSERT INTO abwkonten (MitarbeiterID, GrundID, Tagesdatum, Wert, AbwKommentarID, ManKommentar) VALUES (@p0, 6, '2024-01-01', 200, 2, ''), (@p0, 6, '2024-02-01', 8, 100, 'Korrektur'), (@p0, 3, '2024-01-05', 5, 100, '')", Uid)
         ChronosTestDb.Exec("INSERT INTO istzeiten (MitarbeiterID, IstZeit, Beginn, Ende, GrundID) VALUES (@p0, 8, '2024-01-31 08:00', '2024-01-31 16:00', 6), (@p0, 8, '2024-02-01 08:00', '2024-02-01 16:00', 6)", Uid)
