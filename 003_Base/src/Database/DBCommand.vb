@@ -227,7 +227,7 @@ Namespace Database
                         Case DBDataType.Char : Return 253
                         Case DBDataType.DateTime : Return 12
                         Case DBDataType.Decimal : Return 0
-                        Case DBDataType.Double : Return 4
+                        Case DBDataType.Double : Return 5
                         Case DBDataType.Int : Return 3
                         Case DBDataType.Text : Return 752
                         Case DBDataType.VarChar : Return 253
