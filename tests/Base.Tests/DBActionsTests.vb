@@ -16,6 +16,15 @@ Public Class DBActionsTests
             Assert.True(DBActions.ExecScalarAsync(cmd, value, "Test"))
         End Using
         Assert.Equal(42, value)
+
+        ' A Double parameter keeps its full precision.
+        Dim d As Double
+        Using cmd As New DBCommand("set @Wert=?;" & vbLf & "###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###" & vbLf & "SELECT @Wert;",
+                                   Database.Database.Connection)
+            cmd.AddParameter("Wert", DBDataType.Double, 1234.56789)
+            Assert.True(DBActions.ExecScalarAsync(cmd, d, "Test"))
+        End Using
+        Assert.Equal(1234.56789, d)
     End Sub
 
     ' A date query that fails shows its error and returns False with the no-value date, not a cast error.
