@@ -88,9 +88,10 @@ Namespace WaitFor
                     If Not dontStart Then
                         If verbose Then Console.WriteLine("looking for {0}...", processName)
 
-                        ' GetProcessesByName matches the name without its extension. When nothing
-                        ' matches, the loop is skipped but -r still starts the executable.
-                        Dim processes() As Process = Process.GetProcessesByName(processName)
+                        ' GetProcessesByName matches the name without its extension, so it is
+                        ' looked up without one. When nothing matches, the loop is skipped but -r
+                        ' still starts the executable.
+                        Dim processes() As Process = Process.GetProcessesByName(IO.Path.GetFileNameWithoutExtension(processName))
                         For Each runningProcess As Process In processes
                             If verbose Then Console.WriteLine("Waiting for {0}...", runningProcess.ProcessName)
 
