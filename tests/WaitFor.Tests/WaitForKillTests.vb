@@ -9,7 +9,8 @@ Public Class WaitForKillTests
     <Theory>
     <InlineData("60", "wfsleeper successfully killed")>
     <InlineData("1", "wfsleeper terminated itself")>
-    Public Sub WaitsForTheProcessAndKillsItAfterTheTimeout(seconds As String, expected As String)
+    <InlineData("60", "wfsleeper successfully killed", "wfsleeper.exe")>
+    Public Sub WaitsForTheProcessAndKillsItAfterTheTimeout(seconds As String, expected As String, Optional processArg As String = "wfsleeper")
         ' A copy of sleep under its own name, so that no other sleep on the machine is touched.
         Dim dir = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName
         File.Copy("/bin/sleep", Path.Combine(dir, "wfsleeper"))
@@ -17,7 +18,7 @@ Public Class WaitForKillTests
         Dim sleeper = Process.Start(Path.Combine(dir, "wfsleeper"), seconds)
         Try
             Dim exe = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WaitFor.exe")
-            Dim info As New ProcessStartInfo("mono", """" & exe & """ --process=wfsleeper --timeout=2000 --kill --verbose") With {
+            Dim info As New ProcessStartInfo("mono", """" & exe & """ --process=" & processArg & " --timeout=2000 --kill --verbose") With {
                 .UseShellExecute = False, .RedirectStandardOutput = True}
             Dim output As String
             Using tool = Process.Start(info)
