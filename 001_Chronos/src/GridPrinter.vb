@@ -725,8 +725,9 @@ Public Class GridPrinter
                 ' Position and area are divided by the factor, so that after the transform
                 ' they map to the same place on paper. Example: factor 0.5 turns position
                 ' 100,200 into 200,400. The new area starts at CurrentPos, not at the old
-                ' area's corner, and the position is rounded to whole units.
-                PrintArea = New RectangleF(CurrentPos.X, CurrentPos.Y, PrintArea.Width / TotalFaktor, PrintArea.Height / TotalFaktor)
+                ' area's corner, and ends at the old area's bottom; the position is rounded
+                ' to whole units.
+                PrintArea = New RectangleF(CurrentPos.X, CurrentPos.Y, PrintArea.Width / TotalFaktor, PrintArea.Bottom / TotalFaktor - CurrentPos.Y)
             End If
         End If
     End Sub
