@@ -34,4 +34,19 @@ Public Class GridPrinterTests
         Assert.Equal({"Grund", "Kommentar", "Urlaub", "Winterurlaub", "Arzt", "Zahnarzt"}, texts)
     End Sub
 
+    ' A grid scaled to half size below the top of the area (as the details under the account grid
+    ' in frmAbwesenheit) still ends at the page's bottom margin.
+    <Fact>
+    Public Sub ScaledAreaBelowTheTopEndsAtTheBottomMargin()
+        Dim grid As New DataGridView
+        grid.Columns.Add("cGrund", "Grund")
+        Using bmp As New Bitmap(827, 1169), g = Graphics.FromImage(bmp)
+            Dim e As New PrintPageEventArgs(g, New Rectangle(100, 100, 627, 969), New Rectangle(0, 0, 827, 1169), Nothing)
+            Dim area As RectangleF = e.MarginBounds, pos As New PointF(100, 300)
+            Dim gp As New GridPrinter(grid, g, New Font("Verdana", 8))
+            gp.AutoScaleToPage(area, pos, e, GridPrinter.AutoScale.ShrinkOrStrech, GridPrinter.AutoScale.None, 1254, 100)
+            Assert.Equal(1069 / 0.5F, area.Bottom)
+        End Using
+    End Sub
+
 End Class
