@@ -62,7 +62,6 @@ Public Class CSQLCmdTests
                 Using tx = con.NETCon.BeginTransaction(), cmd As New DBCommand(sql, con)
                     Dim header = sql.Substring(0, Math.Max(0, sql.IndexOf("<odbc_header_end>")))
                     Dim names = Regex.Matches(header, "SET\s+@(\w+)\s*=\s*\?", RegexOptions.IgnoreCase).Cast(Of Match).Select(Function(m) m.Groups(1).Value).ToList()
-                    If key = "Mitarbeiter.SetPasswort" Then names.Add("pwdSalt")   ' the caller adds it, the header lacks it
                     For Each n In names
                         Dim p = Typed(key, n)
                         cmd.AddParameter("@" & n, p.Type, p.Value)

@@ -902,14 +902,15 @@ WHERE id=@UserId;
         "
 
         ''' <summary>
-        ''' The parameter order is Passwort, then the staff id, then pwdHash. The id is in the
-        ''' middle.
+        ''' The parameter order is Passwort, then the staff id, then pwdHash, then pwdSalt. The
+        ''' id is second.
         ''' </summary>
         Public Shared ReadOnly SetPasswort As String = "
 
 set @Passwort=?;
 set @mitarbeiterid=?;
 set @pwdHash=?;
+set @pwdSalt=?;
 
 ###<odbc_header_end> #ConnectorNET ignores ODBC-header. ###
 

@@ -1220,8 +1220,8 @@ Namespace Query.Mitarbeiter
     Public Function SetPasswort(userId As Integer, pwdHash As String, pwdSalt As String, passwort As String) As Boolean
       ' saves pwd and salt in db or returns false
       Using DBCmd As New DBCommand(SQL.SetPasswort, Database.Connection)
-        DBCmd.AddParameter("MitarbeiterID", DBDataType.Int, userId)
         DBCmd.AddParameter("Passwort", DBDataType.Str, passwort.Crypt(False, False))
+        DBCmd.AddParameter("MitarbeiterID", DBDataType.Int, userId)
         DBCmd.AddParameter("pwdHash", DBDataType.Str, pwdHash)
         DBCmd.AddParameter("pwdSalt", DBDataType.Str, pwdSalt)
         Return ExecNonQueryAsync(DBCmd, Reflection.MethodBase.GetCurrentMethod.Name)
