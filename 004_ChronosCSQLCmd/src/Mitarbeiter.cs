@@ -604,12 +604,12 @@ INSERT INTO mitarbeiter_image (
         ImageSizeKB
     ) 
     VALUES (
-        @MaID,
+        @ID,
         @ImageData,
         @ImageSizeKB
     ) 
 ON DUPLICATE KEY UPDATE 
-        MitarbeiterID=@MaID,
+        MitarbeiterID=@ID,
         Image=@ImageData,
         ImageSizeKB=@ImageSizeKB;
 
