@@ -38,8 +38,9 @@ Public Class frmTaetigkeit
             Dim iCount As Integer = 0
             For Each dgRow As DataGridViewRow In dgTaetigkeiten.Rows
                 If Not dgRow.IsNewRow Then
-                    ' Only the name, the hidden color value and Visible are compared, each against
-                    ' snapshot columns 2, 10 and 12; a DBNull cell counts as unchanged.
+                    ' Only the name, the hidden color value, Kurz, MinAnz and Visible are compared,
+                    ' each against snapshot columns 2, 10, 3, 6 and 12; a DBNull cell counts as
+                    ' unchanged.
                     If dgRow.Cells(2).Value IsNot DBNull.Value Then
                         If dgRow.Cells(2).Value.ToString <> dtTaetigkeiten_Clone.Rows(iCount).Item(2).ToString Then
                             Changed = True
@@ -48,6 +49,18 @@ Public Class frmTaetigkeit
                     End If
                     If dgRow.Cells(3).Value IsNot DBNull.Value Then
                         If CInt(dgRow.Cells(3).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(10)) Then
+                            Changed = True
+                            Exit For
+                        End If
+                    End If
+                    If dgRow.Cells(5).Value IsNot DBNull.Value Then
+                        If dgRow.Cells(5).Value.ToString <> dtTaetigkeiten_Clone.Rows(iCount).Item(3).ToString Then
+                            Changed = True
+                            Exit For
+                        End If
+                    End If
+                    If dgRow.Cells(7).Value IsNot DBNull.Value Then
+                        If CInt(dgRow.Cells(7).Value) <> CInt(dtTaetigkeiten_Clone.Rows(iCount).Item(6)) Then
                             Changed = True
                             Exit For
                         End If
