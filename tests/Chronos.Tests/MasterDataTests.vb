@@ -124,6 +124,22 @@ Public Class MasterDataTests
         Assert.Equal(Color.Red.ToArgb, ChronosTestDb.Exec("SELECT Farbe FROM taetigkeit WHERE FirmaID=1 AND Name='T24 Ohne Farbe'"))
     End Sub
 
+    ''' <summary>In frmTaetigkeit an edit of only the short name, or of only Min. Anz., makes closing ask to save, and Ja saves it.</summary>
+    <Fact>
+    Public Sub TaetigkeitKurzOrMinAnzEditAsksToSaveOnClose()
+        ChronosTestDb.Exec("INSERT INTO taetigkeit (FirmaID, Name) VALUES (1, 'T24 Kurz')")
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       For Each edit In {(5, CObj("TK")), (7, CObj(2))}
+                           Dim t = CType(main.OpenMDIChild_Once(New frmTaetigkeit), frmTaetigkeit)
+                           For i = 1 To 3 : Application.DoEvents() : Next
+                           t.dgTaetigkeiten.Rows.Cast(Of DataGridViewRow).Single(Function(r) "T24 Kurz".Equals(r.Cells(2).Value)).Cells(edit.Item1).Value = edit.Item2
+                           Assert.Equal({"Änderungen wurden nicht gespeichert."}, Messages(Sub() t.Close()))
+                       Next
+                   End Sub)
+        Assert.Equal("TK 2", ChronosTestDb.Exec("SELECT CONCAT(Kurz, ' ', MinAnz) FROM taetigkeit WHERE FirmaID=1 AND Name='T24 Kurz'"))
+    End Sub
+
     ''' <summary>A new responsibility with employee 84001 picked in the employee list is saved with him.</summary>
     <Fact>
     Public Sub NewResponsibilityIsSavedWithItsEmployee()
