@@ -154,7 +154,7 @@ Public Class frmTaetigkeit
         If Not Me.ATFormReloading Then
             Select Case e.ColumnIndex
                 Case 4
-                    If Me.cdColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    If e.RowIndex >= 0 AndAlso Me.cdColor.ShowDialog() = Windows.Forms.DialogResult.OK Then
                         With Me.dgTaetigkeiten.CurrentCell
                             .Style.BackColor = Me.cdColor.Color
                             .Style.SelectionBackColor = Me.cdColor.Color
