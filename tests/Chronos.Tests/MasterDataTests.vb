@@ -140,6 +140,26 @@ Public Class MasterDataTests
         Assert.Equal("TK 2", ChronosTestDb.Exec("SELECT CONCAT(Kurz, ' ', MinAnz) FROM taetigkeit WHERE FirmaID=1 AND Name='T24 Kurz'"))
     End Sub
 
+    ''' <summary>A click on the header of frmTaetigkeit's color column opens no color dialog, so closing asks nothing.</summary>
+    <Fact>
+    Public Sub TaetigkeitColorHeaderClickOpensNoColorDialog()
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Dim t = CType(main.OpenMDIChild_Once(New frmTaetigkeit), frmTaetigkeit)
+                       For i = 1 To 3 : Application.DoEvents() : Next
+                       Dim dialogs As New List(Of String)
+                       ' .NET raises CellClick with row -1 for a header click; Mono raises none, so the form's handler gets it directly.
+                       Answer(Of Form)(Sub() GetType(frmTaetigkeit).GetMethod("dgTaetigkeiten_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, {t.dgTaetigkeiten, New DataGridViewCellEventArgs(t.cFarbe.Index, -1)}),
+                                       Sub(d)
+                                           If d.GetType().Namespace <> "System.Windows.Forms" Then Return
+                                           dialogs.Add(d.Text)
+                                           d.Close()
+                                       End Sub)
+                       Assert.Empty(dialogs)
+                       Assert.Empty(Messages(Sub() t.Close()))
+                   End Sub)
+    End Sub
+
     ''' <summary>A new responsibility with employee 84001 picked in the employee list is saved with him.</summary>
     <Fact>
     Public Sub NewResponsibilityIsSavedWithItsEmployee()
