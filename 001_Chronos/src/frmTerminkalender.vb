@@ -437,7 +437,9 @@ Public Class frmTerminkalender
 
   Private Sub Cal_ItemTextEdited(sender As Object, e As CalendarItemCancelEventArgs) Handles Cal.ItemTextEdited
     e.Item.IsSaved = False
-    e.Item.LastEditor = UserID.ToString
+    e.Item.LastEditorID = UserID
+    e.Item.LastEditor = Username
+    e.Item.DateUpdate = Now
 
     ' Subjects are capped at 100 characters.
     e.Item.Text = Mid(e.Item.Text, 1, 100)
@@ -621,7 +623,9 @@ Public Class frmTerminkalender
         .ForeColor.Invert_BW(c)
 
         .IsSaved = False
-        .LastEditor = UserID.ToString
+        .LastEditorID = UserID
+        .LastEditor = Username
+        .DateUpdate = Now
 
         Cal.Invalidate(appointment)
       End With
