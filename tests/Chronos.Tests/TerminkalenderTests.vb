@@ -45,6 +45,7 @@ Public Class TerminkalenderTests
             Assert.Equal((wednesday.AddHours(10), wednesday.AddHours(11)), (made.StartDate, made.EndDate))
             made.Body = "Raum 2"   ' as frmTermin hands it back
             f.miRed.PerformClick()
+            Assert.Equal("Karla Kalender", made.LastEditor)
 
             ' Standard edition: the save is refused and nothing is written.
             Assert.Contains("Professional", Assert.Single(Answer(Sub() f.tscmdSave.PerformClick())))
@@ -62,6 +63,16 @@ Public Class TerminkalenderTests
             Assert.Equal((wednesday.AddHours(10), wednesday.AddHours(11), "Teambesprechung", "Raum 2", Color.Red.ToArgb, Uid),
                          (loaded.StartDate, loaded.EndDate, loaded.Text, loaded.Body, loaded.BackgroundColor.ToArgb, loaded.LastEditorID))
             Assert.True(loaded.inDatabase AndAlso loaded.IsSaved)
+
+            ' Its subject edited in place (F2, Enter) names the user as last editor, with the time of the edit.
+            Dim edited = Now
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cal, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cal, {New KeyEventArgs(Keys.F2)})
+            Dim box = cal.Controls.OfType(Of TextBox).Single
+            box.Text = "Teamrunde"
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(("Teamrunde", "Karla Kalender", Uid), (loaded.Text, loaded.LastEditor, loaded.LastEditorID))
+            Assert.True(loaded.DateUpdate >= edited)
 
             ' The following week does not show it.
             f.MV.SelectionEnd = f.MV.SelectionEnd.AddDays(7)
