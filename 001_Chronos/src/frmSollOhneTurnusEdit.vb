@@ -434,7 +434,7 @@ Public Class frmSollOhneTurnusEdit
 
                     dgTurnusAbw.DataSource = tData
 
-                    If dgTurnusAbw.RowCount > 1 Then
+                    If tData.Rows.Count > 0 Then
                         txtSollSumTag.Text = Convert.ToDouble(tData.Rows(0).Item(8)).ToString("F2")
                         txtKommentar.Text = tData.Rows(0).Item(14).ToString
                         prv_Sts = DirectCast(tData.Rows(0).Item(16), DeviationState)
