@@ -93,6 +93,28 @@ Public Class AbsenceDeviationListTests
     End Sub
 
     <Fact>
+    Public Sub DayPickedAfterAReadOnlyDayShowsItsStoredState()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
+                       Dim row = f.dgSollzeiten.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells(f.cDatum.Index).FormattedValue.ToString = "05.05.2031")
+                       f.dgSollzeiten.CurrentCell = row.Cells(f.cDatum.Index)
+                       row.Selected = True
+                       Dim status As New List(Of String)
+                       ' The confirmed 06.05. is read-only; back on 05.05. its one row is shown as stored.
+                       Dim pick = Sub(d As frmSollOhneTurnusEdit)
+                                      For Each day In {#5/6/2031#, #5/5/2031#}
+                                          d.dtpDate.Value = day
+                                          GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.dtpDate, {New KeyEventArgs(Keys.Enter)})
+                                          status.Add($"{d.txtStatus.Text} {d.ReadOnly}")
+                                      Next
+                                      d.cmdCancel.PerformClick()
+                                  End Sub
+                       Answer(Of frmSollOhneTurnusEdit)(Sub() f.tscmdEdit.PerformClick(), Sub(d) AddHandler d.Shown, Sub() d.BeginInvoke(pick, d))
+                       Assert.Equal({"Bestätigt True", "Erstellt False"}, status)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PauseOfADayLeavesItsDeletedRowOut()
         ' On 07.05. the row 08:00-12:00 was deleted and replaced by 08:00-13:00; the day holds 5 hours, all of them planned.
         ChronosTestDb.Exec("INSERT INTO sollzeiten_ohneturnus (MitarbeiterID, SollArbeitszeit, SollArbeitszeit_SumTag, Beginn, Ende, TaetigkeitID, Status, Geloschen) VALUES (@p0, 4, 4, '2031-05-07 08:00', '2031-05-07 12:00', 1, 2, 2), (@p0, 5, 5, '2031-05-07 08:00', '2031-05-07 13:00', 1, 2, 0)", Uid)
