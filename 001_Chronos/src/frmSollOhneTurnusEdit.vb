@@ -1439,9 +1439,9 @@ Public Class frmSollOhneTurnusEdit
                     'Wenn JobID 0 (Abwesenheiten, Arbeitszeitkonto uä. nicht splitten)
 
                     NewRow(enDG.ID) = "0"
-                    NewRow(enDG.SollArbeitszeit) = r.Cells(1).Value.ToString
-                    NewRow(enDG.Beginn) = r.Cells(5).Value.ToString
-                    NewRow(enDG.Ende) = r.Cells(6).Value.ToString
+                    NewRow(enDG.SollArbeitszeit) = r.Cells(1).Value?.ToString
+                    NewRow(enDG.Beginn) = r.Cells(5).Value?.ToString
+                    NewRow(enDG.Ende) = r.Cells(6).Value?.ToString
 
                     If NewRow(enDG.Beginn) = String.Empty OrElse NewRow(enDG.Ende) = String.Empty Then Continue For
 
@@ -1471,8 +1471,8 @@ Public Class frmSollOhneTurnusEdit
                     Dim Line1(System.Enum.GetNames(GetType(enDG)).GetUpperBound(0)) As String
                     Dim Line2(System.Enum.GetNames(GetType(enDG)).GetUpperBound(0)) As String
                     NewRow(enDG.ID) = "0"
-                    NewRow(enDG.Beginn) = r.Cells(5).Value.ToString
-                    NewRow(enDG.Ende) = r.Cells(6).Value.ToString
+                    NewRow(enDG.Beginn) = r.Cells(5).Value?.ToString
+                    NewRow(enDG.Ende) = r.Cells(6).Value?.ToString
 
                     If NewRow(enDG.Beginn) = String.Empty OrElse NewRow(enDG.Ende) = String.Empty Then Continue For
 
