@@ -93,6 +93,31 @@ Public Class AbsenceDeviationListTests
     End Sub
 
     <Fact>
+    Public Sub SplitLeavesOutARowWithoutEnd()
+        RunProgram(Sub(main)
+                       Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
+                       Dim rows As String() = Nothing
+                       ' After Vorlage einfügen a row with only a begin of 13:00 is added, then the jobs are split.
+                       Dim split = Sub(d As frmSollOhneTurnusEdit)
+                                       d.tscmdTurnusTemplate.PerformClick()
+                                       Dim g = d.dgTurnusAbw
+                                       g.CurrentCell = g.Rows(1).Cells(frmSollOhneTurnusEdit.enDG.Beginn)
+                                       Assert.True(g.BeginEdit(True))
+                                       g.EditingControl.Text = "1300"
+                                       g.EndEdit()
+                                       Try
+                                           d.tscmdSplitJobs.PerformClick()
+                                           rows = g.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells(frmSollOhneTurnusEdit.enDG.Beginn).Value}-{r.Cells(frmSollOhneTurnusEdit.enDG.Ende).Value}").Append(d.tscmdSplitJobs.Enabled.ToString).ToArray
+                                       Finally
+                                           d.cmdCancel.PerformClick()
+                                       End Try
+                                   End Sub
+                       Answer(Of frmSollOhneTurnusEdit)(Sub() f.tscmdNew.PerformButtonClick(), Sub(d) AddHandler d.Shown, Sub() d.BeginInvoke(split, d))
+                       Assert.Equal({"08:00-12:00", "True"}, rows)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DayPickedAfterAReadOnlyDayShowsItsStoredState()
         RunProgram(Sub(main)
                        Dim f = Open(Of frmSollOhneTurnus)(main, "miTurnusabweichungen")
