@@ -578,6 +578,7 @@ Public Class frmTurnusV3
         Else
             For intI As Integer = intWeekRowCount To intRythm + 1 Step -1
                 Dim tmpWeek As TurnusDetails = FindWeek(intI)
+                dTurnusResult -= tmpWeek.WeekSum
                 TurnusWeeks.Remove(tmpWeek)
                 ' Disposing a control also removes it from its parent, so the week disappears from
                 ' pDetailContainer as well.
