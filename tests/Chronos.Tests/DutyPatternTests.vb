@@ -59,4 +59,25 @@ Public Class DutyPatternTests
                        Assert.Equal("07.01. 1-08,2-08,3-08,4-08,5-08 | 04.02. 1-08,2-08,3-08,4-08,5-08", saved())
                    End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LoweringTheRhythmLeavesTheRemovedWeekOutOfTheTotal()
+        ' Dora's pattern gets a second week like the first: 80 of 80 hours in two weeks.
+        ChronosTestDb.Exec("UPDATE turnus SET Rythmus=2 WHERE MitarbeiterID=@p0; INSERT INTO turnustag (TurnusID, TurnusWoche, WeekOrder, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT tt.TurnusID, 2, 2, tt.Tag, tt.SollArbeitszeit, tt.Beginn, tt.Ende, tt.TaetigkeitID FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Dora)
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miMember").PerformClick()
+                       WaitFor(Function() main.MdiChildren.OfType(Of frmMitarbeiter).Any(Function(f) f.dgMembersList.RowCount > 1))
+                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Dora).Cells(1)
+                       Threading.Thread.Sleep(600)
+                       Assert.Empty(Messages(Sub() list.tscmdTurnus.PerformButtonClick()))
+                       Dim t = main.MdiChildren.OfType(Of frmTurnusV3).Single
+                       ' Bearbeiten, then the rhythm goes down to one week.
+                       t.tscmdEdit.PerformClick()
+                       t.nudRythm.Value = 1
+                       Assert.Equal("40,00 / 40,00", t.lblSZTurnusSum.Text)
+                       Assert.True(t.tscmdSave.Enabled)
+                   End Sub)
+    End Sub
 End Class
