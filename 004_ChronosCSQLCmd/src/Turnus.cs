@@ -43,9 +43,8 @@ ORDER BY beginn DESC, id DESC LIMIT 1;
 
 
                 /// <summary>
-                /// ID 0 or an unknown ID inserts, an existing ID updates. The trailing MAX(ID)
-                /// returns the highest ID in the table, not necessarily the row just written, and
-                /// is only the new row if nothing else inserted in between.
+                /// ID 0 or an unknown ID inserts, an existing ID updates. The trailing SELECT
+                /// returns the ID of the row written.
                 /// </summary>
                 public static readonly string SetTurnusHeader =
 
@@ -85,7 +84,7 @@ ON DUPLICATE KEY UPDATE
     wochenstunden=@Wochenstunden,
     dateupdate=NOW(); 
 
-SELECT MAX(ID) FROM turnus;
+SELECT CONVERT(IF(@ID<>0,@ID,LAST_INSERT_ID()),SIGNED);
         
         ";
 

@@ -37,7 +37,7 @@ ORDER BY beginn DESC, id DESC LIMIT 1;
 
     ''' <summary>
     ''' On duplicate ID, mitarbeiterid and datecreate are kept. The trailing SELECT returns the
-    ''' highest ID in turnus after the write.
+    ''' ID of the row written.
     ''' </summary>
     Public Shared ReadOnly SetTurnusHeader As String =
         "
@@ -76,7 +76,7 @@ ON DUPLICATE KEY UPDATE
     wochenstunden=@Wochenstunden,
     dateupdate=NOW(); 
 
-SELECT MAX(ID) FROM turnus;
+SELECT CONVERT(IF(@ID<>0,@ID,LAST_INSERT_ID()),SIGNED);
         
         "
 
