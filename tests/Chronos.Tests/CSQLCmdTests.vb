@@ -6,7 +6,8 @@ Imports Xunit
 ''' <summary>
 ''' Against chronos_test: every SQL text of CSQLCmd runs on the loaded schema as the program runs it on
 ''' the ADO.NET driver (through Base's DBCommand, which drops the ODBC header), with one typed value per header
-''' parameter, each in its own connection and a transaction that is rolled back; the overlap trigger on istzeiten refuses overlapping times.
+''' parameter, each in its own connection and a transaction that is rolled back; the overlap trigger on istzeiten refuses overlapping times;
+''' SetTurnusHeader returns the id of the turnus it wrote.
 ''' </summary>
 <Collection("chronos_test")>
 Public Class CSQLCmdTests
@@ -100,6 +101,28 @@ Public Class CSQLCmdTests
         If Regex.IsMatch(n, TextNames) Then Return (DBDataType.VarChar, "x")
         Return (DBDataType.Int, 1)
     End Function
+
+    ' SetTurnusHeader returns the id of the turnus it wrote, also when it updates one older than the newest.
+    <Fact>
+    Public Sub SetTurnusHeaderReturnsTheIdOfTheUpdatedTurnus()
+        ChronosTestDb.Exec("DELETE FROM turnus WHERE MitarbeiterID=4301")
+        Try
+            Dim older = CInt(ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (4301, '2030-01-07', 1, 40); SELECT LAST_INSERT_ID();"))
+            ChronosTestDb.Exec("INSERT INTO turnus (MitarbeiterID, Beginn, Rythmus, Wochenstunden) VALUES (4301, '2030-02-04', 1, 40)")
+            Dim id As Integer = 0
+            Using cmd As New DBCommand(CSQLCmd.Turnus.SetTurnusHeader, Database.Connection)
+                cmd.AddParameter("ID", DBDataType.SQ_INTEGER, older)
+                cmd.AddParameter("MitarbeiterID", DBDataType.SQ_INTEGER, 4301)
+                cmd.AddParameter("Beginn", DBDataType.SQ_DATETIME, #1/14/2030#)
+                cmd.AddParameter("Rythmus", DBDataType.SQ_INTEGER, 1)
+                cmd.AddParameter("Wochenstunden", DBDataType.SQ_DOUBLE, 38.5)
+                Assert.True(Base.DBActions.ExecScalarAsync(cmd, id, "SetTurnusHeader"))
+            End Using
+            Assert.Equal(older, id)
+        Finally
+            ChronosTestDb.Exec("DELETE FROM turnus WHERE MitarbeiterID=4301")
+        End Try
+    End Sub
 
     ' The program saves times with SetISTZeit_Manually and takes error 1644 (the trigger's SIGNAL) as an overlap.
     <Fact>
