@@ -279,8 +279,7 @@ ORDER BY szm.Date_Start DESC;
 
         /// <summary>
         /// Same shape as the per-employee version, but for all employees of a company, ordered by
-        /// employee. Note that the overlap test here uses strict comparisons, so a range touching
-        /// only on its boundary date is excluded, unlike the per-employee query.
+        /// employee.
         /// </summary>
         public static readonly string GetDeviation_Rep_BetweenDatesCompany = @"
 
@@ -321,7 +320,7 @@ LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE m.FirmaID=@CompanyID
   AND sz.geloschen=0 
   AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
-  AND @Beginn<Date_End AND @Ende>Date_Start
+  AND @Beginn<=Date_End AND @Ende>=Date_Start
 ORDER BY sz.mitarbeiterid,szm.Date_Start DESC;
 
     

@@ -324,7 +324,7 @@ LEFT JOIN istgrund AS ig ON szl.grundid=ig.id
 WHERE m.FirmaID=@CompanyID
   AND sz.geloschen=0 
   AND (@Status=0 OR (sz.status=@Status OR sz.status=IF(@Status=3,10,@Status)))
-  AND @Beginn<Date_End AND @Ende>Date_Start
+  AND @Beginn<=Date_End AND @Ende>=Date_Start
 ORDER BY sz.mitarbeiterid,szm.Date_Start DESC;
 
     
