@@ -13,6 +13,7 @@ Public Class PlannerApprovalTests
         ChronosTestDb.Use()
         ChronosTestDb.Exec("DELETE me, mn FROM mail_empfaenger me JOIN mail_nachricht mn ON mn.ID=me.Mail_NachrichtID WHERE me.MitarbeiterID=@p0;
             DELETE tt FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Uid)
+        ChronosTestDb.Exec("DELETE r, m, l FROM sz_deviation_rep r LEFT JOIN sz_deviation_rep_meta m ON m.Sz_Deviation_RepID=r.ID LEFT JOIN sz_deviation_rep_lines l ON l.Sz_Deviation_RepID=r.ID WHERE r.MitarbeiterID=@p0", Uid)
         For Each t In {"sollzeiten_abwesend", "istzeiten", "abwkonten", "turnus", "responsibility_ma"}
             ChronosTestDb.Exec("DELETE FROM " & t & " WHERE MitarbeiterID=@p0", Uid)
         Next
@@ -56,6 +57,25 @@ Public Class PlannerApprovalTests
                       Assert.Contains("ABWESENHEIT", cells(day).ToolTipText)
                       Assert.Equal("", cells(day + 1).ToolTipText)
                   End Sub)
+    End Sub
+
+    ''' <summary>A one-day weekly repeating vacation of Paula on the first day the plan shows is drawn on that day.</summary>
+    <Fact>
+    Public Sub UrlaubsplanShowsARepeatingDeviationOnTheFirstDayOfThePeriod()
+        RunProgram(Sub(main)
+                       Login(main, "admin", "Chronos2025")
+                       Item(main, "miUrlaubsplan").PerformClick()
+                       Dim f = main.MdiChildren.OfType(Of frmUrlaubsplan).Single
+                       f.cbUnit.SelectedIndex = 0
+                       f.mickShowDeviations.Checked = True
+                       Dim g = f.dgUrlaubsplan
+                       WaitFor(Function() g.RowCount > 0)
+                       Dim first = Date.Parse(g.Columns(6).HeaderCell.ToolTipText)
+                       Dim rep = ChronosTestDb.Exec("INSERT INTO sz_deviation_rep (MitarbeiterID, Status) VALUES (@p0, 3); SELECT LAST_INSERT_ID();", Uid)
+                       ChronosTestDb.Exec("INSERT INTO sz_deviation_rep_meta VALUES (@p0, @p1, @p1, 7); INSERT INTO sz_deviation_rep_lines (Sz_Deviation_RepID, Time_Start, Time_End, TaetigkeitID, GrundID) VALUES (@p0, '08:00', '16:00', 1, @p2)", rep, first, CInt(Enums.GrundID.Urlaub))
+                       f.tscmdRefresh.PerformClick()
+                       Assert.Contains("ZYKLISCHE TURNUSABWEICHUNG", g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("cm_ID").Value) = Uid).Cells(6).ToolTipText)
+                   End Sub)
     End Sub
 
     ' Without a saved choice "Nur Urlaube anzeigen" is ticked, so a confirmed sick day stays out of the plan.
