@@ -204,7 +204,7 @@ LEFT JOIN (
 WHERE m.FirmaID=@FirmaID 
   AND m.geloschen=0
   AND m.Eintrittsdatum<=@Ende 
-  AND (m.Austrittsdatum=@StdDate OR m.Austrittsdatum>=@Ende)
+  AND (m.Austrittsdatum=@StdDate OR m.Austrittsdatum>=@Beginn)
 	
 
 
@@ -242,7 +242,7 @@ JOIN turnus t ON t.MitarbeiterID=m.id AND t.Beginn<=@Ende AND (t.Ende>=@Beginn O
 WHERE m.FirmaID=@FirmaID 
   AND m.geloschen=0
   AND m.Eintrittsdatum<=@Ende
-  AND (m.Austrittsdatum=@StdDate OR m.Austrittsdatum>=@Ende)
+  AND (m.Austrittsdatum=@StdDate OR m.Austrittsdatum>=@Beginn)
 ORDER BY m.Nachname,t.Beginn
 	
 

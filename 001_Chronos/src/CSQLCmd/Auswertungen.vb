@@ -242,7 +242,7 @@ LEFT JOIN (
 WHERE m.FirmaID = @FirmaID 
   AND m.geloschen <= @ShowArchive
   AND m.Eintrittsdatum <= @Ende 
-  AND (m.Austrittsdatum = @StdDate OR m.Austrittsdatum >= @Ende)
+  AND (m.Austrittsdatum = @StdDate OR m.Austrittsdatum >= @Beginn)
 	
 
 
@@ -275,7 +275,7 @@ JOIN turnus t ON t.MitarbeiterID=m.id AND t.Beginn<=@Ende AND (t.Ende>=@Beginn O
 WHERE m.FirmaID = @FirmaID 
   AND m.geloschen <= @ShowArchive
   AND m.Eintrittsdatum <= @Ende
-  AND (m.Austrittsdatum = @StdDate OR m.Austrittsdatum >= @Ende)
+  AND (m.Austrittsdatum = @StdDate OR m.Austrittsdatum >= @Beginn)
 ORDER BY m.Nachname,t.Beginn
 	
 
