@@ -69,6 +69,25 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ' Anna leaves on 30.06.2023: her sick days and rotas of 2023 up to then stay in both lists.
+    <Fact>
+    Public Sub AbwesenheitskontenAndDienstausmassListAnEmployeeWhoLeftDuringTheYear()
+        ChronosTestDb.Exec("UPDATE mitarbeiter SET AustrittsDatum='2023-06-30' WHERE ID=@p0; UPDATE turnus SET Ende='2023-06-30' WHERE MitarbeiterID=@p0 AND Ende IS NULL", Anna)
+        ChronosTestDb.Exec("INSERT INTO abwkonten (MitarbeiterID, GrundID, Tagesdatum, Wert, AbwKommentarID) VALUES (@p0, 2, '2023-05-10', 16, 100)", Anna)
+        Report(Of frmAbwesenheitskontenliste)("miAbwesenheitskontenliste",
+            Sub(f)
+                f.tsdpMonth.Selector.SelectedDate = #1/1/2023#
+                f.tscmdRefresh.PerformClick()
+                Assert.Contains("Zander 16,00 30.06.2023", Shown(f.dgDaten, 1, "K", 4))
+                Item(f.MdiParent, "miWeeklyHourOverview").PerformClick()
+                Dim w = f.MdiParent.MdiChildren.OfType(Of frmWeeklyhourOverview).Single
+                Application.DoEvents()
+                w.tsdpMonth.Selector.SelectedDate = #1/1/2023#
+                w.tscmdRefresh.PerformClick()
+                Assert.Equal({"Zander 01.01.2023 31.03.2023 20 90", "Zander 01.04.2023 30.06.2023 40 91"}, Shown(w.dgDaten, 1, 5, 6, 7, 8))
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub DienstausmassShowsEachRotaOfTheYearWithItsDays()
         Report(Of frmWeeklyhourOverview)("miWeeklyHourOverview",
