@@ -23,15 +23,7 @@ Public Class DutyPatternTests
     <Fact>
     Public Sub PatternIsCopiedFromTheShownOneAndFromAnotherEmployeeAndDeleted()
         RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Item(main, "miMember").PerformClick()
-                       WaitFor(Function() main.MdiChildren.OfType(Of frmMitarbeiter).Any(Function(f) f.dgMembersList.RowCount > 1))
-                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
-                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Dora).Cells(1)
-                       ' The list drops a click within half a second of its opening.
-                       Threading.Thread.Sleep(600)
-                       Assert.Empty(Messages(Sub() list.tscmdTurnus.PerformButtonClick()))
-                       Dim t = main.MdiChildren.OfType(Of frmTurnusV3).Single
+                       Dim t = OpenDorasPattern(main)
                        Dim saved = Function() ChronosTestDb.Exec("SELECT GROUP_CONCAT(CONCAT(DATE_FORMAT(t.Beginn, '%d.%m.'), ' ', (SELECT GROUP_CONCAT(CONCAT(tt.Tag, TIME_FORMAT(tt.Beginn, '-%H')) ORDER BY tt.Tag) FROM turnustag tt WHERE tt.TurnusID=t.ID)) ORDER BY t.Beginn SEPARATOR ' | ') FROM turnus t WHERE t.MitarbeiterID=@p0", Dora)
                        ' Neu › Kopie von aktuell Angezeigtem, from 04.02.2030.
                        t.tscmdNewCopyThis.PerformClick()
@@ -65,14 +57,7 @@ Public Class DutyPatternTests
         ' Dora's pattern gets a second week like the first: 80 of 80 hours in two weeks.
         ChronosTestDb.Exec("UPDATE turnus SET Rythmus=2 WHERE MitarbeiterID=@p0; INSERT INTO turnustag (TurnusID, TurnusWoche, WeekOrder, Tag, SollArbeitszeit, Beginn, Ende, TaetigkeitID) SELECT tt.TurnusID, 2, 2, tt.Tag, tt.SollArbeitszeit, tt.Beginn, tt.Ende, tt.TaetigkeitID FROM turnustag tt JOIN turnus t ON t.ID=tt.TurnusID WHERE t.MitarbeiterID=@p0", Dora)
         RunProgram(Sub(main)
-                       Login(main, "admin", "Chronos2025")
-                       Item(main, "miMember").PerformClick()
-                       WaitFor(Function() main.MdiChildren.OfType(Of frmMitarbeiter).Any(Function(f) f.dgMembersList.RowCount > 1))
-                       Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
-                       list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Dora).Cells(1)
-                       Threading.Thread.Sleep(600)
-                       Assert.Empty(Messages(Sub() list.tscmdTurnus.PerformButtonClick()))
-                       Dim t = main.MdiChildren.OfType(Of frmTurnusV3).Single
+                       Dim t = OpenDorasPattern(main)
                        ' Bearbeiten, then the rhythm goes down to one week.
                        t.tscmdEdit.PerformClick()
                        t.nudRythm.Value = 1
@@ -80,4 +65,17 @@ Public Class DutyPatternTests
                        Assert.True(t.tscmdSave.Enabled)
                    End Sub)
     End Sub
+
+    ''' <summary>Logs in as the administrator and opens Dora's pattern from Verwaltung › Mitarbeiter › Turnus.</summary>
+    Private Shared Function OpenDorasPattern(main As frmMain) As frmTurnusV3
+        Login(main, "admin", "Chronos2025")
+        Item(main, "miMember").PerformClick()
+        WaitFor(Function() main.MdiChildren.OfType(Of frmMitarbeiter).Any(Function(f) f.dgMembersList.RowCount > 1))
+        Dim list = main.MdiChildren.OfType(Of frmMitarbeiter).Single
+        list.dgMembersList.CurrentCell = list.dgMembersList.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, Object).Id = Dora).Cells(1)
+        ' The list drops a click within half a second of its opening.
+        Threading.Thread.Sleep(600)
+        Assert.Empty(Messages(Sub() list.tscmdTurnus.PerformButtonClick()))
+        Return main.MdiChildren.OfType(Of frmTurnusV3).Single
+    End Function
 End Class
